@@ -880,7 +880,7 @@ Public Class CoreAudio
 
 				Dim ChanCfg As String = "Stereo"
 				Select Case Args.Channels
-					Case AudioRepeaterArgs.Channel.SevenDotOne
+					Case AudioRepeaterArgs.Channel.HomeTheater71
 						ChanCfg = "7.1 home theater"
 					Case AudioRepeaterArgs.Channel.Mono
 						ChanCfg = "Mono"
@@ -888,7 +888,7 @@ Public Class CoreAudio
 						ChanCfg = "Stereo"
 					Case AudioRepeaterArgs.Channel.Surround
 						ChanCfg = "Surround"
-					Case AudioRepeaterArgs.Channel.FiveDotOne
+					Case AudioRepeaterArgs.Channel.Surround51
 						ChanCfg = "5.1 surround"
 				End Select
 
