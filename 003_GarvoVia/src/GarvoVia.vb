@@ -397,7 +397,7 @@ Public Class GarvoVia
             Case "sueddeutsche.de"
                 info = sueddeutsche_de.getInfo(url)
             Case "ebaumsworld.com"
-                info = ebaumsworld_com.getInfo(url)
+                info = eBaumsWorld.GetInfo(url)
             Case "mademan.com"
                 info = mademan_com.getInfo(url)
 
@@ -409,7 +409,7 @@ Public Class GarvoVia
             Case "videa.hu"
                 info = videa_hu.getInfo(url)
             Case "v.ifeng.com"
-                info = ign_com.getInfo(url)
+                info = v_ifeng_com.getInfo(url)
             Case "ign.com"
                 info = ign_com.getInfo(url)
             Case "animefreak.tv"
@@ -550,7 +550,7 @@ Public Class GarvoVia
             Case "abcnews.go.com"
                 info = ABCNews.GetInfo(url)
             Case "abum.com"
-                info = Narutoget.GetInfo(url)
+                info = aBum.GetInfo(url)
             Case "blip.tv"
                 info = Blip.getInfo(url)
             Case "break.com"

@@ -1463,13 +1463,13 @@ Public Class VideoSearch
             End Select
 
             Select Case VideoLastUpdate
-                Case SearchVideoLastUpdate.AllTime
+                Case SearchVideoLastUpdate.Any
                     optionParams.Add("time", "all_time")
-                Case SearchVideoLastUpdate.Month
+                Case SearchVideoLastUpdate.PastMonth
                     optionParams.Add("time", "this_month")
-                Case SearchVideoLastUpdate.Week
+                Case SearchVideoLastUpdate.PastWeek
                     optionParams.Add("time", "this_week")
-                Case SearchVideoLastUpdate.Today
+                Case SearchVideoLastUpdate.Past24Hours
                     optionParams.Add("time", "today")
             End Select
             ' The language code is sent as lr exactly as given.

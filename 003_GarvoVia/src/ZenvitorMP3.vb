@@ -96,7 +96,7 @@ Public Class ZenvitorMP3
                                 .Title = title
                                 .Duration = duration
                                 .linkUrl = linkurl
-                                .SearchFrom = GarvoVia.ZenvitorMP3.SearchFrom.goear
+                                .SearchFrom = ZenvitorMP3.SearchFrom.goear
                             End With
                             k = k + 1
                         End If
@@ -185,7 +185,7 @@ Public Class ZenvitorMP3
                             .fileUrl = linkurl.Replace(Chr(34), "")
                             .Size = size
                             .Bitrate = bitrate
-                            .SearchFrom = GarvoVia.ZenvitorMP3.SearchFrom.mp3skull
+                            .SearchFrom = ZenvitorMP3.SearchFrom.mp3skull
 
                             If Not bitrate = "" Then
                                 Dim bitratenum As String = Tools.regGet(bitrate, "\d+")
@@ -214,7 +214,7 @@ Public Class ZenvitorMP3
                     ReDim Preserve resultArr(k)
                     resultArr(k) = New Mp3Info
                     With resultArr(k)
-                        .SearchFrom = GarvoVia.ZenvitorMP3.SearchFrom.youtube
+                        .SearchFrom = ZenvitorMP3.SearchFrom.youtube
                         .Title = Tools.UrlDecode(vi.Title)
                         .Duration = vi.Duration
                         .linkUrl = vi.Link

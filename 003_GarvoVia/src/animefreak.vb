@@ -118,12 +118,12 @@ Public Class animefreak
                 Case "www.videozer.com"
                 Case "www.dailymotion.com"
                     Dim info As New VideoInfo
-                    info = GarvoVia.Dailymotion.getInfo(src_url)
+                    info = Dailymotion.getInfo(src_url)
                     Return info.urlVideo
 
                 Case "www.youtube.com"
                     Dim info As New VideoInfo
-                    info = GarvoVia.YouTube.GetInfo(src_url)
+                    info = YouTube.GetInfo(src_url)
                     Return info.urlVideo
                 Case "embed.novamov.com"
                     'flashvars.file="byfvshmnkous";
