@@ -19,6 +19,8 @@ Public Module Media
         Dim video As Boolean = {"mp4", "flv", "webm", "3gp", "avi", "mkv", "wmv", "mov"}.Contains(extension)
         Dim args As String = String.Format("-v error -y -f lavfi -i sine=frequency={0}:sample_rate=44100:duration={1} ", frequency, seconds)
         If video Then args &= String.Format("-f lavfi -i color=c=0x{0:X6}:s=160x120:r=10:d={1} -shortest -pix_fmt yuv420p ", (frequency * 7919) And &HFFFFFF, seconds)
+        ' 3gp's default codecs (h263, amr_nb) take no such size or are not built in Debian's ffmpeg.
+        If extension = "3gp" Then args &= "-c:v libx264 -c:a aac "
         If extension <> "wav" Then args &= String.Format("-b:a {0}k ", bitrate)
         args &= """" & file & """"
         Using p As Process = Process.Start(New ProcessStartInfo("ffmpeg", args) With {.UseShellExecute = False, .RedirectStandardError = True})
