@@ -98,6 +98,14 @@ Public Class GarvoViaTests
     End Sub
 
     <Fact>
+    Public Sub AbumAndIfengReachTheirOwnParsers()
+        Assert.Equal("http://media.abum.com/video/src/5521.flv", av.GetInfo("http://www.abum.com/video/5521/river-song.html").urlVideo)
+        Dim ifeng As VideoInfo = av.GetInfo("http://v.ifeng.com/news/world/201301/x43af2956652.shtml")
+        Assert.Equal("Clip x43af2956652", ifeng.Title)
+        Assert.Equal("http://v.ifeng.com/media/x43af2956652.mp4", ifeng.urlVideo)
+    End Sub
+
+    <Fact>
     Public Sub CommonFormSiteGivesTitleThumbnailAndLink()
         Dim info As VideoInfo = av.GetInfo("http://www.redtube.com/4411")
         Assert.Equal("", info.errInfo)

@@ -184,3 +184,25 @@ Public Class CommonVideoSite
             site & "/media/" & id & ".mp4"", image: """ & site & "/thumbs/" & id & ".jpg""});</script></body></html>")
     End Function
 End Class
+
+''' <summary>
+''' ifeng video: /video_info_new/A/BC/ID.xml describes the video ID (Name, SmallPosterUrl,
+''' VideoPlayUrl); /media/ID.mp4 serves its clip.
+''' </summary>
+Public Class IfengSite
+    Inherits Site
+
+    Public Overrides ReadOnly Property Hosts As String()
+        Get
+            Return New String() {"v.ifeng.com"}
+        End Get
+    End Property
+
+    Public Overrides Function Answer(ByVal request As Request) As Response
+        Dim parts As String() = request.Path.Split("/"c)
+        Dim id As String = IO.Path.GetFileNameWithoutExtension(parts.Last())
+        If parts(1) = "media" Then Return Clip("mp4")
+        If parts(1) <> "video_info_new" OrElse parts.Length <> 5 OrElse parts(3) <> id.Substring(id.Length - 2) Then Return Nothing
+        Return Response.Text(String.Format("<?xml version=""1.0"" encoding=""utf-8""?><PlayList><item Name=""{0}"" SmallPosterUrl="""" VideoPlayUrl=""http://v.ifeng.com/media/{1}.mp4"" /></PlayList>", Title(id), id), "text/xml")
+    End Function
+End Class
