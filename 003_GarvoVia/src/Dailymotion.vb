@@ -2,9 +2,9 @@ Imports Newtonsoft.Json.Linq
 
 ''' <summary>
 ''' Dailymotion videos: the embed page of a video (its content url) holds "var info = {...};" with
-''' the title and the qualities (240, 380, 480, 720, 1080), each a list of
-''' {type, url}. GetInfo puts the links in VideoInfo.DailymotionVideoUrls and takes the best as
-''' urlVideo. A page with no link raises needLogin, so the host can log in and keep the page.
+''' the qualities (240, 380, 480, 720, 1080), each a list of {type, url}. GetInfo puts the links in
+''' VideoInfo.DailymotionVideoUrls and takes the best as urlVideo. A page with no link raises
+''' needLogin, so the host can log in and keep the page.
 ''' </summary>
 Public Class Dailymotion
 
