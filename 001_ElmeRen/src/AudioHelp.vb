@@ -93,7 +93,7 @@ Public Class AudioHelp
                     ' has it open for writing.
                     Dim mp3Stream = New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     Try
-                        Using reader = New Mp3FileReader(mp3Stream)
+                        Using reader = New Mp3FileReader(mp3Stream, AddressOf Mp3FrameDecompressor.Create)
                             Using stream As WaveStream = WaveFormatConversionStream.CreatePcmStream(reader)
                                 WaveFileWriter.CreateWaveFile(outputFilePath, stream)
                             End Using
@@ -111,17 +111,17 @@ Public Class AudioHelp
                         End If
                         ' If in-process MP3 decoding fails, an external decoder is tried on
                         ' the same output path.
-                        filename = "Lame.exe"
+                        filename = "lame"
                         arguments = String.Format("--decode ""{0}"" ""{1}""", file, outputFilePath)
                     End Try
                 Case AudioHelp.audioType.OGG
-                    filename = "ZenvitorAudioHelperOGG.dll"
-                    arguments = String.Format("""{0}"" -w ""{1}""", file, outputFilePath)
+                    filename = "oggdec"
+                    arguments = String.Format("""{0}"" -o ""{1}""", file, outputFilePath)
                 Case AudioHelp.audioType.WMA
                     filename = "ZenvitorAudioHelperWMA.dll"
                     arguments = String.Format("""{0}"" ""{1}""", file, outputFilePath)
                 Case AudioHelp.audioType.AAC
-                    filename = "ZenvitorAudioHelperAAC.dll"
+                    filename = "faad"
                     arguments = String.Format("-o ""{0}"" ""{1}""", outputFilePath, file)
             End Select
 

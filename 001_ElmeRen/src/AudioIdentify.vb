@@ -189,11 +189,11 @@ Public Class AudioIdentify
                     Dim geninfo = getGracenoteInfo()
                     If geninfo IsNot Nothing Then
                         Dim result As Short = GetTags(wav_path, geninfo.clientID, geninfo.clientTag, geninfo.clientLicenseData, m_albumTitle, m_albumLabel, m_trackTitle, m_artist, m_yearInfo, m_genre, seekIdx, tempCoverArtImgPath)
-                        rlt.m_albumTitle = Text.Encoding.UTF8.GetString(m_albumTitle).Replace(vbNullChar, "")
-                        rlt.m_title = Text.Encoding.UTF8.GetString(m_trackTitle).Replace(vbNullChar, "")
-                        rlt.m_artist = Text.Encoding.UTF8.GetString(m_artist).Replace(vbNullChar, "")
-                        rlt.m_year = Text.Encoding.UTF8.GetString(m_yearInfo).Replace(vbNullChar, "")
-                        rlt.m_genre = Text.Encoding.UTF8.GetString(m_genre).Replace(vbNullChar, "")
+                        rlt.m_albumTitle = System.Text.Encoding.UTF8.GetString(m_albumTitle).Replace(vbNullChar, "")
+                        rlt.m_title = System.Text.Encoding.UTF8.GetString(m_trackTitle).Replace(vbNullChar, "")
+                        rlt.m_artist = System.Text.Encoding.UTF8.GetString(m_artist).Replace(vbNullChar, "")
+                        rlt.m_year = System.Text.Encoding.UTF8.GetString(m_yearInfo).Replace(vbNullChar, "")
+                        rlt.m_genre = System.Text.Encoding.UTF8.GetString(m_genre).Replace(vbNullChar, "")
                         errorMessage = String.Format("* Identifying with clientID: {0} *", geninfo.clientID)
                         If rlt.m_albumTitle.Length > 0 OrElse rlt.m_title.Length > 0 OrElse rlt.m_artist.Length > 0 OrElse rlt.m_year.Length > 0 Then
                             Exit For
@@ -227,17 +227,18 @@ Public Class AudioIdentify
     End Function
 
 
-    <DllImport("ZenvitorGNWrapper.dll", EntryPoint:="GetTags", CharSet:=CharSet.Ansi, CallingConvention:=CallingConvention.Cdecl)>
+    ' The recognition service's Windows DLLs are reached through their stand-in, stubs/GNWrapper.
     Private Shared Function GetTags(ByVal filePath As String, ByVal clientId As String, _
                                     ByVal clientIdTag As String, ByVal license_data As String, _
                                     ByVal albumTitle As Byte(), ByVal albumLabel As Byte(), _
                                     ByVal trackTitle As Byte(), ByVal artist As Byte(), _
                                     ByVal yearInfo As Byte(), ByVal gener As Byte(), _
                                     ByVal seekIdx As Integer, ByVal coverartPath As String) As Integer
+        Return GNWrapper.Recognition.GetTags(filePath, clientId, clientIdTag, license_data, albumTitle, albumLabel, trackTitle, artist, yearInfo, gener, seekIdx, coverartPath)
     End Function
 
-    <DllImport("GNWrapper.dll", EntryPoint:="GetDuration", CharSet:=CharSet.Ansi, CallingConvention:=CallingConvention.Cdecl)>
     Private Shared Function GetDuration(ByVal filePath As String) As Integer
+        Return GNWrapper.Recognition.GetDuration(filePath)
     End Function
 
     ' ReSharper disable once InconsistentNaming
@@ -448,7 +449,7 @@ Public Class AudioIdentify
 
     Public Shared Function clear_tags_from_file(ByVal filePath As String) As Boolean
         Try
-            Dim atype As AudioHelp.audioType = AudioHelp.getAudioType(filePath)
+            Dim atype As AudioHelp.audioType = AudioHelp.getAudioType(filePath, "")
             If atype = AudioHelp.audioType.AAC Or atype = AudioHelp.audioType.MP3 Then
                 Dim tagInfo As New ID3.ID3Info(filePath, True)
                 Dim v1Tag As ID3v1 = tagInfo.ID3v1Info
