@@ -73,7 +73,7 @@ End Class
 
 ''' <summary>
 ''' One web site of the stand-in: the hosts it answers for (a host or any of its subdomains) and
-''' its answers. Every concrete Site in this assembly is found and used by the server.
+''' its answers (Nothing for a path it doesn't know, so another site of the host may answer). Every concrete Site in this assembly is found and used by the server.
 ''' </summary>
 Public MustInherit Class Site
     Public MustOverride ReadOnly Property Hosts As String()
@@ -130,10 +130,13 @@ Public Class Server
     End Sub
 
     Public Shared Function Answer(ByVal request As Request) As Response
-        Dim site As Site = sites.FirstOrDefault(Function(s) s.Serves(request.Host))
-        If site Is Nothing Then Return Response.NotFound()
+        ' Several sites may share a host: the first that answers (not Nothing) wins.
         Try
-            Return If(site.Answer(request), Response.NotFound())
+            For Each site As Site In sites.Where(Function(s) s.Serves(request.Host))
+                Dim answer As Response = site.Answer(request)
+                If answer IsNot Nothing Then Return answer
+            Next
+            Return Response.NotFound()
         Catch ex As Exception
             Console.Error.WriteLine(ex.ToString())
             Return New Response With {.Status = 500, .Body = Encoding.UTF8.GetBytes(ex.Message), .ContentType = "text/plain"}
