@@ -73,7 +73,8 @@ End Class
 
 ''' <summary>
 ''' One web site of the stand-in: the hosts it answers for (a host or any of its subdomains) and
-''' its answers (Nothing for a path it doesn't know, so another site of the host may answer). Every concrete Site in this assembly is found and used by the server.
+''' its answers (Nothing for a path it doesn't know, so another site of the host may answer).
+''' Every concrete Site in this assembly is found and used by the server.
 ''' </summary>
 Public MustInherit Class Site
     Public MustOverride ReadOnly Property Hosts As String()
@@ -133,8 +134,8 @@ Public Class Server
         ' Several sites may share a host: the first that answers (not Nothing) wins.
         Try
             For Each site As Site In sites.Where(Function(s) s.Serves(request.Host))
-                Dim answer As Response = site.Answer(request)
-                If answer IsNot Nothing Then Return answer
+                Dim siteAnswer As Response = site.Answer(request)
+                If siteAnswer IsNot Nothing Then Return siteAnswer
             Next
             Return Response.NotFound()
         Catch ex As Exception
