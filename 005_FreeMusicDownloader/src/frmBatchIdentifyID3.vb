@@ -507,7 +507,7 @@ Public Class frmBatchIdentifyID3
                 Case "end_adding_files"
                     ploading.Visible = False
                 Case "show_already_exist_error"
-                    MsgBox(String.Format("'{0}' is already in list.", Args), MsgBoxStyle.Critical, App.AppName)
+                    Interaction.MsgBox(String.Format("'{0}' is already in list.", Args), MsgBoxStyle.Critical, App.AppName)
                 Case "show_trial_version"
                     frmTrialVersionReminder.Owner = Me
                     ' Only OK lets identification start.

@@ -42,7 +42,7 @@ Public Class frmDownloadLog
         ' Clipboard.SetText throws on an empty string, so the copy runs only when there is text.
         If Me.rtbInformation.Text <> "" Then
             My.Computer.Clipboard.SetText(rtbInformation.Text)
-            MsgBox(Lang.commCopiedToClipboard, MsgBoxStyle.Information, App.AppName)
+            Interaction.MsgBox(Lang.commCopiedToClipboard, MsgBoxStyle.Information, App.AppName)
         End If
     End Sub
 #End Region

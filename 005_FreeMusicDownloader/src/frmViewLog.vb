@@ -18,7 +18,7 @@ Public Class frmViewLog
         ' text.
         If (rtbContent.Text) <> "" Then
             My.Computer.Clipboard.SetText(rtbContent.Text)
-            MsgBox(Lang.commCopiedToClipboard, MsgBoxStyle.Information, App.AppName)
+            Interaction.MsgBox(Lang.commCopiedToClipboard, MsgBoxStyle.Information, App.AppName)
         End If
     End Sub
 

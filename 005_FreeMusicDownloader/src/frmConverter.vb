@@ -1,0 +1,225 @@
+Imports System.Threading
+
+''' <summary>
+''' The audio converter: a list of audio and video files, turned one after the other into audio
+''' files of the chosen format and bitrate in the conversion folder.
+''' </summary>
+Public Class frmConverter
+    Inherits Form
+
+    Private WithEvents lvConvert As New MyListView With {.View = View.Details, .FullRowSelect = True, .HideSelection = False, .AllowDrop = True,
+        .Location = New Point(8, 8), .Size = New Size(620, 260), .Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom}
+    Private WithEvents btnAdd As New Button With {.AutoSize = True}
+    Private WithEvents btnRemove As New Button With {.AutoSize = True, .Enabled = False}
+    Private WithEvents btnClear As New Button With {.AutoSize = True}
+    Private ReadOnly lblFormat As New Label With {.AutoSize = True}
+    Private WithEvents cbFormat As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 70}
+    Private ReadOnly cbBitrate As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 90}
+    Private ReadOnly lblOutput As New Label With {.AutoSize = True}
+    Private ReadOnly txtOutput As New TextBox With {.Width = 330}
+    Private WithEvents btnBrowse As New Button With {.AutoSize = True, .Text = "..."}
+    Private WithEvents btnOpenFolder As New Button With {.AutoSize = True}
+    Private WithEvents btnStart As New Button With {.AutoSize = True, .Enabled = False}
+    Private WithEvents btnClose As New Button With {.AutoSize = True}
+
+    Private worker As Thread = Nothing
+    Private converter As VideoToMP3.Converter = Nothing
+    Private stopped As Boolean = False
+
+    ''' <summary>
+    ''' Opens the converter with files in its list (Nothing for none).
+    ''' </summary>
+    Public Sub New(ByVal files As ArrayList)
+        Icon = My.Resources.logo
+        StartPosition = FormStartPosition.CenterParent
+        ClientSize = New Size(636, 370)
+        MinimumSize = New Size(560, 300)
+        Font = New Font("Tahoma", 8.25!)
+        Dim images As New ImageList With {.ColorDepth = ColorDepth.Depth32Bit}
+        images.Images.Add("convert_converting.png", My.Resources.convertting)
+        images.Images.Add("convert_complete.png", My.Resources.download_complete)
+        images.Images.Add("convert_error.png", My.Resources.error_small)
+        images.Images.Add("convert_wait.png", My.Resources.download_waiting)
+        lvConvert.SmallImageList = images
+        For Each width As Integer In {30, 260, 80, 80, 150}
+            lvConvert.Columns.Add("", width)
+        Next
+        Dim bottom As AnchorStyles = AnchorStyles.Bottom Or AnchorStyles.Left
+        For Each c As Control In New Control() {btnAdd, btnRemove, btnClear}
+            c.Top = 276 : c.Anchor = bottom
+        Next
+        For Each c As Control In New Control() {lblFormat, cbFormat, cbBitrate}
+            c.Top = 308 : c.Anchor = bottom
+        Next
+        For Each c As Control In New Control() {lblOutput, txtOutput, btnBrowse, btnOpenFolder}
+            c.Top = 338 : c.Anchor = bottom
+        Next
+        btnStart.Top = 276 : btnStart.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
+        btnClose.Top = 336 : btnClose.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
+        btnAdd.Left = 8 : lblFormat.Left = 8 : lblOutput.Left = 8
+        Controls.AddRange(New Control() {lvConvert, btnAdd, btnRemove, btnClear, lblFormat, cbFormat, cbBitrate, lblOutput, txtOutput, btnBrowse, btnOpenFolder, btnStart, btnClose})
+        cbFormat.Items.AddRange(Config.All_ConvertOutputFormat)
+        For Each br As Integer In Config.All_MP3_Supported_Bitrate
+            cbBitrate.Items.Add(String.Format("{0} Kbps", br))
+        Next
+        cbBitrate.SelectedIndex = Array.IndexOf(Config.All_MP3_Supported_Bitrate, 256)
+        cbFormat.SelectedIndex = 0
+        txtOutput.Text = Config.Convert_OutputFolder
+        ChangeLanguageText()
+        If files IsNot Nothing Then AddFiles(files.Cast(Of String))
+    End Sub
+
+    Public Sub ChangeLanguageText()
+        Text = App.AppName & " - " & Lang.Converter_Title
+        lvConvert.Columns(1).Text = Lang.commFileName
+        lvConvert.Columns(2).Text = Lang.commSize
+        lvConvert.Columns(3).Text = Lang.commDuration
+        lvConvert.Columns(4).Text = Lang.commProcess
+        btnAdd.Text = Lang.TabPlaylist_AddFiles
+        btnRemove.Text = Lang.btnRemove
+        btnClear.Text = Lang.btnClear
+        lblFormat.Text = Lang.commFormat & ":"
+        lblOutput.Text = Lang.commOutput & ":"
+        btnOpenFolder.Text = Lang.btnOpenFolder
+        btnStart.Text = If(worker IsNot Nothing AndAlso worker.IsAlive, Lang.btnStop, Lang.btnConvert)
+        btnClose.Text = Lang.btnClose
+        Lang.Layout.b(btnAdd, btnRemove, btnClear, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2Label4Textbox(lblFormat, cbFormat, cbBitrate, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2Label4Textbox(lblOutput, txtOutput, btnBrowse, btnOpenFolder, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2RightWindow(Me, btnStart, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2RightWindow(Me, btnClose, Nothing, Nothing, Nothing, Nothing)
+    End Sub
+
+    Private Sub frmConverter_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        TopMost = Config.AppOnTop
+        btnStart.Left = ClientSize.Width - btnStart.Width - 8
+        btnClose.Left = ClientSize.Width - btnClose.Width - 8
+    End Sub
+
+#Region "List"
+    ''' <summary>
+    ''' Adds the files holding audio; others are named in a message.
+    ''' </summary>
+    Public Sub AddFiles(ByVal files As IEnumerable(Of String))
+        For Each f As String In files
+            If Not IO.File.Exists(f) Then Continue For
+            If MediaInfo.getMediaInfo(f).isAudio Then
+                lvConvert.Items.Add(New myConvertItem(f))
+            Else
+                Msgbox.Show(Lang.commFileIncorrect.Replace("[#FileName#]", f), MsgBoxStyle.Critical, Me, False)
+            End If
+        Next
+        btnStart.Enabled = lvConvert.Items.Count > 0
+    End Sub
+
+    Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
+        Using dialog As New OpenFileDialog With {.Multiselect = True, .Filter = Config.AllMediaFilter}
+            If dialog.ShowDialog(Me) = DialogResult.OK Then AddFiles(dialog.FileNames)
+        End Using
+    End Sub
+
+    Private Sub lvConvert_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvConvert.DragEnter
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
+    End Sub
+
+    Private Sub lvConvert_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvConvert.DragDrop
+        If Not Converting() Then AddFiles(CType(e.Data.GetData(DataFormats.FileDrop), String()))
+    End Sub
+
+    Private Sub lvConvert_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lvConvert.SelectedIndexChanged
+        btnRemove.Enabled = Not Converting() AndAlso lvConvert.SelectedItems.Count > 0
+    End Sub
+
+    Private Sub btnRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRemove.Click
+        For Each item As ListViewItem In lvConvert.SelectedItems.Cast(Of ListViewItem).ToArray()
+            lvConvert.Items.Remove(item)
+        Next
+        btnStart.Enabled = lvConvert.Items.Count > 0
+    End Sub
+
+    Private Sub btnClear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClear.Click
+        If Converting() Then Return
+        lvConvert.Items.Clear()
+        btnStart.Enabled = False
+    End Sub
+#End Region
+
+#Region "Output"
+    Private Sub cbFormat_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cbFormat.SelectedIndexChanged
+        Dim format As VideoToMP3.ConvertToAudioFormat = CType(cbFormat.SelectedIndex, VideoToMP3.ConvertToAudioFormat)
+        cbBitrate.Visible = format <> VideoToMP3.ConvertToAudioFormat.WAV AndAlso format <> VideoToMP3.ConvertToAudioFormat.OGG
+    End Sub
+
+    Private Sub btnBrowse_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBrowse.Click
+        Using dialog As New FolderBrowserDialog With {.Description = Lang.commSelectFolder, .SelectedPath = txtOutput.Text}
+            If dialog.ShowDialog(Me) = DialogResult.OK Then txtOutput.Text = dialog.SelectedPath
+        End Using
+    End Sub
+
+    Private Sub btnOpenFolder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOpenFolder.Click
+        IO.Directory.CreateDirectory(txtOutput.Text)
+        Tools.Open(txtOutput.Text)
+    End Sub
+#End Region
+
+#Region "Converting"
+    Private Function Converting() As Boolean
+        Return worker IsNot Nothing AndAlso worker.IsAlive
+    End Function
+
+    Private Sub btnStart_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnStart.Click
+        If Converting() Then
+            StopConvert()
+            Return
+        End If
+        Config.Convert_OutputFolder = txtOutput.Text.Trim()
+        Dim format As VideoToMP3.ConvertToAudioFormat = CType(cbFormat.SelectedIndex, VideoToMP3.ConvertToAudioFormat)
+        Dim bitrate As Integer = Config.All_MP3_Supported_Bitrate(Math.Max(0, cbBitrate.SelectedIndex))
+        Dim items As myConvertItem() = lvConvert.Items.Cast(Of myConvertItem).ToArray()
+        For Each item As myConvertItem In items
+            With item.VideoToMP3Info
+                .OutputFormat = format
+                .OutputBitrate = bitrate
+                .OutputAudioFullName = IO.Path.Combine(Config.Convert_OutputFolder, IO.Path.GetFileNameWithoutExtension(item.FullName) & "." & format.ToString().ToLower())
+                .CurrentSeconds = 0
+            End With
+            item.ConvertStatus = VideoToMP3.ConvertStatus.Waitting
+        Next
+        stopped = False
+        worker = New Thread(Sub() ConvertAll(items)) With {.IsBackground = True}
+        worker.Start()
+        ChangeLanguageText()
+    End Sub
+
+    Private Sub ConvertAll(ByVal items As myConvertItem())
+        For Each item As myConvertItem In items
+            If stopped Then Exit For
+            converter = New VideoToMP3.Converter(item)
+            converter.StartConvert()
+        Next
+        converter = Nothing
+        If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf ChangeLanguageText))
+    End Sub
+
+    Private Sub StopConvert()
+        stopped = True
+        Dim c As VideoToMP3.Converter = converter
+        If c IsNot Nothing Then c.StopConvert()
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnClose.Click
+        Close()
+    End Sub
+
+    Private Sub frmConverter_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        If Converting() Then
+            If Msgbox.Show(Lang.commCancelOperate, MsgBoxStyle.Question, Me, False) <> DialogResult.Yes Then
+                e.Cancel = True
+                Return
+            End If
+            StopConvert()
+        End If
+    End Sub
+#End Region
+
+End Class

@@ -1,0 +1,75 @@
+''' <summary>
+''' Shown before a job when the trial has run out: the trial limits, and OK, which goes on with
+''' the job, only after five seconds. Registering here also goes on.
+''' </summary>
+Public Class frmTrialVersionReminder
+    Inherits Form
+
+    Private Const WaitSeconds As Integer = 5
+
+    Private ReadOnly lblLimitations As New Label With {.AutoSize = True, .Location = New Point(16, 14), .Font = New Font("Tahoma", 8.25!, FontStyle.Bold)}
+    Private ReadOnly lblLines As New Label With {.AutoSize = True, .Location = New Point(16, 38)}
+    Private WithEvents llLearnMore As New LinkLabel With {.AutoSize = True, .Location = New Point(16, 100)}
+    Private WithEvents btnOK As New Button With {.AutoSize = True, .Top = 130}
+    Private WithEvents btnRegister As New Button With {.AutoSize = True, .Top = 130}
+    Private WithEvents btnCancel As New Button With {.AutoSize = True, .Top = 130, .DialogResult = DialogResult.Cancel}
+    Private WithEvents countDown As New Timer With {.Interval = 1000}
+    Private secondsLeft As Integer = WaitSeconds
+
+    Public Sub New()
+        Icon = My.Resources.logo
+        FormBorderStyle = FormBorderStyle.FixedDialog
+        MaximizeBox = False
+        MinimizeBox = False
+        ShowInTaskbar = False
+        StartPosition = FormStartPosition.CenterParent
+        ClientSize = New Size(420, 170)
+        Font = New Font("Tahoma", 8.25!)
+        Controls.AddRange(New Control() {lblLimitations, lblLines, llLearnMore, btnOK, btnRegister, btnCancel})
+        CancelButton = btnCancel
+    End Sub
+
+    Private Sub frmTrialVersionReminder_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        Text = App.AppName & " - " & Lang.registerTrialVersionReminder
+        TopMost = Config.AppOnTop
+        lblLimitations.Text = Lang.registerLimitations
+        lblLines.Text = String.Join(Environment.NewLine, Lang.registerLimitations1, Lang.registerLimitations2, Lang.registerLimitations3)
+        llLearnMore.Text = Lang.registerLearMore
+        btnRegister.Text = Lang.btnRegister
+        btnCancel.Text = Lang.btnCancel
+        secondsLeft = WaitSeconds
+        ShowCountDown()
+        countDown.Start()
+    End Sub
+
+    Private Sub ShowCountDown()
+        btnOK.Enabled = secondsLeft <= 0
+        btnOK.Text = If(secondsLeft > 0, String.Format("{0} ({1})", Lang.btnOK, secondsLeft), Lang.btnOK)
+        Lang.Layout.Align2RightWindow(Me, btnCancel, btnOK, btnRegister, Nothing, Nothing)
+    End Sub
+
+    Private Sub countDown_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles countDown.Tick
+        secondsLeft -= 1
+        If secondsLeft <= 0 Then countDown.Stop()
+        ShowCountDown()
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
+        DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub btnRegister_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRegister.Click
+        Using register As New frmReg
+            register.ShowDialog(Me)
+        End Using
+        If Reg.Registered Then DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub llLearnMore_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles llLearnMore.LinkClicked
+        Tools.Open(App.URL_Buy)
+    End Sub
+
+    Private Sub frmTrialVersionReminder_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        countDown.Stop()
+    End Sub
+End Class

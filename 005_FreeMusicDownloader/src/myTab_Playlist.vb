@@ -1,0 +1,179 @@
+''' <summary>
+''' The play tab: the playlists and the radio on the left; on the right the music of the chosen
+''' playlist, or the radio stations.
+''' </summary>
+Public Class myTab_Playlist
+    Inherits UserControl
+
+    Friend WithEvents treeviewPlaylist As New myTreeview_Playlist With {.Dock = DockStyle.Left, .Width = 133}
+    Friend WithEvents lvMusics As New MyListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True, .HideSelection = False, .AllowDrop = True}
+    Friend WithEvents radioView As New myRadioView With {.Dock = DockStyle.Fill, .Visible = False}
+    Private WithEvents menuMusic As New ContextMenuStrip
+    Private WithEvents menuPlay As New ToolStripMenuItem
+    Private WithEvents menuRemove As New ToolStripMenuItem
+    Private ReadOnly menuMove As New ToolStripMenuItem
+    Private WithEvents menuClear As New ToolStripMenuItem
+    Private WithEvents menuOpenLocation As New ToolStripMenuItem
+    Private _player As MyPlayer = Nothing
+
+    Public Sub New()
+        lvMusics.Columns.Add("", 240)
+        lvMusics.Columns.Add("", 70)
+        menuMusic.Items.AddRange(New ToolStripItem() {menuPlay, menuRemove, menuMove, menuClear, menuOpenLocation})
+        lvMusics.ContextMenuStrip = menuMusic
+        Controls.Add(lvMusics)
+        Controls.Add(radioView)
+        Controls.Add(treeviewPlaylist)
+        treeviewPlaylist.lvMusics = lvMusics
+    End Sub
+
+    ''' <summary>
+    ''' The radio genre shown.
+    ''' </summary>
+    Public Property CurrentGenre As String
+        Get
+            Return radioView.CurrentGenre
+        End Get
+        Set(ByVal value As String)
+            radioView.CurrentGenre = value
+        End Set
+    End Property
+
+    Public Property Player As MyPlayer
+        Get
+            Return _player
+        End Get
+        Set(ByVal value As MyPlayer)
+            _player = value
+            treeviewPlaylist.Player = value
+            radioView.Player = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' The playlist whose music is shown ("" while the radio is).
+    ''' </summary>
+    Public ReadOnly Property CurrentPlaylist As String
+        Get
+            If lvMusics.Visible AndAlso treeviewPlaylist.SelectedTaskItem IsNot Nothing Then Return treeviewPlaylist.SelectedTaskItem.Text
+            Return ""
+        End Get
+    End Property
+
+    Public Sub Init()
+        treeviewPlaylist.Init()
+        ChangeLanguageText()
+    End Sub
+
+    Public Sub ChangeLanguageText()
+        treeviewPlaylist.ChangeLanguageText()
+        radioView.ChangeLanguageText()
+        lvMusics.Columns(0).Text = Lang.commFileName
+        lvMusics.Columns(1).Text = Lang.commDuration
+        menuPlay.Text = Lang.btnPlay
+        menuRemove.Text = Lang.TabPlaylist_RemoveFromPlaylist
+        menuMove.Text = Lang.TabPlaylist_MoveToPlaylist
+        menuClear.Text = Lang.TabPlaylist_ClearAll
+        menuOpenLocation.Text = Lang.TabPlaylist_OpenFileLocation
+    End Sub
+
+    Private Sub treeviewPlaylist_eventChangeToMusicPlaylist() Handles treeviewPlaylist.eventChangeToMusicPlaylist
+        radioView.Visible = False
+        lvMusics.Visible = True
+    End Sub
+
+    Private Sub treeviewPlaylist_eventChangeToRadioPlaylist() Handles treeviewPlaylist.eventChangeToRadioPlaylist
+        lvMusics.Visible = False
+        radioView.Visible = True
+        radioView.Init()
+    End Sub
+
+#Region "Adding music"
+    ''' <summary>
+    ''' Adds audio files to a playlist, and to the view when it shows that playlist.
+    ''' </summary>
+    Public Sub AddMusics(ByVal playlist As String, ByVal files As IEnumerable(Of String))
+        For Each f As String In files
+            Dim item As New myMusicItem(f, True)
+            If item.Duration = "" Then Continue For
+            MusicPlaylist.Add.Music(playlist, item)
+        Next
+        If CurrentPlaylist = playlist Then treeviewPlaylist.LoadMusicFromPlaylist(playlist)
+    End Sub
+
+    Private Sub treeviewPlaylist_eventAddMusicFromFile(ByVal playlist As String) Handles treeviewPlaylist.eventAddMusicFromFile
+        Using dialog As New OpenFileDialog With {.Multiselect = True, .Filter = Config.AllMediaFilter}
+            If dialog.ShowDialog(FindForm()) = DialogResult.OK Then AddMusics(playlist, dialog.FileNames)
+        End Using
+    End Sub
+
+    Private Sub treeviewPlaylist_eventAddMusicFromFolder(ByVal playlist As String) Handles treeviewPlaylist.eventAddMusicFromFolder
+        Using dialog As New FolderBrowserDialog With {.Description = Lang.commSelectFolder}
+            If dialog.ShowDialog(FindForm()) = DialogResult.OK Then AddMusics(playlist, IO.Directory.GetFiles(dialog.SelectedPath))
+        End Using
+    End Sub
+
+    Private Sub lvMusics_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvMusics.DragEnter
+        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
+    End Sub
+
+    Private Sub lvMusics_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvMusics.DragDrop
+        If CurrentPlaylist <> "" Then AddMusics(CurrentPlaylist, CType(e.Data.GetData(DataFormats.FileDrop), String()))
+    End Sub
+#End Region
+
+#Region "Music menu"
+    Private Function SelectedMusics() As myMusicItem()
+        Return lvMusics.SelectedItems.Cast(Of myMusicItem).ToArray()
+    End Function
+
+    Private Sub lvMusics_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lvMusics.DoubleClick, menuPlay.Click
+        Dim items As myMusicItem() = SelectedMusics()
+        If items.Length = 0 OrElse Player Is Nothing Then Return
+        Player.mediaFrom = PlayAudioFrom.Local
+        Player.mediaURL = items(0).FullName
+        Player.mediaTitle = items(0).SafeName
+        Player.Play()
+    End Sub
+
+    Private Sub menuMusic_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles menuMusic.Opening
+        Dim has As Boolean = SelectedMusics().Length > 0
+        menuPlay.Enabled = has
+        menuRemove.Enabled = has
+        menuOpenLocation.Enabled = has
+        menuClear.Enabled = lvMusics.Items.Count > 0
+        menuMove.DropDownItems.Clear()
+        For Each title As String In If(treeviewPlaylist.GetAllPlaylists(), New String() {})
+            If title = CurrentPlaylist.Trim() Then Continue For
+            Dim target As String = title
+            menuMove.DropDownItems.Add(title, Nothing, Sub() MoveMusics(target))
+        Next
+        menuMove.Enabled = has AndAlso menuMove.DropDownItems.Count > 0
+    End Sub
+
+    Private Sub MoveMusics(ByVal target As String)
+        For Each item As myMusicItem In SelectedMusics()
+            MusicPlaylist.Move.Music(CurrentPlaylist, target, item)
+            lvMusics.Items.Remove(item)
+        Next
+    End Sub
+
+    Private Sub menuRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuRemove.Click
+        For Each item As myMusicItem In SelectedMusics()
+            MusicPlaylist.Remove.Music(CurrentPlaylist, item.FullName)
+            lvMusics.Items.Remove(item)
+        Next
+    End Sub
+
+    Private Sub menuClear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuClear.Click
+        MusicPlaylist.Clear.Music(CurrentPlaylist)
+        lvMusics.Items.Clear()
+    End Sub
+
+    Private Sub menuOpenLocation_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuOpenLocation.Click
+        Dim items As myMusicItem() = SelectedMusics()
+        If items.Length > 0 Then Tools.BrowseAndSeletedFile(items(0).FullName)
+    End Sub
+#End Region
+
+End Class
