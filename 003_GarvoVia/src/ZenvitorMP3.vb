@@ -207,8 +207,9 @@ Public Class ZenvitorMP3
             Dim resultArr As Mp3Info() = Nothing
             Dim k As Integer = 0
             Dim VS As New VideoSearch
-            ' Only the first result page in the "Music" category is requested.
-            Dim info As SearchInfo = VS.GetSearchResult(SearchInfo.SearchFrom.YouTube, key, 1, "Music")
+            ' Only the first result page in the "Music" category is requested. GetSearchResult
+            ' encodes the key itself, so the "+" that join its words go back to spaces.
+            Dim info As SearchInfo = VS.GetSearchResult(SearchInfo.SearchFrom.YouTube, key.Replace("+"c, " "c), 1, "Music")
             If Not info Is Nothing AndAlso Not info.Entrys Is Nothing Then
                 For Each vi As SearchInfo.VideoEntry In info.Entrys
                     ReDim Preserve resultArr(k)
