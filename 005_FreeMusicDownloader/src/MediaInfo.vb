@@ -49,6 +49,7 @@ Public Class MediaInfo
             ' 185.
             Dim r_durationS = media.General(0).PlayTime
             Dim r_format = media.Audio(0).Format
+            info.format = r_format
             If r_format.Contains("MPEG") Then
                 info.isMP3 = True
             End If

@@ -69,7 +69,8 @@ Public Class VideoToMP3
                 Case ConvertToAudioFormat.WMA : codec = "-c:a wmav2 -b:a " & info.OutputBitrate & "k"
                 Case Else : codec = "-c:a libmp3lame -b:a " & info.OutputBitrate & "k"
             End Select
-            Return String.Format("-y -i ""{0}"" -vn {1} ""{2}""", input, codec, info.OutputAudioFullName)
+            ' The full path, so that ffmpeg gets an output name written with "\" as MONO_IOMAP reads it.
+            Return String.Format("-y -i ""{0}"" -vn {1} ""{2}""", input, codec, IO.Path.GetFullPath(info.OutputAudioFullName))
         End Function
 
         Private Sub SetStatus(ByVal status As ConvertStatus)

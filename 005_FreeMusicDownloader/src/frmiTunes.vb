@@ -88,11 +88,16 @@ Public Class frmiTunes
     End Sub
 
     Private Sub LoadingiTunes()
-        If iTunes.TransferiTunes.IsiTunesAvailable Then
-            Invoke(DoSomething, "itunes_is_avalible", Nothing)
-        Else
-            Invoke(DoSomething, "itunes_is_not_avalible", Nothing)
-        End If
+        Try
+            If iTunes.TransferiTunes.IsiTunesAvailable Then
+                Invoke(DoSomething, "itunes_is_avalible", Nothing)
+            Else
+                Invoke(DoSomething, "itunes_is_not_avalible", Nothing)
+            End If
+        Catch ex As Exception
+            ' The window was closed before iTunes answered.
+            Log(ex.ToString)
+        End Try
     End Sub
 
     Private Sub frmiTunes_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -147,7 +152,7 @@ Public Class frmiTunes
             Log(ex.ToString)
         End Try
     End Sub
-    Private Sub ListView_Convert_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub ListView_Convert_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lvConvert.DragDrop
         Try
             Dim files() As String = e.Data.GetData(DataFormats.FileDrop)
 
@@ -157,7 +162,7 @@ Public Class frmiTunes
             ' A file is added once for each filter entry its lowercase extension matches.
             For i As Integer = 0 To files.Length - 1
                 currentExt = IO.Path.GetExtension(files(i)).ToLower
-                For Each media As String In Config.AllMediaFilter
+                For Each media As String In Config.AllMediaFilter.Split("|"c)(1).Replace("*", "").Split(";"c)
                     If currentExt = media Then
                         neededFiles.Add(files(i))
                     End If
@@ -168,7 +173,7 @@ Public Class frmiTunes
             Log(ex.ToString)
         End Try
     End Sub
-    Private Sub ListView_Convert_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub ListView_Convert_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lvConvert.DragEnter
         Try
             If e.Data.GetDataPresent(DataFormats.FileDrop, True) Then
                 ' Only file drops get a drop effect. Other data leaves the effect unchanged, so
@@ -329,7 +334,7 @@ Public Class frmiTunes
                         ' converted.
                         If mediaFormat = "mpeg audio" AndAlso ext = ".mp3" Then
                             'Copy 2 itunes directly if item already mp3
-                            Transfer2iTunes(item.VideoToMP3Info.OutputVideoFullName)
+                            Transfer2iTunes(item.FullName)
 
                             'updat status if c
                             item.ConvertStatus = VideoToMP3.ConvertStatus.Complete

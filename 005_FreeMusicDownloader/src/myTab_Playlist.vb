@@ -14,12 +14,13 @@ Public Class myTab_Playlist
     Private ReadOnly menuMove As New ToolStripMenuItem
     Private WithEvents menuClear As New ToolStripMenuItem
     Private WithEvents menuOpenLocation As New ToolStripMenuItem
+    Private WithEvents menuiTunes As New ToolStripMenuItem
     Private _player As MyPlayer = Nothing
 
     Public Sub New()
         lvMusics.Columns.Add("", 240)
         lvMusics.Columns.Add("", 70)
-        menuMusic.Items.AddRange(New ToolStripItem() {menuPlay, menuRemove, menuMove, menuClear, menuOpenLocation})
+        menuMusic.Items.AddRange(New ToolStripItem() {menuPlay, menuRemove, menuMove, menuClear, menuOpenLocation, menuiTunes})
         lvMusics.ContextMenuStrip = menuMusic
         Controls.Add(lvMusics)
         Controls.Add(radioView)
@@ -75,6 +76,7 @@ Public Class myTab_Playlist
         menuMove.Text = Lang.TabPlaylist_MoveToPlaylist
         menuClear.Text = Lang.TabPlaylist_ClearAll
         menuOpenLocation.Text = Lang.TabPlaylist_OpenFileLocation
+        menuiTunes.Text = Lang.iTunesAddTo
     End Sub
 
     Private Sub treeviewPlaylist_eventChangeToMusicPlaylist() Handles treeviewPlaylist.eventChangeToMusicPlaylist
@@ -141,6 +143,7 @@ Public Class myTab_Playlist
         menuPlay.Enabled = has
         menuRemove.Enabled = has
         menuOpenLocation.Enabled = has
+        menuiTunes.Enabled = has
         menuClear.Enabled = lvMusics.Items.Count > 0
         menuMove.DropDownItems.Clear()
         For Each title As String In If(treeviewPlaylist.GetAllPlaylists(), New String() {})
@@ -173,6 +176,10 @@ Public Class myTab_Playlist
     Private Sub menuOpenLocation_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuOpenLocation.Click
         Dim items As myMusicItem() = SelectedMusics()
         If items.Length > 0 Then Tools.BrowseAndSeletedFile(items(0).FullName)
+    End Sub
+
+    Private Sub menuiTunes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuiTunes.Click
+        Call New frmiTunes(New ArrayList(SelectedMusics().Select(Function(m) m.FullName).ToArray())).Show(FindForm())
     End Sub
 #End Region
 

@@ -1,6 +1,6 @@
-' Stand-in for iTunes (a host program) and its detector: iTunes counts as installed, and its
-' library is the list of audio files added to it in this process, with their total length read
-' from the media.
+' Stand-in for iTunes (a host program) and its detector: iTunes counts as installed; its library is
+' a folder, "iTunes/iTunes Media" in the user's music folder, that AddFile copies audio files into,
+' and its track count and total time are read from the files there.
 
 Namespace ITDETECTORLib
     Public Class iTunesDetector
@@ -14,33 +14,34 @@ End Namespace
 
 Namespace iTunesLib
     Public Class iTunesApp
-        Private Shared ReadOnly library As New LibraryPlaylist
+        Public ReadOnly Property Version As String = GetType(iTunesApp).Assembly.GetName().Version.ToString()
 
-        Public ReadOnly Property Version As String
-            Get
-                Return "stand-in"
-            End Get
-        End Property
-
-        Public ReadOnly Property LibraryPlaylist As LibraryPlaylist
-            Get
-                Return library
-            End Get
-        End Property
+        Public ReadOnly Property LibraryPlaylist As New LibraryPlaylist
 
         Public Sub Quit()
         End Sub
     End Class
 
     Public Class LibraryPlaylist
-        Private ReadOnly files As New List(Of String)
-        Private seconds As Double = 0
+        Private ReadOnly folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyMusic), "iTunes", "iTunes Media")
+
+        ''' <summary>
+        ''' The library's audio files with their lengths in seconds.
+        ''' </summary>
+        Private Function Files() As Dictionary(Of String, Double)
+            Dim found As New Dictionary(Of String, Double)
+            If IO.Directory.Exists(folder) Then
+                For Each f As String In IO.Directory.GetFiles(folder)
+                    Dim length As Double = AudioOutput.MediaProbe.Duration(f)
+                    If length >= 0 Then found(f) = length
+                Next
+            End If
+            Return found
+        End Function
 
         Public ReadOnly Property Tracks As ICollection
             Get
-                SyncLock files
-                    Return files.ToArray()
-                End SyncLock
+                Return Files().Keys
             End Get
         End Property
 
@@ -49,25 +50,22 @@ Namespace iTunesLib
         ''' </summary>
         Public ReadOnly Property Time As String
             Get
-                Dim t As TimeSpan = TimeSpan.FromSeconds(Math.Round(seconds))
+                Dim t As TimeSpan = TimeSpan.FromSeconds(Math.Round(Files().Values.Sum()))
                 Return String.Format("{0}:{1:00}:{2:00}", Math.Floor(t.TotalHours), t.Minutes, t.Seconds)
             End Get
         End Property
 
         ''' <summary>
-        ''' Adds an audio file, or the audio files of a folder; anything else is refused.
+        ''' Copies an audio file, or the audio files of a folder, into the library; anything else
+        ''' is left out.
         ''' </summary>
         Public Function AddFile(ByVal path As String) As Object
-            Dim candidates As String() = If(IO.Directory.Exists(path), IO.Directory.GetFiles(path), {path})
             If Not IO.Directory.Exists(path) AndAlso Not IO.File.Exists(path) Then Throw New IO.FileNotFoundException("No such file", path)
-            For Each f As String In candidates
-                Dim length As Double = AudioOutput.MediaProbe.Duration(f)
-                If length >= 0 Then
-                    SyncLock files
-                        files.Add(IO.Path.GetFullPath(f))
-                        seconds += length
-                    End SyncLock
-                End If
+            IO.Directory.CreateDirectory(folder)
+            ' Names written with "\" become the ones MONO_IOMAP reads, for ffprobe.
+            path = IO.Path.GetFullPath(path)
+            For Each f As String In If(IO.Directory.Exists(path), IO.Directory.GetFiles(path), {path})
+                If AudioOutput.MediaProbe.Duration(f) >= 0 Then IO.File.Copy(f, IO.Path.Combine(folder, IO.Path.GetFileName(f)), True)
             Next
             Return Nothing
         End Function
