@@ -17,24 +17,6 @@ Public Class iTunesTests
         Return New iTunesLib.iTunesApp().LibraryPlaylist.Tracks.Cast(Of String).Select(Function(f) Path.GetFileName(f)).ToArray()
     End Function
 
-    ''' <summary>Waits until the condition holds (at most a minute).</summary>
-    Private Shared Sub WaitUntil(ByVal condition As Func(Of Boolean))
-        For i As Integer = 1 To 600
-            If condition() Then Return
-            Threading.Thread.Sleep(100)
-        Next
-        Throw New TimeoutException()
-    End Sub
-
-    Private Shared Function OpenForm(Of T As Form)() As T
-        Dim form As T = Nothing
-        WaitUntil(Function()
-                      form = OnUI(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible))
-                      Return form IsNot Nothing
-                  End Function)
-        Return form
-    End Function
-
     ''' <summary>Opens the transfer window with files, as the menus do, once it has found iTunes.</summary>
     Private Shared Function Transfer(ByVal files As ArrayList) As frmiTunes
         Dim form As frmiTunes = OnUI(Function()
@@ -101,9 +83,7 @@ Public Class iTunesTests
             ' A drop on the list: the .txt is left out, the text named .mp3 is refused with its message.
             Main.BeginInvoke(New MethodInvoker(Sub() GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form.lvConvert,
                 {New DragEventArgs(New DataObject(DataFormats.FileDrop, {fake, notes, wav}), 0, 0, 0, DragDropEffects.Link, DragDropEffects.Link)})))
-            Dim box As Tools.Msgbox = OpenForm(Of Tools.Msgbox)()
-            Assert.Contains(Lang.commFileIncorrect.Replace("[#FileName#]", fake), OnUI(Function() String.Join("", box.Controls.OfType(Of Label).Select(Function(l) l.Text))))
-            OnUI(AddressOf box.Close)
+            Assert.Contains(Lang.commFileIncorrect.Replace("[#FileName#]", fake), CloseMessage())
             WaitUntil(Function() Statuses(form).Length = 1)
             Assert.Equal(wav, OnUI(Function() CType(form.lvConvert.Items(0), myConvertItem).FullName))
             ' The listed file is no longer media when the transfer starts.

@@ -27,6 +27,8 @@ Public Class frmTrialVersionReminder
         Font = New Font("Tahoma", 8.25!)
         Controls.AddRange(New Control() {lblLimitations, lblLines, llLearnMore, btnOK, btnRegister, btnCancel})
         CancelButton = btnCancel
+        ' The buttons line up leftwards from Cancel's place at the right edge.
+        btnCancel.Left = ClientSize.Width - btnCancel.Width - 12
     End Sub
 
     Private Sub frmTrialVersionReminder_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
