@@ -2,7 +2,8 @@ Imports ElmeRen
 
 ''' <summary>
 ''' An MP3 or AAC file in the batch tag identifier: its tags as read from the file, and after
-''' identification (by the recognition service) the tags found, written into the file.
+''' identification (by the recognition service) the tags found, written into the file. A row
+''' comes unticked; the user ticks those to identify.
 ''' </summary>
 Public Class myMusicID3Item
     Inherits ListViewItem
@@ -32,7 +33,6 @@ Public Class myMusicID3Item
         SubItems(1).Text = MediaInfo.getMediaInfo(file).duration
         Tags = AudioIdentify.get_tags_from_File(file)
         ShowTags()
-        Checked = True
     End Sub
 
     Public ReadOnly Property fullName As String
@@ -80,9 +80,12 @@ Public Class myMusicID3Item
         Dim found As GNTags = AudioIdentify.get_tags_from_Gracenote(fullName, message)
         If stopped Then
             Status = actionStatus.waiting
-        ElseIf found Is Nothing OrElse found.m_title = "" Then
-            If message <> "" Then Tools.Log(message)
-            Status = If(message = "", actionStatus.notFound, actionStatus.error)
+        ElseIf found Is Nothing Then
+            Tools.Log(message)
+            Status = actionStatus.error
+        ElseIf found.m_title & found.m_artist & found.m_albumTitle & found.m_year = "" Then
+            ' The service knows no song that sounds like this one.
+            Status = actionStatus.notFound
         ElseIf AudioIdentify.write_tags_to_file(fullName, found, message) Then
             Tags = found
             ShowTags()
