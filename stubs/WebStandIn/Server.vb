@@ -2,11 +2,15 @@
 ' A small HTTP/1.1 server on 127.0.0.1 that answers as a proxy does (absolute addresses in the
 ' request line) and as a plain server (the Host header), so the program reaches it through
 ' http_proxy, GarvoVia.Proxy or hosts-file entries. Each host's answer comes from a Site class.
+' An https address reaches it as a proxy's tunnel (CONNECT), which it answers itself over TLS with
+' its own certificate (Tls.vb).
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
 Imports System.Threading
 Imports System.Collections.Specialized
+Imports System.Net.Security
+Imports System.Security.Authentication
 
 Public Class Request
     Public Property Method As String = "GET"
@@ -80,6 +84,13 @@ Public MustInherit Class Site
     Public MustOverride ReadOnly Property Hosts As String()
     Public MustOverride Function Answer(ByVal request As Request) As Response
 
+    ''' <summary>True for a site that answers any path of its hosts: it is asked after the others.</summary>
+    Public Overridable ReadOnly Property CatchAll As Boolean
+        Get
+            Return False
+        End Get
+    End Property
+
     Public Function Serves(ByVal host As String) As Boolean
         Return Hosts.Any(Function(h) host = h OrElse host.EndsWith("." & h))
     End Function
@@ -89,7 +100,7 @@ Public Class Server
     Private Shared ReadOnly sites As Site() =
         GetType(Site).Assembly.GetTypes().
             Where(Function(t) t.IsSubclassOf(GetType(Site)) AndAlso Not t.IsAbstract).
-            Select(Function(t) CType(Activator.CreateInstance(t), Site)).ToArray()
+            Select(Function(t) CType(Activator.CreateInstance(t), Site)).OrderBy(Function(s) s.CatchAll).ToArray()
     Private Shared ReadOnly listeners As New Dictionary(Of Integer, TcpListener)
 
     ''' <summary>Listens on 127.0.0.1 at the port, on a background thread; False when the port is taken.</summary>
@@ -121,12 +132,23 @@ Public Class Server
         Try
             Using client
                 Dim stream As Stream = client.GetStream()
-                Dim request As Request = ReadRequest(stream)
+                Dim request As Request = ReadRequest(stream, "http")
                 If request Is Nothing Then Return
+                If request.Method = "CONNECT" Then
+                    ' A tunnel to an https host: the stand-in is that host, behind TLS.
+                    Dim established As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 Connection established" & vbCrLf & vbCrLf)
+                    stream.Write(established, 0, established.Length)
+                    Dim secure As New SslStream(stream)
+                    secure.AuthenticateAsServer(Tls.Certificate, False, SslProtocols.Tls12 Or SslProtocols.Tls11 Or SslProtocols.Tls, False)
+                    stream = secure
+                    request = ReadRequest(stream, "https")
+                    If request Is Nothing Then Return
+                End If
                 Write(stream, request, Answer(request))
             End Using
         Catch ex As IOException
         Catch ex As SocketException
+        Catch ex As AuthenticationException
         End Try
     End Sub
 
@@ -154,7 +176,8 @@ Public Class Server
         Loop
     End Function
 
-    Private Shared Function ReadRequest(ByVal stream As Stream) As Request
+    ''' <summary>Reads a request; a relative address is on the Host header's host, in the scheme given.</summary>
+    Private Shared Function ReadRequest(ByVal stream As Stream, ByVal scheme As String) As Request
         Dim first As String = ReadLine(stream)
         If String.IsNullOrEmpty(first) Then Return Nothing
         Dim parts As String() = first.Split(" "c)
@@ -166,7 +189,11 @@ Public Class Server
             If colon > 0 Then request.Headers(line.Substring(0, colon).Trim()) = line.Substring(colon + 1).Trim()
         Loop
         Dim target As String = parts(1)
-        If Not target.StartsWith("http://", StringComparison.OrdinalIgnoreCase) Then target = "http://" & request.Headers("Host") & target
+        If request.Method = "CONNECT" Then
+            target = "https://" & target & "/"
+        ElseIf Not target.StartsWith("http://", StringComparison.OrdinalIgnoreCase) Then
+            target = scheme & "://" & request.Headers("Host") & target
+        End If
         request.Url = New Uri(target)
         Dim length As Integer = CInt(Val(request.Headers("Content-Length")))
         If length > 0 Then

@@ -157,7 +157,7 @@ End Class
 ''' <summary>
 ''' The page form that most video sites share: the title, og:image and a player set up with the
 ''' clip in "file". /ANY/PATH/ID gives the page of ID, /media/ID.mp4 its clip, /thumbs/ID.jpg its
-''' thumbnail; an address with no path gives no page.
+''' thumbnail; an address with no path gives no page. Asked last, after the other sites of a host.
 ''' </summary>
 Public Class CommonVideoSite
     Inherits Site
@@ -170,6 +170,12 @@ Public Class CommonVideoSite
                 "pornfish.com pornotube.com pornrabbit.com porntube.com redtube.com sextube.com shufuni.com spankwire.com sunporno.com timtube.com " &
                 "tnaflix.com vid2c.com xburro.com xhamster.com xtube.com xvideohost.com xvideos.com xnxx.com xxxbunker.com xxxstash.com xxxtube.fr " &
                 "youjizz.com youporn.com yourporntube.com yuvutu.com").Split(" "c)
+        End Get
+    End Property
+
+    Public Overrides ReadOnly Property CatchAll As Boolean
+        Get
+            Return True
         End Get
     End Property
 
