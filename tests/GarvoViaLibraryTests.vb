@@ -30,8 +30,8 @@ Public Class GarvoViaLibraryTests
         Assert.Equal("video/mp4", StandInGet(av.GetInfo(result.Entrys(0).Link).urlVideo).ContentType)
         ' The next page starts past the two found: no entries.
         Assert.Null(search.GetSearchResult(SearchInfo.SearchFrom.YouTube, "anna vale", 2).Entrys)
-        ' A keyword that nothing matches still gives a result, with no entries.
-        Assert.Equal("0", search.GetSearchResult(SearchInfo.SearchFrom.YouTube, "no such song").TotalResults)
+        ' Songs on goear alone are not on the feed: a result with no entries.
+        Assert.Equal("0", search.GetSearchResult(SearchInfo.SearchFrom.YouTube, "los caminos").TotalResults)
     End Sub
 
     <Fact>

@@ -3,7 +3,7 @@
 ' page form, with links to pages of the common form (CommonVideoSite) and their thumbnails.
 Imports System.Web
 
-''' <summary>A song as a video on a search site: its number, title, length and link.</summary>
+''' <summary>A song as a video on a search site: its number, title, address part and thumbnail.</summary>
 Public Class FoundVideo
     Public ReadOnly Song As Song
     Public ReadOnly Site As String
@@ -22,13 +22,6 @@ Public Class FoundVideo
     Public ReadOnly Property Title As String
         Get
             Return HttpUtility.HtmlEncode(Song.FullTitle)
-        End Get
-    End Property
-
-    ''' <summary>"m:ss".</summary>
-    Public ReadOnly Property Length As String
-        Get
-            Return String.Format("{0}:{1:00}", Song.Seconds \ 60, Song.Seconds Mod 60)
         End Get
     End Property
 
@@ -110,7 +103,7 @@ Public Class RedTubeSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return "<?xml version=""1.0"" encoding=""UTF-8""?><root><count>" & total & "</count><videos>" & vbLf & Listed(videos, Function(v) String.Format(
             "<video video_id=""{0}"" url=""http://www.redtube.com/{0}"" thumb=""http://www.redtube.com/thumbs/{0}.jpg"" publish_date=""2013-03-{1:00} 10:00:00"" duration=""{2}"" rating=""4.00"" ratings=""{1}"" views=""{3}""><title>{4}</title></video>",
-            v.Number, v.Song.Id, v.Length, v.Views, v.Title)) & vbLf & "</videos></root>"
+            v.Number, v.Song.Id, v.Song.Length, v.Views, v.Title)) & vbLf & "</videos></root>"
     End Function
 End Class
 
@@ -140,7 +133,7 @@ Public Class SexTubeSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return "<h1>Found " & total & " Results</h1>" & vbLf & Listed(videos, Function(v) String.Format(
             "<a href=""http://www.sextube.com/media/{0}/{1}/""><img src=""{2}"" alt=""{3}"" /><table><tr><td>{4}</td><td>{5} views</td><td>added today</td><td>80%</td></tr></table></a>",
-            v.Number, v.Slug, v.Thumbnail, v.Title, v.Length, v.Views))
+            v.Number, v.Slug, v.Thumbnail, v.Title, v.Song.Length, v.Views))
     End Function
 End Class
 
@@ -169,7 +162,7 @@ Public Class YouPornSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return "<ul>" & vbLf & Listed(videos, Function(v) String.Format(
             "<li class=""videoBox""><a href=""/watch/{0}/{1}/""><img src=""{2}"" /></a><a class=""videoTitle"" href=""/watch/{0}/{1}/"">{3}</a><span>{4}</span>" &
-            "<div class=""views"">{5} views</div><h2 class=""ratingMainPages"">80%</h2></li>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Length, v.Views)) &
+            "<div class=""views"">{5} views</div><h2 class=""ratingMainPages"">80%</h2></li>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Song.Length, v.Views)) &
             vbLf & "</ul>" & vbLf & "<nav id=""pagination""><ul>" & Links(pages, "<li>{0}</li>", "") & "</ul></nav>"
     End Function
 End Class
@@ -199,7 +192,7 @@ Public Class PornHubSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return "<ul>" & vbLf & Listed(videos, Function(v) String.Format(
             "<li class=""videoblock""><span id=""vb{0}""></span><a href=""http://www.pornhub.com/view_video.php?viewkey={0}"" title=""{1}"" class=""img""><img src=""{2}"" /></a>" &
-            "<var class=""duration"">{3}</var><span class=""views"">{4} views</span><var class=""added"">today</var></li>", v.Number, v.Title, v.Thumbnail, v.Length, v.Views)) &
+            "<var class=""duration"">{3}</var><span class=""views"">{4} views</span><var class=""added"">today</var></li>", v.Number, v.Title, v.Thumbnail, v.Song.Length, v.Views)) &
             vbLf & "</ul>" & vbLf & "<ul class=""pagination2"">" & Links(pages, "<li><a href=""?page={0}"">{0}</a></li>", "") & "</ul>"
     End Function
 End Class
@@ -230,7 +223,7 @@ Public Class PornerbrosSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return Listed(videos, Function(v) String.Format(
             "<div class=""contents_gallery_item"" gid=""{0}""><a href=""/{0}/{1}.html""><img src=""{2}"" alt=""{3}"" /></a><span>{4}</span>" & vbLf &
-            "<span class=""contents_gallery_views"">{5} views</span>" & vbLf & "<span class=""contents_gallery_added"">today</span></div>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Length, v.Views)) &
+            "<span class=""contents_gallery_views"">{5} views</span>" & vbLf & "<span class=""contents_gallery_added"">today</span></div>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Song.Length, v.Views)) &
             vbLf & "<div class=""contents_paging"">" & Links(pages, "<a href=""page{0}/"">{0}</a>", " ") & "</div>"
     End Function
 End Class
@@ -260,7 +253,7 @@ Public Class SpankWireSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return Listed(videos, Function(v) String.Format(
             "<!-- videothumb --><img src=""{2}"" /><h3><a href=""/{1}/video{0}/"">{3}</a></h3><span>{4}</span><span class=""views float-left"">{5} views</span><span>80%</span><!-- end -->",
-            v.Number, v.Slug, v.Thumbnail, v.Title, v.Length, v.Views)) & vbLf & "<ul class=""pager"">" & vbLf & Links(pages, "<li><a href=""?Sort=Relevance&amp;Page={0}"">{0}</a></li>") & vbLf & "</ul>"
+            v.Number, v.Slug, v.Thumbnail, v.Title, v.Song.Length, v.Views)) & vbLf & "<ul class=""pager"">" & vbLf & Links(pages, "<li><a href=""?Sort=Relevance&amp;Page={0}"">{0}</a></li>") & vbLf & "</ul>"
     End Function
 End Class
 
@@ -289,7 +282,7 @@ Public Class ExtremeTubeSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return "<ul>" & vbLf & Listed(videos, Function(v) String.Format(
             "<li id=""obj{0}""><a title=""{3}""><img src=""{2}"" /></a><h2><a href=""http://www.extremetube.com/video/{1}-{0}"">{3}</a></h2><span>{4}</span>" &
-            "<div class=""views-block"">{5} views</div><div class=""percentage"">80%</div></li>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Length, v.Views)) &
+            "<div class=""views-block"">{5} views</div><div class=""percentage"">80%</div></li>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Song.Length, v.Views)) &
             vbLf & "</ul>" & vbLf & "<ul class=""pagination"">" & vbLf & Links(pages, "<li id=""p{0}""><a href=""?page={0}"">{0}</a></li>") & vbLf & "</ul>"
     End Function
 End Class
@@ -319,7 +312,7 @@ Public Class GayTubeSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return Listed(videos, Function(v) String.Format(
             "<table cellspacing='2' cellpadding='0'><tr><td id=""T{0}""><a href=""http://www.gaytube.com/media/{0}/{1}/""><img src='{2}' /></a><h2>{3}</h2>" & vbLf &
-            "<span>{4}</span> Views: {5}" & vbLf & "Added: today</td></tr></table>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Length, v.Views)) &
+            "<span>{4}</span> Views: {5}" & vbLf & "Added: today</td></tr></table>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Song.Length, v.Views)) &
             vbLf & "<div id='pageLinks'>" & Links(pages, "<a href='?p={0}'>{0}</a>", " ") & "</div>"
     End Function
 End Class
@@ -350,7 +343,7 @@ Public Class DrTuberSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return "<ul>" & vbLf & Listed(videos, Function(v) String.Format(
             "<li><a class=""vid_link"" href=""/video/{0}/{1}"" title=""{3}""><img src=""{2}"" /></a><span>{4}</span>" & vbLf &
-            "views: {5}" & vbLf & "<span class=""vi_left"">today</span></li>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Length, v.Views)) &
+            "views: {5}" & vbLf & "<span class=""vi_left"">today</span></li>", v.Number, v.Slug, v.Thumbnail, v.Title, v.Song.Length, v.Views)) &
             vbLf & "</ul>" & vbLf & "<div class=""pages""><ul>" & Links(pages, "<li>{0}</li>", "") & "</ul></div>"
     End Function
 End Class
@@ -410,7 +403,7 @@ Public Class PornTubeSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return "<ul class=""pictures"" id=""pictures"">" & vbLf & Listed(videos, Function(v) String.Format(
             "<li><a href=""/videos/{1}_{0}""><img src=""{2}"" alt=""{3}"" /></a><span>{4}</span>" & vbLf & "<span class=""right-side"">{5} views</span></li>",
-            v.Number, v.Slug, v.Thumbnail.Replace(".jpg", ".jpeg"), v.Title, v.Length, v.Views)) & vbLf & "</ul>" & vbLf & "<div class=""pages small-ind"">" & Links(pages, "<a href=""?p={0}"">{0}</a>", " ") & "</div>"
+            v.Number, v.Slug, v.Thumbnail.Replace(".jpg", ".jpeg"), v.Title, v.Song.Length, v.Views)) & vbLf & "</ul>" & vbLf & "<div class=""pages small-ind"">" & Links(pages, "<a href=""?p={0}"">{0}</a>", " ") & "</div>"
     End Function
 End Class
 
@@ -441,6 +434,6 @@ Public Class MofosexSearchSite
     Protected Overrides Function Page(ByVal videos As FoundVideo(), ByVal total As Integer, ByVal pages As Integer) As String
         Return "<ul>" & vbLf & Listed(videos, Function(v) String.Format(
             "<li id=""videoBlock{0}""><a href=""/videos/{0}/{1}.html""><img src=""{2}"" alt=""{3}"" /></a><span>{4}</span>" & vbLf & "<div class=""views"">{5} views</div></li>",
-            v.Number, v.Slug, v.Thumbnail, v.Title, v.Length, v.Views)) & vbLf & "</ul>" & vbLf & "<ul class=""pagination-list"">" & Links(pages, "<li>{0}</li>", "") & "</ul>"
+            v.Number, v.Slug, v.Thumbnail, v.Title, v.Song.Length, v.Views)) & vbLf & "</ul>" & vbLf & "<ul class=""pagination-list"">" & Links(pages, "<li>{0}</li>", "") & "</ul>"
     End Function
 End Class

@@ -1,5 +1,6 @@
 ' Stand-in for YouTube's data feeds and subtitles: the video search, a user's uploads and a
-' playlist (Atom feeds at gdata.youtube.com, over https too) list the catalogue's songs as videos;
+' playlist (Atom feeds at gdata.youtube.com, over https too) list the catalogue's songs that are
+' on YouTube as videos;
 ' the subtitle list (video.google.com/timedtext) and each subtitle (youtube.com/api/timedtext,
 ' SRT) are made from the video id.
 Imports System.Security
@@ -24,7 +25,7 @@ Public Module YouTubeVideos
 End Module
 
 ''' <summary>
-''' gdata.youtube.com: /feeds/api/videos?q= (the songs listed on YouTube that match q),
+''' gdata.youtube.com, of the songs listed on YouTube: /feeds/api/videos?q= (those that match q),
 ''' /feeds/api/users/USER/uploads (the songs of the artist whose name run together is USER) and
 ''' /feeds/api/playlists/PLALBUM (the songs of the album), each paged by start-index and
 ''' max-results.
@@ -41,19 +42,20 @@ Public Class YouTubeFeedSite
     Public Overrides Function Answer(ByVal request As Request) As Response
         Dim parts As String() = request.Path.Trim("/"c).Split("/"c)
         If parts.Length < 3 OrElse parts(0) <> "feeds" OrElse parts(1) <> "api" Then Return Nothing
+        Dim listed As IEnumerable(Of Song) = Catalogue.Songs.Where(Function(s) s.Sites.Contains("youtube"))
         Dim songs As Song()
         Dim title As String
         Dim author As String = "YouTube"
         If parts.Length = 3 AndAlso parts(2) = "videos" Then
-            songs = Catalogue.Search(If(request.Query("q"), ""))
+            songs = Catalogue.Search(If(request.Query("q"), ""), "youtube")
             title = "YouTube Videos matching query: " & request.Query("q")
         ElseIf parts.Length = 5 AndAlso parts(2) = "users" AndAlso parts(4) = "uploads" Then
-            songs = Catalogue.Songs.Where(Function(s) Slug(s.Artist) = parts(3).ToLowerInvariant()).ToArray()
+            songs = listed.Where(Function(s) Slug(s.Artist) = parts(3).ToLowerInvariant()).ToArray()
             If songs.Length = 0 Then Return Response.NotFound()
             author = songs(0).Artist
             title = "Uploads by " & parts(3)
         ElseIf parts.Length = 4 AndAlso parts(2) = "playlists" Then
-            songs = Catalogue.Songs.Where(Function(s) "pl" & Slug(s.Album) = parts(3).ToLowerInvariant()).ToArray()
+            songs = listed.Where(Function(s) "pl" & Slug(s.Album) = parts(3).ToLowerInvariant()).ToArray()
             If songs.Length = 0 Then Return Response.NotFound()
             author = songs(0).Artist
             title = songs(0).Album
