@@ -30,6 +30,10 @@ Public Class GarvoViaLibraryTests
         Assert.Equal("video/mp4", StandInGet(av.GetInfo(result.Entrys(0).Link).urlVideo).ContentType)
         ' The next page starts past the two found: no entries.
         Assert.Null(search.GetSearchResult(SearchInfo.SearchFrom.YouTube, "anna vale", 2).Entrys)
+        ' Lengths count whole minutes: 45 seconds are "00:45", 3725 seconds "62:05".
+        Dim feed As String = EasyHttp.Send("https://gdata.youtube.com/feeds/api/videos?q=anna+vale&start-index=1&max-results=50")
+        Dim longer As SearchInfo = VideoSearch.ParseYouTubeDataXML(feed.Replace("seconds='5'", "seconds='45'").Replace("seconds='3'", "seconds='3725'"))
+        Assert.Equal({"00:45", "62:05"}, longer.Entrys.Select(Function(e) e.Duration).ToArray())
         ' Songs on goear alone are not on the feed: a result with no entries.
         Assert.Equal("0", search.GetSearchResult(SearchInfo.SearchFrom.YouTube, "los caminos").TotalResults)
     End Sub
@@ -97,6 +101,12 @@ Public Class GarvoViaLibraryTests
         Assert.Equal("http://my.safaribooksonline.com/media/9781466590144-2-900000.mp4", lessons.Entrys(1).Link)
         Assert.Equal("2", lessons.Entrys(1).Lesson)
         Assert.Equal("640x360", lessons.Entrys(1).Resolution)
+        ' A clip that gives no height has no resolution.
+        Dim other As String = "http://my.safaribooksonline.com/9780768690729"
+        safaribooksonline.info.addHashTable(other, EasyHttp.Send(other).Replace(" height=&quot;360&quot;", ""))
+        Dim noHeight As SearchInfo = VideoSearch.getSafariBooksOnlinePlaylistVideos(other)
+        Assert.Equal("", noHeight.Entrys(0).Resolution)
+        Assert.EndsWith("-1-900000.mp4", noHeight.Entrys(0).Link)
 
         Dim course As String = "http://www.lynda.com/Stand-in-tutorials/2679-2.html"
         Assert.True(GarvoVia.GarvoVia.isVideoChannelUrl(course))
@@ -135,6 +145,7 @@ Public Class GarvoViaLibraryTests
         Using media As HttpWebResponse = StandInGet(clip), page As HttpWebResponse = StandInGet("http://www.redtube.com/41001")
             Assert.True(GarvoVia.GarvoVia.CheckCanRecordContentType(clip, media.ContentType, CStr(media.ContentLength), 1))
             Assert.Equal("mp4", GarvoVia.GarvoVia.GetExtname(media.ContentType, clip))
+            Assert.Equal("3g2", GarvoVia.GarvoVia.GetExtname("video/3gpp2", clip))
             Assert.False(GarvoVia.GarvoVia.CheckCanRecordContentType(page.ResponseUri.ToString(), page.ContentType, CStr(page.ContentLength), 1))
             ' The size must pass the limit in KB; an excluded type is refused.
             Dim limit As Integer = CInt(media.ContentLength \ 1024)

@@ -758,8 +758,8 @@ Public Class GarvoVia
             '   content_type:video/fl4f
             If type.Contains("f4m") Then Return "f4m"
             If type.Contains("mp4") Then Return "mp4"
-            If type.Contains("3gp") Then Return "3gp"
             If type.Contains("3gpp2") Then Return "3g2"
+            If type.Contains("3gp") Then Return "3gp"
             If type.Contains("h261") Then Return "h261"
             If type.Contains("h263") Then Return "h263"
             If type.Contains("mpeg") Then Return "mpeg"

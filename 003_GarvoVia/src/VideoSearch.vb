@@ -47,7 +47,7 @@ Public Class VideoSearch
         Dim ts As New System.TimeSpan
         ts = System.TimeSpan.FromSeconds(secs)
         Dim duration As String
-        duration = String.Format("{0:D2}:{1:D2}", CInt(ts.TotalMinutes), ts.Seconds)
+        duration = String.Format("{0:D2}:{1:D2}", CInt(Int(ts.TotalMinutes)), ts.Seconds)
         Return duration
     End Function
     ''' <summary>
@@ -1651,7 +1651,7 @@ Public Class VideoSearch
                 End If
 
                 .Duration = xmlnodclip.Attributes("duration").Value.Trim()
-                If Not xmlnodclip.Attributes("width") Is Nothing AndAlso Not xmlnodclip.Attributes("width") Is Nothing Then
+                If Not xmlnodclip.Attributes("width") Is Nothing AndAlso Not xmlnodclip.Attributes("height") Is Nothing Then
                     Dim width As String = xmlnodclip.Attributes("width").Value.Trim()
                     Dim height As String = xmlnodclip.Attributes("height").Value.Trim()
                     .Resolution = String.Format("{0}x{1}", width, height)
