@@ -56,7 +56,13 @@ Public Class FreeMusicDownloaderTests
         Opens(Of frmConverter)(Main.menuAudioConverter)
         Opens(Of frmID3Tags)(Main.menuID3)
         Opens(Of frmBatchIdentifyID3)(Main.menuIdentifyID3)
-        Opens(Of frmiTunes)(Main.menuiTunes)
+        Dim itunes As frmiTunes = ClickAndWaitFor(Of frmiTunes)(Main.menuiTunes)
+        ' Its loading thread hands its answer to the window: close it once the answer has come.
+        For i As Integer = 1 To 100
+            If Not OnUI(Function() itunes.pLoading.Visible) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        OnUI(AddressOf itunes.Close)
         Opens(Of frmScheduleTask)(Main.menuScheduleTask)
         Opens(Of frmDownloadLog)(Main.menuDownloadLogs)
         Opens(Of frmViewLog)(Main.menuViewLogs)
