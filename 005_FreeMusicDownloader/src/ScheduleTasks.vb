@@ -22,6 +22,7 @@ Public Class ScheduleTasks
                 Dim xmlDoc As New XmlDocument()
                 xmlDoc.Load(task_path)
                 Dim XmlNodes As XmlNodeList = xmlDoc.SelectNodes("/Tasks/task")
+                Dim k As Integer = 0
                 For i = 0 To XmlNodes.Count - 1
                     Dim NodeValue As String = XmlNodes(i).Attributes("start").Value.Trim
                     Dim start_time As DateTime = DateTime.Parse(NodeValue)
@@ -29,16 +30,15 @@ Public Class ScheduleTasks
                     ' due. For example, a start 60 s ahead gives 60 and is kept.
                     Dim duration As Long = DateDiff(DateInterval.Second, Now, start_time)
                     If duration > 0 Then
-                        ' The array is sized by node index, so slots for skipped nodes stay
-                        ' Nothing.
-                        ReDim Preserve Tasks(i)
-                        Tasks(i) = New clsTasks
-                        With Tasks(i)
+                        ReDim Preserve Tasks(k)
+                        Tasks(k) = New clsTasks
+                        With Tasks(k)
                             .name = XmlNodes(i).Attributes("name").Value.Trim
                             .shutdown = CBool(XmlNodes(i).Attributes("shutdown").Value.Trim)
                             .duration = CLng(XmlNodes(i).Attributes("duration").Value.Trim)
                             .start_time = start_time
                         End With
+                        k += 1
                     End If
                 Next
             End If

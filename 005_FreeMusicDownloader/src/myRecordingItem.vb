@@ -7,7 +7,7 @@ Public Class myRecordingItem
 
     Private ReadOnly lblName As New Label With {.AutoSize = False, .AutoEllipsis = True, .Location = New Point(8, 5), .Height = 16}
     Private ReadOnly lblInfo As New Label With {.AutoSize = False, .Location = New Point(8, 23), .Height = 15, .ForeColor = Color.Gray}
-    Private WithEvents llPlay As New LinkLabel With {.AutoSize = True}
+    Friend WithEvents llPlay As New LinkLabel With {.AutoSize = True}
     Private WithEvents llOpen As New LinkLabel With {.AutoSize = True}
     Private _status As RecordingStatus = RecordingStatus.Recording
     Private _selected As Boolean = False

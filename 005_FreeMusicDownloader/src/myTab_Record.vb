@@ -10,18 +10,19 @@ Public Class myTab_Record
 
     Private Const TrialSeconds As Integer = 180
 
-    Private ReadOnly pTop As New Panel With {.Dock = DockStyle.Top, .Height = 64}
-    Private WithEvents btnRecord As New Button With {.AutoSize = True, .Location = New Point(8, 6)}
-    Private WithEvents btnPause As New Button With {.AutoSize = True, .Enabled = False}
-    Private ReadOnly cbSource As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 200}
-    Private ReadOnly lblStatus As New Label With {.AutoSize = True, .Location = New Point(8, 40)}
-    Private ReadOnly lblDuration As New Label With {.AutoSize = True}
-    Private ReadOnly lblSchedule As New Label With {.AutoSize = True, .ForeColor = Color.Gray}
+    Private ReadOnly pTop As New Panel With {.Dock = DockStyle.Top, .Height = 82}
+    Friend WithEvents btnRecord As New Button With {.AutoSize = True, .Location = New Point(8, 6)}
+    Friend WithEvents btnPause As New Button With {.AutoSize = True, .Top = 6, .Enabled = False}
+    Friend ReadOnly cbSource As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 200}
+    Friend ReadOnly lblStatus As New Label With {.AutoSize = True, .Location = New Point(8, 40)}
+    Friend ReadOnly lblDuration As New Label With {.AutoSize = True}
+    Friend ReadOnly lblSchedule As New Label With {.AutoSize = True, .Location = New Point(8, 60), .ForeColor = Color.Gray}
     Friend WithEvents pRecord As New myPanel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = Color.White, .ItemsType = Tab.Record}
     Private WithEvents timer As New System.Windows.Forms.Timer With {.Interval = 500}
 
     Private current As myRecordingItem = Nothing
     Private scheduleEnd As Date = Date.MaxValue
+    Private lastScheduleTask As ScheduleTasks.clsTasks = Nothing
     Private _recStatus As RecordingStatus = RecordingStatus.Stopped
 
     Public Sub New()
@@ -82,11 +83,9 @@ Public Class myTab_Record
         lblDuration.Text = Lang.TabRecord_RecordedSoundDuration & ": " & Tools.GetDuration(seconds)
         Lang.Layout.b(btnRecord, btnPause, cbSource, Nothing, Nothing, Nothing, Nothing)
         cbSource.Top = btnRecord.Top + (btnRecord.Height - cbSource.Height) \ 2
-        Lang.Layout.b(lblStatus, lblDuration, lblSchedule, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.b(lblStatus, lblDuration, Nothing, Nothing, Nothing, Nothing, Nothing)
         lblDuration.Left += 10
-        lblSchedule.Left += 10
         lblDuration.Top = lblStatus.Top
-        lblSchedule.Top = lblStatus.Top
     End Sub
 
 #Region "Recording"
@@ -98,6 +97,10 @@ Public Class myTab_Record
         If _recStatus <> RecordingStatus.Stopped Then Return False
         If Func.ACA Is Nothing OrElse CoreAudio.ASR Is Nothing Then
             Msgbox.Show(Lang.TabRecord_RecorderIsNotReady, MsgBoxStyle.Critical, FindForm(), False)
+            Return False
+        End If
+        If Not Func.ACA.RecordingDevice.HasRecordingDevice Then
+            Msgbox.Show(Lang.TabRecord_NoInputDeviceDetected, MsgBoxStyle.Critical, FindForm(), False)
             Return False
         End If
         IO.Directory.CreateDirectory(Config.Record_OutputFolder)
@@ -166,13 +169,27 @@ Public Class myTab_Record
         ShowStatus()
     End Sub
 
+    ''' <summary>
+    ''' A task that comes due starts a recording (one already running is stopped and a new one
+    ''' started for the task), stopped after the task's duration; a task that asks to shut down
+    ''' then closes the program.
+    ''' </summary>
     Private Sub RunSchedule()
-        If ScheduleTasks.CurrentRunningTask IsNot Nothing AndAlso Now >= scheduleEnd Then StopRecording()
+        Dim running As ScheduleTasks.clsTasks = ScheduleTasks.CurrentRunningTask
+        If running IsNot Nothing AndAlso Now >= scheduleEnd Then
+            StopRecording()
+            If running.shutdown Then
+                Tools.Log("Schedule task " & running.name & " is over: shutting down.")
+                frmMain.Close()
+                Return
+            End If
+        End If
         Dim closest As ScheduleTasks.clsTasks = Nothing
         For Each task As ScheduleTasks.clsTasks In If(ScheduleTasks.Tasks, New ScheduleTasks.clsTasks() {})
-            If task Is Nothing Then Continue For
             Dim wait As Double = (task.start_time - Now).TotalSeconds
-            If wait <= 0 AndAlso wait > -2 AndAlso _recStatus = RecordingStatus.Stopped AndAlso ScheduleTasks.CurrentRunningTask Is Nothing Then
+            If wait <= 0 AndAlso wait > -2 AndAlso task IsNot lastScheduleTask Then
+                lastScheduleTask = task
+                StopRecording()
                 If StartRecording() Then
                     ScheduleTasks.CurrentRunningTask = task
                     isRestartedByScheduleTask = True

@@ -7,8 +7,11 @@ Partial Public Class AudioSoundRecorder
     Private recordingFile As String = Nothing
     Private ReadOnly clock As New Stopwatch()
 
-    ''' <summary>How long the current (or, after Stop, the last) recording has run, pauses left out.</summary>
-    Public ReadOnly Property RecordedDuration As TimeSpan
+    ''' <summary>
+    ''' How long the current (or, after Stop, the last) recording has run, pauses left out. Overridable,
+    ''' so that a test can stand in a device whose clock has already run a while.
+    ''' </summary>
+    Public Overridable ReadOnly Property RecordedDuration As TimeSpan
         Get
             Return clock.Elapsed
         End Get
