@@ -8,7 +8,7 @@ Public Class FreeMusicDownloaderTests
     End Function
 
     ''' <summary>Clicks a menu entry (which may open a modal dialog) and waits for a form of type T to open.</summary>
-    Private Shared Function ClickAndWaitFor(Of T As Form)(ByVal item As ToolStripMenuItem) As T
+    Friend Shared Function ClickAndWaitFor(Of T As Form)(ByVal item As ToolStripMenuItem) As T
         Main.BeginInvoke(New MethodInvoker(AddressOf item.PerformClick))
         For i As Integer = 1 To 100
             Dim form As T = OpenForm(Of T)()

@@ -84,7 +84,9 @@ Public Class DownloadTask
             Dim nodes As XmlNodeList = doc.SelectNodes("/items/item")
 
             Dim count As Integer = 0
-            For i As Integer = 0 To nodes.Count - 1
+            ' The file holds the newest first, so it is read from its end: the list stays oldest
+            ' first, as Add builds it.
+            For i As Integer = nodes.Count - 1 To 0 Step -1
                 Dim path As String = nodes(i).Attributes("path").Value
                 ' Entries whose file is gone are dropped, and count advances only for kept ones.
                 ' Size is not stored and is read again from disk.

@@ -42,6 +42,9 @@ Public Class myDownloadItem
         llOpen.Text = Lang.btnOpenFolder
         Controls.AddRange(New Control() {lblTitle, progress, lblStatus, llStart, llRemove, llOpen})
         ShowStatus()
+        ' The row's handle, made on the window's thread now, takes its status changes there from
+        ' the download's thread, also while its tab has not been shown yet.
+        CreateHandle()
     End Sub
 
     Public Property Title As String
@@ -193,10 +196,23 @@ Public Class myDownloadItem
         Return path
     End Function
 
+    ''' <summary>
+    ''' A finished download of an earlier session, as the download history keeps it.
+    ''' </summary>
+    Friend Shared Function FromHistory(ByVal done As DownloadTask.DownloadInfo, ByVal p As Panel) As myDownloadItem
+        Dim d As New myDownloadItem("", "", IO.Path.GetFileNameWithoutExtension(done.path), p) With {.FullName = done.path}
+        d.TotalSize = New IO.FileInfo(done.path).Length
+        d.DownloadSize = d.TotalSize
+        d._status = DownloadStatus.Complete
+        d.ShowStatus()
+        Return d
+    End Function
+
     Private Sub Work()
         Try
             Dim isVideo As Boolean = VideoToMP3Info IsNot Nothing
-            If fileUrl = "" Then FindFile(isVideo)
+            ' A video task kept from an earlier session knows its link but not its video file's name.
+            If fileUrl = "" OrElse (isVideo AndAlso VideoToMP3Info.OutputVideoFullName = "") Then FindFile(isVideo)
             Fetch()
             If stopping Then Return
             If isVideo Then
@@ -211,7 +227,9 @@ Public Class myDownloadItem
                 If VideoToMP3Info.DeleteVideo Then IO.File.Delete(VideoToMP3Info.OutputVideoFullName)
             End If
             AddLog("Saved " & FullName)
-            DownloadTask.Add(FullName)
+            SyncLock GetType(DownloadTask)
+                DownloadTask.Add(FullName)
+            End SyncLock
             If Func.RP IsNot Nothing Then Func.RP.DownloadSuccessUrl_Add(linkUrl)
             DownloadStatus = DownloadStatus.Complete
         Catch ex As Exception
@@ -242,8 +260,10 @@ Public Class myDownloadItem
             End If
             VideoToMP3Info.OutputVideoFullName = IO.Path.ChangeExtension(FullName, "video." & info.ExtName)
         Else
-            fileUrl = New GarvoVia.ZenvitorMP3.GetMp3Info().getFileUrl(linkUrl)
-            If fileUrl = "" Then Throw New Exception("No music file found at " & linkUrl)
+            Dim found As String = New GarvoVia.ZenvitorMP3.GetMp3Info().getFileUrl(linkUrl)
+            ' The tracker's page itself (or "Error:...") comes back when it names no file.
+            If Not found.StartsWith("http") Then Throw New Exception("No music file found at " & linkUrl)
+            fileUrl = found
         End If
         AddLog("File " & fileUrl)
     End Sub
@@ -254,7 +274,7 @@ Public Class myDownloadItem
     ''' </summary>
     Private Sub Fetch()
         Dim temp As String = FullName & ".tmp"
-        If Not IO.File.Exists(temp) Then DownloadSize = 0
+        DownloadSize = If(IO.File.Exists(temp), New IO.FileInfo(temp).Length, 0)
         request = CType(WebRequest.Create(fileUrl), HttpWebRequest)
         If DownloadSize > 0 AndAlso Range Then request.AddRange(DownloadSize)
         Using response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)

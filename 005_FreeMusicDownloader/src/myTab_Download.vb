@@ -28,6 +28,10 @@ Public Class myTab_Download
     Public Sub Init()
         treeviewDownload.Init()
         ChangeLanguageText()
+        ' The history's downloads, oldest first as the list keeps them, then the unfinished ones.
+        For Each done As DownloadTask.DownloadInfo In If(DownloadTask.GetInfo(), New DownloadTask.DownloadInfo() {})
+            If done IsNot Nothing Then AddItem(myDownloadItem.FromHistory(done, pDownload))
+        Next
         For Each item As myDownloadItem In DownloadTask.LoadUncompleteDownloadTask(pDownload)
             AddItem(item)
         Next
@@ -45,11 +49,12 @@ Public Class myTab_Download
     End Sub
 
     ''' <summary>
-    ''' The log of every download in the list.
+    ''' The log of every download of this session in the list.
     ''' </summary>
     Public Function GetLogs() As String
         Dim text As New System.Text.StringBuilder
         For Each item As myDownloadItem In pDownload.Controls
+            If item.Log = "" Then Continue For
             text.AppendLine(item.Title & " - " & item.linkUrl)
             text.AppendLine(item.Log)
         Next
@@ -60,11 +65,15 @@ Public Class myTab_Download
     ''' Queues a search result; False when it is already in the list.
     ''' </summary>
     Public Function AddToDownload(ByVal info As Mp3Info) As Boolean
+        ' An mp3skull result names only its file.
+        Dim link As String = If(info.linkUrl <> "", info.linkUrl, info.fileUrl)
         For Each item As myDownloadItem In pDownload.Controls
-            If item.linkUrl = info.linkUrl Then Return False
+            If item.linkUrl = link Then Return False
         Next
-        Dim d As New myDownloadItem(info.linkUrl, info.fileUrl, info.Title, pDownload)
+        Dim d As New myDownloadItem(link, info.fileUrl, info.Title, pDownload)
         d.FullName = myDownloadItem.NewFileName(info.Title, "mp3")
+        ' A YouTube result is a video page: its sound is kept as MP3.
+        If info.SearchFrom = SearchFrom.youtube Then d.VideoToMP3Info = New VideoToMP3.Info With {.VideoUrl = link, .OutputBitrate = Config.Download_Video2MP3Bitrate}
         Queue(d)
         Return True
     End Function
@@ -129,6 +138,8 @@ Public Class myTab_Download
             If Msgbox.Show(Lang.commRemoveConfim, MsgBoxStyle.Question, frmMain, False) <> DialogResult.Yes Then Return
             item.StopDownload()
             IO.File.Delete(item.FullName & ".tmp")
+        Else
+            DownloadTask.Remove(item.FullName)
         End If
         pDownload.Controls.Remove(item)
         item.Dispose()

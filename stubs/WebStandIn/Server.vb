@@ -51,6 +51,8 @@ Public Class Response
     Public Property ContentType As String = "text/html; charset=utf-8"
     Public Property Body As Byte() = New Byte() {}
     Public Property Headers As New NameValueCollection()
+    ''' <summary>The rate the body is sent at, in bytes a second (0: as fast as it goes).</summary>
+    Public Property BytesPerSecond As Integer = 0
 
     Public Shared Function Text(ByVal body As String, Optional ByVal contentType As String = "text/html; charset=utf-8") As Response
         Return New Response With {.Body = Encoding.UTF8.GetBytes(body), .ContentType = contentType}
@@ -212,7 +214,13 @@ Public Class Server
         head.Append(vbCrLf)
         Dim headBytes As Byte() = Encoding.ASCII.GetBytes(head.ToString())
         stream.Write(headBytes, 0, headBytes.Length)
-        If request.Method <> "HEAD" Then stream.Write(body, 0, body.Length)
+        If request.Method = "HEAD" Then body = New Byte() {}
+        ' A slow answer goes in tenths of its rate, a tenth of a second apart.
+        Dim chunk As Integer = If(response.BytesPerSecond > 0, Math.Max(1, response.BytesPerSecond \ 10), Math.Max(1, body.Length))
+        For offset As Integer = 0 To body.Length - 1 Step chunk
+            If offset > 0 Then Thread.Sleep(100)
+            stream.Write(body, offset, Math.Min(chunk, body.Length - offset))
+        Next
         stream.Flush()
     End Sub
 End Class
