@@ -9,7 +9,12 @@ Public Class FreeMusicDownloaderTests
 
     ''' <summary>Clicks a menu entry (which may open a modal dialog) and waits for a form of type T to open.</summary>
     Friend Shared Function ClickAndWaitFor(Of T As Form)(ByVal item As ToolStripMenuItem) As T
-        Main.BeginInvoke(New MethodInvoker(AddressOf item.PerformClick))
+        Return ClickAndWaitFor(Of T)(AddressOf item.PerformClick)
+    End Function
+
+    ''' <summary>Clicks (on the window's thread, not waiting) and waits for a form of type T to open.</summary>
+    Friend Shared Function ClickAndWaitFor(Of T As Form)(ByVal click As MethodInvoker) As T
+        Main.BeginInvoke(click)
         For i As Integer = 1 To 100
             Dim form As T = OpenForm(Of T)()
             If form IsNot Nothing AndAlso OnUI(Function() form.Visible) Then Return form

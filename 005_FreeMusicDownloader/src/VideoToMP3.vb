@@ -69,7 +69,9 @@ Public Class VideoToMP3
                 Case ConvertToAudioFormat.WMA : codec = "-c:a wmav2 -b:a " & info.OutputBitrate & "k"
                 Case Else : codec = "-c:a libmp3lame -b:a " & info.OutputBitrate & "k"
             End Select
-            Return String.Format("-y -i ""{0}"" -vn {1} ""{2}""", input, codec, info.OutputAudioFullName)
+            ' -nostdin: ffmpeg reads no keys from the program's input (it would be stopped where the
+            ' program runs in the background).
+            Return String.Format("-nostdin -y -i ""{0}"" -vn {1} ""{2}""", input, codec, info.OutputAudioFullName)
         End Function
 
         Private Sub SetStatus(ByVal status As ConvertStatus)

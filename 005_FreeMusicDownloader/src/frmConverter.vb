@@ -7,19 +7,19 @@ Imports System.Threading
 Public Class frmConverter
     Inherits Form
 
-    Private WithEvents lvConvert As New MyListView With {.View = View.Details, .FullRowSelect = True, .HideSelection = False, .AllowDrop = True,
+    Friend WithEvents lvConvert As New MyListView With {.View = View.Details, .FullRowSelect = True, .HideSelection = False, .AllowDrop = True,
         .Location = New Point(8, 8), .Size = New Size(620, 260), .Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom}
     Private WithEvents btnAdd As New Button With {.AutoSize = True}
     Private WithEvents btnRemove As New Button With {.AutoSize = True, .Enabled = False}
     Private WithEvents btnClear As New Button With {.AutoSize = True}
     Private ReadOnly lblFormat As New Label With {.AutoSize = True}
-    Private WithEvents cbFormat As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 70}
-    Private ReadOnly cbBitrate As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 90}
+    Friend WithEvents cbFormat As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 70}
+    Friend ReadOnly cbBitrate As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 90}
     Private ReadOnly lblOutput As New Label With {.AutoSize = True}
-    Private ReadOnly txtOutput As New TextBox With {.Width = 330}
+    Private ReadOnly txtOutput As New TextBox With {.Width = 290}
     Private WithEvents btnBrowse As New Button With {.AutoSize = True, .Text = "..."}
     Private WithEvents btnOpenFolder As New Button With {.AutoSize = True}
-    Private WithEvents btnStart As New Button With {.AutoSize = True, .Enabled = False}
+    Friend WithEvents btnStart As New Button With {.AutoSize = True, .Enabled = False}
     Private WithEvents btnClose As New Button With {.AutoSize = True}
 
     Private worker As Thread = Nothing
@@ -98,12 +98,14 @@ Public Class frmConverter
 
 #Region "List"
     ''' <summary>
-    ''' Adds the files holding audio; others are named in a message.
+    ''' Adds the files named as media (Config.AllMediaFilter); others are named in a message. One
+    ''' that holds no media ends in the error state when it is converted.
     ''' </summary>
     Public Sub AddFiles(ByVal files As IEnumerable(Of String))
+        Dim media As String() = Config.AllMediaFilter.Split("|"c)(1).Split(";"c)
         For Each f As String In files
             If Not IO.File.Exists(f) Then Continue For
-            If MediaInfo.getMediaInfo(f).isAudio Then
+            If media.Contains("*" & IO.Path.GetExtension(f).ToLower()) Then
                 lvConvert.Items.Add(New myConvertItem(f))
             Else
                 Msgbox.Show(Lang.commFileIncorrect.Replace("[#FileName#]", f), MsgBoxStyle.Critical, Me, False)

@@ -225,6 +225,8 @@ Public Class myDownloadItem
                 If stopping Then Return
                 If Not ok Then Throw New Exception("The video could not be turned into audio.")
                 If VideoToMP3Info.DeleteVideo Then IO.File.Delete(VideoToMP3Info.OutputVideoFullName)
+                TotalSize = New IO.FileInfo(FullName).Length
+                DownloadSize = TotalSize
             End If
             AddLog("Saved " & FullName)
             SyncLock GetType(DownloadTask)
