@@ -56,7 +56,12 @@ Public Class FreeMusicDownloaderTests
         Opens(Of frmConverter)(Main.menuAudioConverter)
         Opens(Of frmID3Tags)(Main.menuID3)
         Opens(Of frmBatchIdentifyID3)(Main.menuIdentifyID3)
-        Opens(Of frmiTunes)(Main.menuiTunes)
+        ' frmiTunes looks for iTunes on a thread that reports to the window: it closes once told.
+        Dim iTunes As frmiTunes = ClickAndWaitFor(Of frmiTunes)(Main.menuiTunes)
+        While OnUI(Function() iTunes.pLoading.Visible)
+            Threading.Thread.Sleep(100)
+        End While
+        OnUI(AddressOf iTunes.Close)
         Opens(Of frmScheduleTask)(Main.menuScheduleTask)
         Opens(Of frmDownloadLog)(Main.menuDownloadLogs)
         Opens(Of frmViewLog)(Main.menuViewLogs)

@@ -13,6 +13,9 @@ Public Class LorviVioTests
 
     <Fact>
     Public Sub ShareMenuHasOneEntryASiteThatOpensItsAddress()
+        ' Windows Forms sets itself up on the first thread that makes a control: that must be the
+        ' main window's, or what its controls post to their thread (Mono) is never delivered.
+        FreeMusicDownloaderApp.Ensure()
         Dim menu As New ContextMenuStrip()
         CommShare.LoadShareTo(menu, "Free Music Downloader", "http://www.site-b.example", "German")
         Assert.Equal("Teilen", menu.Text)
