@@ -337,9 +337,9 @@ Public Class MyPlayer
                             End With
                         End If
                     End If
-                ' Remote and radio sources use the hidden WMP control. Whether the slider becomes
-                ' usable is decided later, in PlayStateChange.
-                Case PlayAudioFrom.Remote, PlayAudioFrom.Radio
+                ' Remote, search and radio sources use the hidden WMP control. Whether the slider
+                ' becomes usable is decided later, in PlayStateChange.
+                Case PlayAudioFrom.Remote, PlayAudioFrom.Radio, PlayAudioFrom.Search
                     tbPosition.Enabled = False
 
                     wmpPlayer.URL = mediaURL
@@ -380,7 +380,7 @@ Public Class MyPlayer
                         Case PlayAudioFrom.Local
                             zPlayer.PausePlayback()
                             PlayerStatus = PlayStatus.Paused
-                        Case PlayAudioFrom.Remote, PlayAudioFrom.Radio
+                        Case PlayAudioFrom.Remote, PlayAudioFrom.Radio, PlayAudioFrom.Search
                             With wmpPlayer
                                 Tools.Log("PlayAudioFrom.Remote")
                                 ' Live WMP streams may not offer Pause. In that case, or when WMP
@@ -409,7 +409,7 @@ Public Class MyPlayer
                     Select Case mediaFrom
                         Case PlayAudioFrom.Local
                             zPlayer.ResumePlayback()
-                        Case PlayAudioFrom.Remote, PlayAudioFrom.Radio
+                        Case PlayAudioFrom.Remote, PlayAudioFrom.Radio, PlayAudioFrom.Search
                             wmpPlayer.Ctlcontrols.play()
                     End Select
                     PlayerStatus = PlayStatus.Playing
@@ -461,7 +461,7 @@ Public Class MyPlayer
                     Dim tTime As New TStreamTime
                     tTime.sec = value
                     zPlayer.Seek(TTimeFormat.tfSecond, tTime, tMethod)
-                Case PlayAudioFrom.Remote, PlayAudioFrom.Radio
+                Case PlayAudioFrom.Remote, PlayAudioFrom.Radio, PlayAudioFrom.Search
                     wmpPlayer.Ctlcontrols.currentPosition = value
             End Select
         Catch ex As Exception
@@ -492,7 +492,7 @@ Public Class MyPlayer
                             Else
                                 [Stop]()
                             End If
-                        Case PlayAudioFrom.Remote, PlayAudioFrom.Radio
+                        Case PlayAudioFrom.Remote, PlayAudioFrom.Radio, PlayAudioFrom.Search
                             ' WMP's Double position is rounded to whole seconds.
                             Dim p As Integer = wmpPlayer.Ctlcontrols.currentPosition
 
@@ -646,7 +646,7 @@ Public Class MyPlayer
                     If zPlayer IsNot Nothing Then
                         zPlayer.SetPlayerVolume(value, value)
                     End If
-                Case PlayAudioFrom.Remote, PlayAudioFrom.Radio
+                Case PlayAudioFrom.Remote, PlayAudioFrom.Radio, PlayAudioFrom.Search
                     wmpPlayer.settings.volume = value
             End Select
         Catch ex As Exception
