@@ -56,7 +56,8 @@ Public Module Catalogue
         New Song With {.Id = 8, .Title = "Luna Nueva", .Artist = "Los Caminos", .Album = "Tierra", .Seconds = 4, .Frequency = 349, .Sites = {"goear"}},
         New Song With {.Id = 9, .Title = "Mar Abierto", .Artist = "Los Caminos", .Album = "Tierra", .Seconds = 3, .Frequency = 370, .Sites = {"goear"}},
         New Song With {.Id = 10, .Title = "Sol de Mayo", .Artist = "Los Caminos", .Album = "Tierra", .Seconds = 4, .Frequency = 392, .Sites = {"goear"}},
-        New Song With {.Id = 11, .Title = "Viento Norte", .Artist = "Los Caminos", .Album = "Tierra", .Seconds = 3, .Frequency = 415, .Sites = {"goear"}}}
+        New Song With {.Id = 11, .Title = "Viento Norte", .Artist = "Los Caminos", .Album = "Tierra", .Seconds = 3, .Frequency = 415, .Sites = {"goear"}},
+        New Song With {.Id = 12, .Title = "Paper Boats", .Artist = "Harbor Lane", .Album = "Low Tide", .Seconds = 4, .Frequency = 880}}
 
     Public Function Words(ByVal text As String) As String()
         Return System.Text.RegularExpressions.Regex.Split(text.ToLowerInvariant(), "[^\p{L}\p{N}]+").Where(Function(w) w <> "").ToArray()
