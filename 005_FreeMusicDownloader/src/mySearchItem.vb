@@ -14,8 +14,8 @@ Public Class mySearchItem
     Private WithEvents ckChecked As New CheckBox With {.AutoSize = True, .Location = New Point(6, 12)}
     Friend WithEvents lblTitle As New Label With {.AutoSize = False, .AutoEllipsis = True, .Location = New Point(26, 4), .Height = 17}
     Private ReadOnly lblInfo As New Label With {.AutoSize = False, .Location = New Point(26, 22), .Height = 15, .ForeColor = Color.Gray}
-    Private WithEvents llListen As New LinkLabel With {.AutoSize = True}
-    Private WithEvents llDownload As New LinkLabel With {.AutoSize = True}
+    Friend WithEvents llListen As New LinkLabel With {.AutoSize = True}
+    Friend WithEvents llDownload As New LinkLabel With {.AutoSize = True}
 
     Public Sub New(ByVal info As Mp3Info)
         MP3SearchInfo = info
@@ -101,6 +101,8 @@ Public Class mySearchItem
         Set(ByVal value As Boolean)
             _isListing = value
             llListen.Font = New Font(Font, If(value, FontStyle.Bold, FontStyle.Regular))
+            ' The bold link is wider: the links are placed again.
+            OnResize(EventArgs.Empty)
         End Set
     End Property
 

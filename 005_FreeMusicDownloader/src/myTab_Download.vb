@@ -61,7 +61,8 @@ Public Class myTab_Download
     ''' </summary>
     Public Function AddToDownload(ByVal info As Mp3Info) As Boolean
         For Each item As myDownloadItem In pDownload.Controls
-            If item.linkUrl = info.linkUrl Then Return False
+            ' A result with no page link (mp3skull's) is known by its file's address.
+            If item.linkUrl = info.linkUrl AndAlso (info.linkUrl <> "" OrElse item.fileUrl = info.fileUrl) Then Return False
         Next
         Dim d As New myDownloadItem(info.linkUrl, info.fileUrl, info.Title, pDownload)
         d.FullName = myDownloadItem.NewFileName(info.Title, "mp3")
