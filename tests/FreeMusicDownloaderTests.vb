@@ -3,12 +3,12 @@ Imports FreeMusicDownloader
 Public Class FreeMusicDownloaderTests
 
     ''' <summary>A form of type T open now, or Nothing.</summary>
-    Private Shared Function OpenForm(Of T As Form)() As T
+    Friend Shared Function OpenForm(Of T As Form)() As T
         Return OnUI(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault())
     End Function
 
     ''' <summary>Clicks a menu entry (which may open a modal dialog) and waits for a form of type T to open.</summary>
-    Private Shared Function ClickAndWaitFor(Of T As Form)(ByVal item As ToolStripMenuItem) As T
+    Friend Shared Function ClickAndWaitFor(Of T As Form)(ByVal item As ToolStripMenuItem) As T
         Main.BeginInvoke(New MethodInvoker(AddressOf item.PerformClick))
         For i As Integer = 1 To 100
             Dim form As T = OpenForm(Of T)()
@@ -56,12 +56,13 @@ Public Class FreeMusicDownloaderTests
         Opens(Of frmConverter)(Main.menuAudioConverter)
         Opens(Of frmID3Tags)(Main.menuID3)
         Opens(Of frmBatchIdentifyID3)(Main.menuIdentifyID3)
-        ' frmiTunes looks for iTunes on a thread that reports to the window: it closes once told.
-        Dim iTunes As frmiTunes = ClickAndWaitFor(Of frmiTunes)(Main.menuiTunes)
-        While OnUI(Function() iTunes.pLoading.Visible)
+        Dim itunes As frmiTunes = ClickAndWaitFor(Of frmiTunes)(Main.menuiTunes)
+        ' Its loading thread hands its answer to the window: close it once the answer has come.
+        For i As Integer = 1 To 100
+            If Not OnUI(Function() itunes.pLoading.Visible) Then Exit For
             Threading.Thread.Sleep(100)
-        End While
-        OnUI(AddressOf iTunes.Close)
+        Next
+        OnUI(AddressOf itunes.Close)
         Opens(Of frmScheduleTask)(Main.menuScheduleTask)
         Opens(Of frmDownloadLog)(Main.menuDownloadLogs)
         Opens(Of frmViewLog)(Main.menuViewLogs)
