@@ -48,10 +48,11 @@ Public Class RegTests
         FreeMusicDownloaderApp.Ensure()
         Dim result As DialogResult = DialogResult.None
         ' As the gated jobs ask for it: the default instance, over its owner.
-        Main.BeginInvoke(New MethodInvoker(Sub()
-                                               FreeMusicDownloader.My.MyProject.Forms.frmTrialVersionReminder.Owner = Main
-                                               result = FreeMusicDownloader.My.MyProject.Forms.frmTrialVersionReminder.ShowDialog()
-                                           End Sub))
+        Dim remind As New MethodInvoker(Sub()
+                                            FreeMusicDownloader.My.MyProject.Forms.frmTrialVersionReminder.Owner = Main
+                                            result = FreeMusicDownloader.My.MyProject.Forms.frmTrialVersionReminder.ShowDialog()
+                                        End Sub)
+        Main.BeginInvoke(remind)
         Dim reminder As frmTrialVersionReminder = OpenForm(Of frmTrialVersionReminder)()
         Dim shown As Stopwatch = Stopwatch.StartNew()
         Assert.Contains(Lang.registerLimitations2, OnUI(Function() String.Join(vbLf, reminder.Controls.OfType(Of Label).Select(Function(l) l.Text))))
@@ -65,5 +66,11 @@ Public Class RegTests
         OnUI(AddressOf ok.PerformClick)
         WaitUntil(Function() result <> DialogResult.None)
         Assert.Equal(DialogResult.OK, result)
+        ' Asked again for the next job, closed without OK: that job doesn't go on.
+        result = DialogResult.None
+        Main.BeginInvoke(remind)
+        OnUI(AddressOf OpenForm(Of frmTrialVersionReminder)().Close)
+        WaitUntil(Function() result <> DialogResult.None)
+        Assert.Equal(DialogResult.Cancel, result)
     End Sub
 End Class

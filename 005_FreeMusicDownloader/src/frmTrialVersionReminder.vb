@@ -39,6 +39,8 @@ Public Class frmTrialVersionReminder
         llLearnMore.Text = Lang.registerLearMore
         btnRegister.Text = Lang.btnRegister
         btnCancel.Text = Lang.btnCancel
+        ' The window is shown again for each job, and Mono keeps the last answer until one is given.
+        DialogResult = DialogResult.None
         secondsLeft = WaitSeconds
         ShowCountDown()
         countDown.Start()
