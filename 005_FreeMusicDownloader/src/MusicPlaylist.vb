@@ -17,15 +17,13 @@ Public Class MusicPlaylist
         Property entrys As MusicInfo() = Nothing
     End Class
 
-    ''' <summary>
-    ''' Remove.Playlist clears a slot to Nothing instead of shrinking the array, so the length
-    ''' can include removed playlists.
-    ''' </summary>
     Public Shared Property Playlists As PlaylistInfo() = Nothing
 
     Public Shared Sub Init()
         Dim xd As New XmlDocument
-        ' A missing or malformed file throws here. Nothing in Init catches it.
+        ' The first run writes the file with an empty "Default" playlist. A malformed file throws
+        ' here. Nothing in Init catches it.
+        If Not IO.File.Exists(Config.file_xml_playlist) Then Save()
         xd.Load(Config.file_xml_playlist)
 
         Dim nl As XmlNodeList = xd.SelectNodes("/playlists/playlist")
@@ -195,9 +193,9 @@ Public Class MusicPlaylist
             For i As Integer = 0 To Playlists.Length - 1
                 If Playlists(i) IsNot Nothing Then
                     If Playlists(i).title = playlist_title Then
-                        ' Only the first playlist with this title is cleared. Its slot stays
-                        ' in the array as Nothing, and its length is unchanged.
-                        Playlists(i) = Nothing
+                        ' Only the first playlist with this title is removed; the array
+                        ' shrinks by one.
+                        Playlists = Playlists.Take(i).Concat(Playlists.Skip(i + 1)).ToArray()
                         Exit Sub
                     End If
                 End If

@@ -404,7 +404,8 @@ Public Class MyPlayer
                             End With
                     End Select
                 ' Resume does not check the engine's own state. It switches back to the matching
-                ' engine and marks the status as Playing.
+                ' engine, marks the status as Playing and gives the slider back to media with a
+                ' length.
                 Case PlayStatus.Paused
                     Select Case mediaFrom
                         Case PlayAudioFrom.Local
@@ -413,6 +414,7 @@ Public Class MyPlayer
                             wmpPlayer.Ctlcontrols.play()
                     End Select
                     PlayerStatus = PlayStatus.Playing
+                    tbPosition.Enabled = DurationSeconds > 0
             End Select
         Catch ex As Exception
             Tools.Log(ex.ToString)

@@ -35,6 +35,13 @@ Public Class frmAddNewPlaylist
         End If
     End Sub
 
+    ''' <summary>
+    ''' OK starts disabled and is enabled while the box holds a name.
+    ''' </summary>
+    Private Sub txtName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtName.TextChanged
+        Me.btnOK.Enabled = Me.txtName.Text.Trim <> ""
+    End Sub
+
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub

@@ -34,7 +34,6 @@ Public Class frmMain
         Func.AV = New GarvoVia.GarvoVia
         Func.ACA = New EvneTia.EvneTia.CoreAudio(New AudioSoundRecorder.AudioSoundRecorder(), IO.Path.Combine(Config.UserAppDataPath, "recorder.log"))
 
-        If Not IO.File.Exists(Config.file_xml_playlist) Then MusicPlaylist.Save()
         MusicPlaylist.Init()
         ScheduleTasks.LoadTask()
         DownloadTask.LoadCompleteDownloadTask()

@@ -8,12 +8,12 @@ Public Class myTab_Playlist
     Friend WithEvents treeviewPlaylist As New myTreeview_Playlist With {.Dock = DockStyle.Left, .Width = 133}
     Friend WithEvents lvMusics As New MyListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True, .HideSelection = False, .AllowDrop = True}
     Friend WithEvents radioView As New myRadioView With {.Dock = DockStyle.Fill, .Visible = False}
-    Private WithEvents menuMusic As New ContextMenuStrip
-    Private WithEvents menuPlay As New ToolStripMenuItem
-    Private WithEvents menuRemove As New ToolStripMenuItem
-    Private ReadOnly menuMove As New ToolStripMenuItem
-    Private WithEvents menuClear As New ToolStripMenuItem
-    Private WithEvents menuOpenLocation As New ToolStripMenuItem
+    Friend WithEvents menuMusic As New ContextMenuStrip
+    Friend WithEvents menuPlay As New ToolStripMenuItem
+    Friend WithEvents menuRemove As New ToolStripMenuItem
+    Friend ReadOnly menuMove As New ToolStripMenuItem
+    Friend WithEvents menuClear As New ToolStripMenuItem
+    Friend WithEvents menuOpenLocation As New ToolStripMenuItem
     Private _player As MyPlayer = Nothing
 
     Public Sub New()

@@ -30,7 +30,7 @@ Public Class myTreeview_Playlist
         Me.AddFilesToolStripMenuItem1.Text = Lang.TabPlaylist_AddFiles
         Me.AddFolderToolStripMenuItem1.Text = Lang.TabPlaylist_AddFolder
         Me.RenameToolStripMenuItem.Text = Lang.btnRename
-        Me.DeleteToolStripMenuItem.Text = Lang.TabPlaylist_RemoveFromPlaylist
+        Me.DeleteToolStripMenuItem.Text = Lang.TabPlaylist_RemovePlaylist
     End Sub
 
     Public Function GetAllPlaylists() As String()
@@ -111,7 +111,7 @@ Public Class myTreeview_Playlist
             ' user cancelled or entered nothing.
             .PlayListName = ""
             .Title = Lang.TabPlaylist_CreateNewPlaylist
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Return ""
             If .PlayListName = "" Then Return "" Else Return .PlayListName
         End With
     End Function
@@ -120,7 +120,7 @@ Public Class myTreeview_Playlist
             ' Prefilled with the current name; an empty result leaves the playlist unchanged.
             .PlayListName = oldName
             .Title = Lang.btnRename
-            .ShowDialog()
+            If .ShowDialog() <> DialogResult.OK Then Return ""
             If .PlayListName = "" Then Return "" Else Return .PlayListName
         End With
     End Function
@@ -258,9 +258,10 @@ Public Class myTreeview_Playlist
     Private Sub menuTaskItem_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles menuTaskItem.Opening
         Try
             With Me.menuTaskItem
-                ' Only a playlist titled exactly "Default" (case-sensitive) is protected from
-                ' rename and removal. SelectedTaskItem is the last left-clicked item, not the one
-                ' right-clicked, so the menu acts on that item.
+                ' A right-click selects the playlist clicked, so the menu acts on that one. Only a
+                ' playlist titled exactly "Default" (case-sensitive) is protected from rename and
+                ' removal.
+                If .SourceControl IsNot Me.SelectedTaskItem Then Me.taskitemPlaylist_Click(.SourceControl, Nothing)
                 If Me.SelectedTaskItem.Text = "Default" Then
                     Me.RenameToolStripMenuItem.Enabled = False
                     Me.DeleteToolStripMenuItem.Enabled = False
@@ -274,7 +275,7 @@ Public Class myTreeview_Playlist
         End Try
     End Sub
     Private Sub AddFilesToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddFilesToolStripMenuItem1.Click
-        ' Passes the untrimmed text of the last left-clicked item as the target playlist.
+        ' Passes the untrimmed text of the selected item as the target playlist.
         RaiseEvent eventAddMusicFromFile(Me.SelectedTaskItem.Text)
     End Sub
     Private Sub AddFolderToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddFolderToolStripMenuItem1.Click

@@ -33,7 +33,6 @@ Namespace AxWMPLib
 
         Friend ReadOnly clock As New Playback
         Private WithEvents endTimer As New System.Windows.Forms.Timer With {.Interval = 200}
-        Private context As SynchronizationContext = Nothing
         Private generation As Integer = 0
         Private liveStream As IO.Stream = Nothing
         Private _url As String = ""
@@ -88,7 +87,7 @@ Namespace AxWMPLib
                     SetState(WMPLib.WMPPlayState.wmppsPlaying)
                 Case WMPLib.WMPPlayState.wmppsStopped, WMPLib.WMPPlayState.wmppsMediaEnded
                     If _url = "" Then Return
-                    context = If(SynchronizationContext.Current, New SynchronizationContext())
+                    If Not IsHandleCreated Then CreateHandle()
                     generation += 1
                     Dim mine As Integer = generation
                     Dim address As String = _url
@@ -128,7 +127,7 @@ Namespace AxWMPLib
             Finally
                 If temp IsNot Nothing Then IO.File.Delete(temp)
             End Try
-            context.Post(Sub(o) Opened(mine, seconds, stream), Nothing)
+            OnOwnThread(Sub() Opened(mine, seconds, stream))
         End Sub
 
         Private Sub Opened(ByVal mine As Integer, ByVal seconds As Double, ByVal stream As IO.Stream)
@@ -162,7 +161,18 @@ Namespace AxWMPLib
                 End While
             Catch ex As Exception
             End Try
-            context.Post(Sub(o) If mine = generation AndAlso _state <> WMPLib.WMPPlayState.wmppsStopped Then Ctlcontrols.stop(), Nothing)
+            OnOwnThread(Sub() If mine = generation AndAlso _state <> WMPLib.WMPPlayState.wmppsStopped Then Ctlcontrols.stop())
+        End Sub
+
+        ''' <summary>
+        ''' Hands what the fetching thread found back to the control's own thread, where its events
+        ''' are raised; nothing is left to do once the control is gone.
+        ''' </summary>
+        Private Sub OnOwnThread(ByVal action As Action)
+            Try
+                BeginInvoke(action)
+            Catch ex As InvalidOperationException
+            End Try
         End Sub
 
         Private Sub endTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles endTimer.Tick
