@@ -45,7 +45,10 @@ Public Class iTunesTests
                      For Each item As ListViewItem In list.Items
                          item.Selected = True
                      Next
+                     ' Opened as a right-click opens it, which enables its entries for the selection.
+                     list.ContextMenuStrip.Show(list, New Drawing.Point(5, 5))
                      list.ContextMenuStrip.Items.OfType(Of ToolStripMenuItem).Single(Function(m) m.Text = Lang.iTunesAddTo).PerformClick()
+                     list.ContextMenuStrip.Close()
                  End Sub)
             form = OpenForm(Of frmiTunes)()
             WaitUntil(Function() Statuses(form).Length = 2)
