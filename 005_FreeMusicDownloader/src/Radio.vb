@@ -555,7 +555,7 @@ Public Class Radio
             ' The offset is zero-based, so page 1 sends offset 0.
             Dim url As String = String.Format("http://www.windowsmedia.com/RadioUI/getstationsforgenre.aspx?g={0}&offset={1}&culture={2}", genre, page - 1, Culture)
             If Not stationInfo Is Nothing Then
-                If stationInfo.Genre <> genre And stationInfo.Culture <> Culture Then
+                If stationInfo.Genre <> genre Or stationInfo.Culture <> Culture Then
                     stationInfo = Nothing
                 End If
             End If

@@ -2,7 +2,8 @@ Imports System.Drawing.Drawing2D
 
 ''' <summary>
 ''' A speech bubble filling its control: a rounded box with a pointer on the side MyOrientation
-''' names, at the end MyCurveOrientation names. With AutoClose, a click on it closes Form.
+''' names, at the end MyCurveOrientation names. With AutoClose, a click on it closes Form (else
+''' the form it is on).
 ''' </summary>
 Public Class ctl_message_window
     Inherits Control
@@ -26,7 +27,7 @@ Public Class ctl_message_window
 
     Protected Overrides Sub OnClick(ByVal e As EventArgs)
         MyBase.OnClick(e)
-        If AutoClose AndAlso Form IsNot Nothing Then Form.Close()
+        If AutoClose Then Call If(Form, FindForm()).Close()
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)

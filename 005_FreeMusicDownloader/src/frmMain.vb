@@ -166,7 +166,8 @@ Public Class frmMain
         If tabControl.tabRecord.RecStatus = RecordingStatus.Stopped Then radioStartedRecording = tabControl.tabRecord.StartRecording()
         If radioStartedRecording AndAlso Config.Radio_ShowRecordTip AndAlso RecordRadioTips Is Nothing Then
             RecordRadioTips = New frmRecordRadioTips With {.StartPosition = FormStartPosition.Manual}
-            RecordRadioTips.Location = tabControl.PointToScreen(New Point(0, 34))
+            ' Above the tab strip, its pointer at the record tab.
+            RecordRadioTips.Location = tabControl.PointToScreen(New Point(0, -RecordRadioTips.Height))
             RecordRadioTips.Show(Me)
         End If
     End Sub
