@@ -98,11 +98,11 @@ Public Class myRadioView
     ''' </summary>
     Private Sub ShowSearchForm(ByVal html As String)
         pSearch.Controls.Clear()
-        For Each m As Match In Regex.Matches(html, "<input[^>]*>|<select[^>]*name=""(.*?)""[^>]*>([\s\S]*?)</select>")
+        For Each m As Match In Regex.Matches(html, "<input[^>]*>|<select[^>]*>([\s\S]*?)</select>")
             Dim name As String = Tools.regGet(Tools.regGet(m.Value, "name="".*?"""), """.*?""").Trim(""""c)
             If m.Value.StartsWith("<select") Then
                 Dim list As New ComboBox With {.Name = name, .DropDownStyle = ComboBoxStyle.DropDownList, .Width = 110, .DisplayMember = "Name"}
-                For Each o As Match In Regex.Matches(m.Groups(2).Value, "<option value=""(.*?)"">(.*?)</option>")
+                For Each o As Match In Regex.Matches(m.Groups(1).Value, "<option value=""(.*?)"">(.*?)</option>")
                     list.Items.Add(New Radio.Genres With {.ID = o.Groups(1).Value, .Name = Tools.RemoveHtmlTags(o.Groups(2).Value)})
                 Next
                 If list.Items.Count > 0 Then list.SelectedIndex = 0
