@@ -88,7 +88,10 @@ Namespace AxWMPLib
                     SetState(WMPLib.WMPPlayState.wmppsPlaying)
                 Case WMPLib.WMPPlayState.wmppsStopped, WMPLib.WMPPlayState.wmppsMediaEnded
                     If _url = "" Then Return
-                    context = If(SynchronizationContext.Current, New SynchronizationContext())
+                    ' Answers come back on this control's thread where it runs a message loop (Mono's WinForms
+                    ' context posts to the thread that made the process's first control, which need not be it).
+                    context = If(SynchronizationContext.Current Is Nothing, New SynchronizationContext(), Nothing)
+                    If context Is Nothing AndAlso Not IsHandleCreated Then CreateHandle()
                     generation += 1
                     Dim mine As Integer = generation
                     Dim address As String = _url
@@ -128,7 +131,7 @@ Namespace AxWMPLib
             Finally
                 If temp IsNot Nothing Then IO.File.Delete(temp)
             End Try
-            context.Post(Sub(o) Opened(mine, seconds, stream), Nothing)
+            Post(Sub() Opened(mine, seconds, stream))
         End Sub
 
         Private Sub Opened(ByVal mine As Integer, ByVal seconds As Double, ByVal stream As IO.Stream)
@@ -162,7 +165,11 @@ Namespace AxWMPLib
                 End While
             Catch ex As Exception
             End Try
-            context.Post(Sub(o) If mine = generation AndAlso _state <> WMPLib.WMPPlayState.wmppsStopped Then Ctlcontrols.stop(), Nothing)
+            Post(Sub() If mine = generation AndAlso _state <> WMPLib.WMPPlayState.wmppsStopped Then Ctlcontrols.stop())
+        End Sub
+
+        Private Sub Post(ByVal action As Action)
+            If context IsNot Nothing Then context.Post(Sub(o) action(), Nothing) Else BeginInvoke(action)
         End Sub
 
         Private Sub endTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles endTimer.Tick
