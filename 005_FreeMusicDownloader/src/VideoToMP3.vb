@@ -69,7 +69,10 @@ Public Class VideoToMP3
                 Case ConvertToAudioFormat.WMA : codec = "-c:a wmav2 -b:a " & info.OutputBitrate & "k"
                 Case Else : codec = "-c:a libmp3lame -b:a " & info.OutputBitrate & "k"
             End Select
-            Return String.Format("-y -i ""{0}"" -vn {1} ""{2}""", input, codec, info.OutputAudioFullName)
+            ' -nostdin: ffmpeg reads no keys from the program's input (it would be stopped where the
+            ' program runs in the background). The full output path, so that ffmpeg gets a name written
+            ' with "\" as MONO_IOMAP reads it.
+            Return String.Format("-nostdin -y -i ""{0}"" -vn {1} ""{2}""", input, codec, IO.Path.GetFullPath(info.OutputAudioFullName))
         End Function
 
         Private Sub SetStatus(ByVal status As ConvertStatus)
