@@ -24,12 +24,8 @@ Public Class RadioTests
         OnUI(Sub() Main.tabControl.ChangeTab(Tab.Record, True))
     End Sub
 
-    Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 20)
-        For i As Integer = 1 To seconds * 10
-            If OnUI(condition) Then Return
-            Thread.Sleep(100)
-        Next
-        Assert.True(OnUI(condition), "Timed out")
+    Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
+        WaitUntil(Function() OnUI(condition))
     End Sub
 
     Private Function Rows() As String()
@@ -42,12 +38,8 @@ Public Class RadioTests
                         Select(Function(c) If(TypeOf c Is LinkLabel, c.Text, "[" & c.Text & "]")).ToArray())
     End Function
 
-    Private Shared Sub Follow(ByVal link As LinkLabel)
-        GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(link, {New LinkLabelLinkClickedEventArgs(link.Links(0))})
-    End Sub
-
     Private Sub FollowPage(ByVal page As String)
-        OnUI(Sub() Follow(View.pPages.Controls.OfType(Of LinkLabel).Single(Function(l) l.Text = page)))
+        OnUI(Sub() SearchTabTests.ClickLink(View.pPages.Controls.OfType(Of LinkLabel).Single(Function(l) l.Text = page)))
         WaitFor(Function() Pages().Contains("[" & page & "]") AndAlso View.lvStations.Items.Count > 0)
     End Sub
 
@@ -125,16 +117,17 @@ Public Class RadioTests
             Assert.Matches("^http://streams\.radio\.example/\d+\.mp3$", player.mediaURL)
 
             ' The tip fades in; "don't show again" is kept in the settings; the tip closes by itself.
-            WaitFor(Function() Application.OpenForms.OfType(Of frmRecordRadioTips).Any(Function(f) f.Opacity >= 1))
+            OpenForm(Of frmRecordRadioTips)(Function(f) f.Opacity >= 1)
             OnUI(Sub() Main.RecordRadioTips.cbDontShow.Checked = True)
             Config.Load()
             Assert.False(Config.Radio_ShowRecordTip)
-            WaitFor(Function() Main.RecordRadioTips Is Nothing AndAlso Not Application.OpenForms.OfType(Of frmRecordRadioTips).Any(), 10)
+            WaitFor(Function() Main.RecordRadioTips Is Nothing AndAlso Not Application.OpenForms.OfType(Of frmRecordRadioTips).Any())
         Finally
             Config.Radio_ShowRecordTip = True
             OnUI(Sub()
+                     ' Stopped as by its button, which ends the radio's recording and its status in the title.
+                     SearchTabTests.Raise(player.btnPlay, "OnClick", EventArgs.Empty)
                      player.Stop()
-                     Main.tabControl.tabRecord.StopRecording()
                      While Main.tabControl.tabRecord.pRecord.Controls.Count > recordings
                          Main.tabControl.tabRecord.pRecord.Controls(0).Dispose()
                      End While
@@ -150,7 +143,7 @@ Public Class RadioTests
     End Sub
 
     Private Sub ShowFavorites()
-        OnUI(Sub() Follow(View.llFavorites))
+        OnUI(Sub() SearchTabTests.ClickLink(View.llFavorites))
     End Sub
 
     <Fact>

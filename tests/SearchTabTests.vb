@@ -38,11 +38,11 @@ Public Class SearchTabTests
     End Sub
 
     ''' <summary>Calls a control's own On... method, as the mouse or the keyboard does.</summary>
-    Private Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
+    Friend Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
         control.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
     End Sub
 
-    Private Shared Sub ClickLink(ByVal link As LinkLabel)
+    Friend Shared Sub ClickLink(ByVal link As LinkLabel)
         Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
     End Sub
 
