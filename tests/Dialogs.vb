@@ -3,13 +3,18 @@
 ''' loop still runs OnUI's steps) and the text a message box shows.
 ''' </summary>
 Public Module Dialogs
-    ''' <summary>Waits until the condition holds (at most a minute).</summary>
-    Public Sub WaitUntil(ByVal condition As Func(Of Boolean))
-        For i As Integer = 1 To 600
+    ''' <summary>Waits until the condition holds (at most the seconds given, a minute unless said).</summary>
+    Public Sub WaitUntil(ByVal condition As Func(Of Boolean), Optional ByVal what As String = "", Optional ByVal seconds As Integer = 60)
+        For i As Integer = 1 To seconds * 10
             If condition() Then Return
             Threading.Thread.Sleep(100)
         Next
-        Throw New TimeoutException()
+        Throw New TimeoutException("Waited in vain for " & what)
+    End Sub
+
+    ''' <summary>Waits until the condition, read on the main window's thread, holds.</summary>
+    Public Sub WaitOnUI(ByVal condition As Func(Of Boolean), Optional ByVal what As String = "", Optional ByVal seconds As Integer = 60)
+        WaitUntil(Function() OnUI(condition), what, seconds)
     End Sub
 
     ''' <summary>The first visible form that matches, once one is open.</summary>

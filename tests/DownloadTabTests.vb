@@ -15,14 +15,6 @@ Public Class DownloadTabTests
         End Get
     End Property
 
-    Friend Shared Sub WaitFor(ByVal condition As Func(Of Boolean), ByVal what As String, Optional ByVal seconds As Integer = 60)
-        For i As Integer = 1 To seconds * 10
-            If OnUI(condition) Then Return
-            Thread.Sleep(100)
-        Next
-        Throw New Exception("Timed out waiting for " & what)
-    End Sub
-
     Private Shared Function Row(ByVal tab As myTab_Download, ByVal linkUrl As String) As myDownloadItem
         Return OnUI(Function() tab.pDownload.Controls.Cast(Of myDownloadItem).FirstOrDefault(Function(i) i.linkUrl = linkUrl))
     End Function
@@ -67,7 +59,7 @@ Public Class DownloadTabTests
             skull = Queue("The Quiet Hills - Morning Light", "http://mp3skull.com/songs/1.mp3")
             ' A goear result names its listen page; the tracker gives the file.
             goear = Queue("Los Caminos - Luna Nueva", "", "http://www.goear.com/listen.php?v=0000008")
-            WaitFor(Function() skull.DownloadStatus = DownloadStatus.Complete AndAlso goear.DownloadStatus = DownloadStatus.Complete, "both downloads")
+            WaitOnUI(Function() skull.DownloadStatus = DownloadStatus.Complete AndAlso goear.DownloadStatus = DownloadStatus.Complete, "both downloads")
             Assert.Equal(WebStandIn.Catalogue.Find(1).Mp3, File.ReadAllBytes(skull.FullName))
             Assert.Equal(WebStandIn.Catalogue.Find(8).Mp3, File.ReadAllBytes(goear.FullName))
             Assert.Equal(Path.Combine(Config.Download_OutputFolder, "Los Caminos - Luna Nueva.mp3"), goear.FullName)
@@ -112,7 +104,7 @@ Public Class DownloadTabTests
         Dim item As myDownloadItem = Nothing
         Try
             item = Queue("Neon Avenue - Midnight Drive (stopped)", "http://slow.example/songs/4.mp3")
-            WaitFor(Function() item.DownloadSize > 0, "the first bytes")
+            WaitOnUI(Function() item.DownloadSize > 0, "the first bytes")
             OnUI(AddressOf item.StopDownload)
             Assert.Equal(DownloadStatus.Paused, Status(item))
             Dim song As Byte() = WebStandIn.Catalogue.Find(4).Mp3
@@ -126,7 +118,7 @@ Public Class DownloadTabTests
                      item.Queued = True
                      DownloadTab.StartNext()
                  End Sub)
-            WaitFor(Function() item.DownloadStatus = DownloadStatus.Complete, "the download to go on")
+            WaitOnUI(Function() item.DownloadStatus = DownloadStatus.Complete, "the download to go on")
             Dim result As Byte() = File.ReadAllBytes(item.FullName)
             Assert.Equal(song.Length, result.Length)
             Assert.All(result.Take(CInt(stoppedAt)), Sub(b) Assert.Equal(0, b))
@@ -143,7 +135,7 @@ Public Class DownloadTabTests
         Dim rebuilt As myTab_Download = Nothing
         Try
             item = Queue("Neon Avenue - Midnight Drive (kept)", "http://slow.example/songs/4.mp3")
-            WaitFor(Function() item.DownloadSize > 0, "the first bytes")
+            WaitOnUI(Function() item.DownloadSize > 0, "the first bytes")
             ' The window keeps the list at its end; that stops what runs.
             OnUI(AddressOf DownloadTab.Save)
             Assert.Equal(DownloadStatus.Paused, Status(item))
@@ -164,7 +156,7 @@ Public Class DownloadTabTests
                      back.Queued = True
                      rebuilt.StartNext()
                  End Sub)
-            WaitFor(Function() back.DownloadStatus = DownloadStatus.Complete, "the kept download")
+            WaitOnUI(Function() back.DownloadStatus = DownloadStatus.Complete, "the kept download")
             Assert.Equal(WebStandIn.Catalogue.Find(4).Mp3, File.ReadAllBytes(back.FullName))
             Assert.Contains("Going on from ", back.Log)
         Finally
@@ -178,7 +170,7 @@ Public Class DownloadTabTests
         Dim item As myDownloadItem = Nothing
         Try
             item = Queue("Nobody - No Such Song", "http://mp3skull.com/songs/999.mp3")
-            WaitFor(Function() item.DownloadStatus = DownloadStatus.Error, "the error state")
+            WaitOnUI(Function() item.DownloadStatus = DownloadStatus.Error, "the error state")
             Assert.False(File.Exists(item.FullName))
             Assert.False(OnUI(Function() DownloadTab.pDownload.Controls.Cast(Of myDownloadItem).Any(Function(i) i.DownloadStatus = DownloadStatus.Downloading)))
             Dim logWindow As frmDownloadLog = FreeMusicDownloaderTests.ClickAndWaitFor(Of frmDownloadLog)(Main.menuDownloadLogs)
@@ -204,7 +196,7 @@ Public Class DownloadTabTests
                 Assert.Equal({DownloadStatus.Downloading, DownloadStatus.Waitting}, both)
                 Thread.Sleep(100)
             Loop
-            WaitFor(Function() second.DownloadStatus = DownloadStatus.Complete, "the second download")
+            WaitOnUI(Function() second.DownloadStatus = DownloadStatus.Complete, "the second download")
             Assert.Equal(WebStandIn.Catalogue.Find(6).Mp3, File.ReadAllBytes(second.FullName))
         Finally
             Clear(first, second)

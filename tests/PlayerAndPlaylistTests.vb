@@ -57,14 +57,6 @@ Public Class PlayerAndPlaylistTests
         Return file
     End Function
 
-    Private Shared Sub WaitUntil(ByVal condition As Func(Of Boolean), ByVal what As String)
-        For i As Integer = 1 To 200
-            If OnUI(condition) Then Return
-            Thread.Sleep(100)
-        Next
-        Throw New Exception(what)
-    End Sub
-
     ''' <summary>Runs a control's own handler of a mouse or click event, as a real one does.</summary>
     Private Shared Sub Raise(ByVal control As Control, ByVal handler As String, ByVal e As EventArgs)
         OnUI(Sub() GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, New Object() {e}))
@@ -96,7 +88,7 @@ Public Class PlayerAndPlaylistTests
                                         End Try
                                     End Sub))
         Dim dialog As T = Nothing
-        WaitUntil(Function()
+        WaitOnUI(Function()
                       dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
                       Return dialog IsNot Nothing
                   End Function, GetType(T).Name & " didn't open")
@@ -297,7 +289,7 @@ Public Class PlayerAndPlaylistTests
         PlaylistOfThree("Test Seek", 20)
         SelectRow(Rows()(0))
         Raise(playTab.lvMusics, "OnDoubleClick", EventArgs.Empty)
-        WaitUntil(Function() player.lblTime.Text.EndsWith("/ 00:20"), "the length isn't shown")
+        WaitOnUI(Function() player.lblTime.Text.EndsWith("/ 00:20"), "the length isn't shown")
         Assert.InRange(ShownPosition(), 0, 1)
 
         ' A click halfway along the slider.
@@ -305,7 +297,7 @@ Public Class PlayerAndPlaylistTests
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, OnUI(Function() slider.Width) \ 2, 3, 0)
         Raise(slider, "OnMouseDown", e)
         Raise(slider, "OnMouseUp", e)
-        WaitUntil(Function() ShownPosition() >= 9, "the player didn't seek")
+        WaitOnUI(Function() ShownPosition() >= 9, "the player didn't seek")
         Assert.InRange(ShownPosition(), 9, 12)
 
         Click(player.btnPlay)
@@ -317,22 +309,22 @@ Public Class PlayerAndPlaylistTests
         ' Resumed, it goes on from there and can be sought again.
         Click(player.btnPlay)
         Assert.Equal(PlayStatus.Playing, OnUI(Function() player.PlayerStatus))
-        WaitUntil(Function() ShownPosition() > paused, "the player didn't resume")
+        WaitOnUI(Function() ShownPosition() > paused, "the player didn't resume")
         Assert.True(OnUI(Function() slider.Enabled))
         e = New MouseEventArgs(MouseButtons.Left, 1, OnUI(Function() slider.Width) \ 4, 3, 0)
         Raise(slider, "OnMouseDown", e)
         Raise(slider, "OnMouseUp", e)
-        WaitUntil(Function() ShownPosition() < paused, "the player didn't seek after resuming")
+        WaitOnUI(Function() ShownPosition() < paused, "the player didn't seek after resuming")
     End Sub
 
     <Fact>
     Public Sub ARemoteFilePlaysAndPausesThroughTheStreamingEngine()
         Dim song As WebStandIn.Song = WebStandIn.Catalogue.Songs(3)
         OnUI(Sub() Main.PlayMedia(PlayAudioFrom.Remote, "http://mp3skull.com/songs/" & song.Id & ".mp3", song.Title))
-        WaitUntil(Function() player.lblNowPlaying.Text = player.NowPlaying & " " & song.Title, "the remote file didn't play")
+        WaitOnUI(Function() player.lblNowPlaying.Text = player.NowPlaying & " " & song.Title, "the remote file didn't play")
         Assert.Equal(PlayStatus.Playing, OnUI(Function() player.PlayerStatus))
         ' A remote file counts as live: elapsed time and no length, no slider.
-        WaitUntil(Function() ShownPosition() > 0 AndAlso player.lblTime.Text.EndsWith("/ 00:00"), "the time isn't shown")
+        WaitOnUI(Function() ShownPosition() > 0 AndAlso player.lblTime.Text.EndsWith("/ 00:00"), "the time isn't shown")
         Assert.False(OnUI(Function() player.tbPosition.Enabled))
 
         Click(player.btnPlay)

@@ -17,15 +17,11 @@ Public Class RadioTests
                         Main.tabControl.tabPlaylist.treeviewPlaylist.taskitemRadio.PerformClick()
                         Return Main.tabControl.tabPlaylist.radioView
                     End Function)
-        WaitFor(Function() View.cbGenre.Items.Count > 0)
+        WaitOnUI(Function() View.cbGenre.Items.Count > 0)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         OnUI(Sub() Main.tabControl.ChangeTab(Tab.Record, True))
-    End Sub
-
-    Private Shared Sub WaitFor(ByVal condition As Func(Of Boolean))
-        WaitUntil(Function() OnUI(condition))
     End Sub
 
     Private Function Rows() As String()
@@ -40,7 +36,7 @@ Public Class RadioTests
 
     Private Sub FollowPage(ByVal page As String)
         OnUI(Sub() SearchTabTests.ClickLink(View.pPages.Controls.OfType(Of LinkLabel).Single(Function(l) l.Text = page)))
-        WaitFor(Function() Pages().Contains("[" & page & "]") AndAlso View.lvStations.Items.Count > 0)
+        WaitOnUI(Function() Pages().Contains("[" & page & "]") AndAlso View.lvStations.Items.Count > 0)
     End Sub
 
     Private Shared Sub Choose(ByVal list As ComboBox, ByVal name As String)
@@ -50,7 +46,7 @@ Public Class RadioTests
 
     Private Sub ShowGenre(ByVal name As String, ByVal rowCount As Integer)
         OnUI(Sub() Choose(View.cbGenre, name))
-        WaitFor(Function() View.lvStations.Items.Count = rowCount)
+        WaitOnUI(Function() View.lvStations.Items.Count = rowCount)
     End Sub
 
     Private Sub Search(ByVal keywords As String, ByVal language As String, ByVal genre As String)
@@ -61,7 +57,7 @@ Public Class RadioTests
                  View.lblStatus.Text = ""
                  CType(View.pSearch.Controls("search"), Button).PerformClick()
              End Sub)
-        WaitFor(Function() View.lblStatus.Text <> "")
+        WaitOnUI(Function() View.lblStatus.Text <> "")
     End Sub
 
     <Fact>
@@ -111,7 +107,7 @@ Public Class RadioTests
                      View.lvStations.Items(0).Selected = True
                      View.menuListen.PerformClick()
                  End Sub)
-            WaitFor(Function() player.wmpPlayer.playState = WMPLib.WMPPlayState.wmppsPlaying)
+            WaitOnUI(Function() player.wmpPlayer.playState = WMPLib.WMPPlayState.wmppsPlaying)
             Assert.Equal(PlayAudioFrom.Radio, player.mediaFrom)
             Assert.Equal("Dublin Classical FM", player.mediaTitle)
             Assert.Matches("^http://streams\.radio\.example/\d+\.mp3$", player.mediaURL)
@@ -121,7 +117,7 @@ Public Class RadioTests
             OnUI(Sub() Main.RecordRadioTips.cbDontShow.Checked = True)
             Config.Load()
             Assert.False(Config.Radio_ShowRecordTip)
-            WaitFor(Function() Main.RecordRadioTips Is Nothing AndAlso Not Application.OpenForms.OfType(Of frmRecordRadioTips).Any())
+            WaitOnUI(Function() Main.RecordRadioTips Is Nothing AndAlso Not Application.OpenForms.OfType(Of frmRecordRadioTips).Any())
         Finally
             Config.Radio_ShowRecordTip = True
             OnUI(Sub()
@@ -177,7 +173,7 @@ Public Class RadioTests
         Try
             Radio.customRadio.Init()
             Radio.InitGenreAndSearch()
-            WaitFor(Function() View.cbGenre.Items.Count = 6)
+            WaitOnUI(Function() View.cbGenre.Items.Count = 6)
             ShowGenre("# Others #", 1)
             Assert.Equal({"Home Radio"}, Rows())
             Assert.Empty(Pages())
@@ -185,7 +181,7 @@ Public Class RadioTests
             IO.File.Delete(file)
             Radio.customRadio.radios = Nothing
             Radio.InitGenreAndSearch()
-            WaitFor(Function() View.cbGenre.Items.Count = 5)
+            WaitOnUI(Function() View.cbGenre.Items.Count = 5)
         End Try
     End Sub
 End Class

@@ -28,15 +28,6 @@ Public Class SearchTabTests
              End Sub)
     End Sub
 
-    ''' <summary>Waits (20 seconds at most) until the condition, read on the UI thread, holds.</summary>
-    Private Shared Sub WaitUntil(ByVal condition As Func(Of Boolean), ByVal what As String)
-        For i As Integer = 1 To 200
-            If OnUI(condition) Then Return
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.True(False, "Waited in vain for " & what)
-    End Sub
-
     ''' <summary>Calls a control's own On... method, as the mouse or the keyboard does.</summary>
     Friend Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
         control.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
@@ -57,7 +48,7 @@ Public Class SearchTabTests
     End Sub
 
     Private Sub WaitForSearch()
-        WaitUntil(Function() Not tabSearch.pLoading.Visible, "the search to end")
+        WaitOnUI(Function() Not tabSearch.pLoading.Visible, "the search to end")
     End Sub
 
     ''' <summary>The result rows, top to bottom.</summary>
@@ -83,7 +74,7 @@ Public Class SearchTabTests
 
     Private Shared Function WaitForMessage() As String
         Dim text As String = Nothing
-        WaitUntil(Function()
+        WaitOnUI(Function()
                       text = If(text, CloseMessage())
                       Return text IsNot Nothing
                   End Function, "a message box")
@@ -109,7 +100,7 @@ Public Class SearchTabTests
     Private Shared Sub RemoveDownloads()
         Dim panel As myPanel = OnUI(Function() Main.tabControl.tabDownload.pDownload)
         Dim mine As Func(Of myDownloadItem()) = Function() panel.Controls.Cast(Of myDownloadItem).Where(Function(d) d.Title.StartsWith("Neon Avenue")).ToArray()
-        WaitUntil(Function() mine().All(Function(d) d.DownloadStatus = DownloadStatus.Complete OrElse d.DownloadStatus = DownloadStatus.Error), "the downloads to end")
+        WaitOnUI(Function() mine().All(Function(d) d.DownloadStatus = DownloadStatus.Complete OrElse d.DownloadStatus = DownloadStatus.Error), "the downloads to end")
         OnUI(Sub()
                  For Each d As myDownloadItem In mine()
                      panel.Controls.Remove(d)
@@ -124,7 +115,7 @@ Public Class SearchTabTests
     ''' </summary>
     Private Shared Sub ClickAndCancelReminder(ByVal click As Action)
         Dim clicked As IAsyncResult = Main.BeginInvoke(click)
-        WaitUntil(Function() Application.OpenForms.OfType(Of frmTrialVersionReminder)().Any(Function(f) f.Visible), "the trial reminder")
+        WaitOnUI(Function() Application.OpenForms.OfType(Of frmTrialVersionReminder)().Any(Function(f) f.Visible), "the trial reminder")
         Assert.Empty(Downloads())
         OnUI(Sub() Application.OpenForms.OfType(Of frmTrialVersionReminder)().First().DialogResult = DialogResult.Cancel)
         Main.EndInvoke(clicked)
@@ -166,7 +157,7 @@ Public Class SearchTabTests
         Dim songs As XPExplorerBar.Expando = OnUI(Function() tabSearch.treeviewSearch.Expando_Top_Songs)
         Dim albums As XPExplorerBar.Expando = OnUI(Function() tabSearch.treeviewSearch.Expando_Top_Albums)
         ' The lists are fetched as the window starts.
-        WaitUntil(Function() songs.Items.Count > 0 AndAlso albums.Items.Count > 0, "the top-10 lists")
+        WaitOnUI(Function() songs.Items.Count > 0 AndAlso albums.Items.Count > 0, "the top-10 lists")
         Dim songItems As XPExplorerBar.TaskItem() = OnUI(Function() songs.Items.Cast(Of XPExplorerBar.TaskItem).ToArray())
         Assert.Equal(WebStandIn.Catalogue.Songs.Take(10).Select(Function(s) s.Title), songItems.Select(Function(i) i.Text))
         Assert.Equal("Midnight Drive - Neon Avenue", songItems(3).Tag)
@@ -189,7 +180,7 @@ Public Class SearchTabTests
         Try
             OnUI(Sub() ClickLink(row.llListen))
             ' The goear row's link gives the file through the site's tracker; the player reads its length.
-            WaitUntil(Function() player.wmpPlayer.URL = "http://www.goear.com/songs/8.mp3" AndAlso player.DurationSeconds = 4, "the song to play")
+            WaitOnUI(Function() player.wmpPlayer.URL = "http://www.goear.com/songs/8.mp3" AndAlso player.DurationSeconds = 4, "the song to play")
             Assert.Equal("http://www.goear.com/songs/8.mp3", row.fileUrl)
             Assert.Equal(PlayAudioFrom.Search, player.mediaFrom)
             Assert.Equal({False, True, False, False, False}, Rows().Select(Function(r) r.isListing))

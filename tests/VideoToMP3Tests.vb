@@ -36,7 +36,7 @@ Public Class VideoToMP3Tests
                  dialog.btnAddToDownload.PerformClick()
              End Sub)
         Dim row As Func(Of myDownloadItem) = Function() DownloadTabTests.DownloadTab.pDownload.Controls.Cast(Of myDownloadItem).FirstOrDefault(Function(i) i.linkUrl = url)
-        DownloadTabTests.WaitFor(Function() row() IsNot Nothing, "the task of " & url)
+        WaitOnUI(Function() row() IsNot Nothing, "the task of " & url)
         Return OnUI(row)
     End Function
 
@@ -54,7 +54,7 @@ Public Class VideoToMP3Tests
                               DownloadTabTests.DownloadTab.AddToDownload(found)
                               Return DownloadTabTests.DownloadTab.pDownload.Controls.Cast(Of myDownloadItem).First(Function(i) i.linkUrl = found.linkUrl)
                           End Function)
-            DownloadTabTests.WaitFor(Function() {youTube, dailymotion, metacafe, result}.All(Function(i) i.DownloadStatus = DownloadStatus.Complete OrElse i.DownloadStatus = DownloadStatus.Error), "the three tasks")
+            WaitOnUI(Function() {youTube, dailymotion, metacafe, result}.All(Function(i) i.DownloadStatus = DownloadStatus.Complete OrElse i.DownloadStatus = DownloadStatus.Error), "the three tasks")
             For Each item As myDownloadItem In {youTube, dailymotion, metacafe, result}
                 Assert.True(item.DownloadStatus = DownloadStatus.Complete, item.Log)
                 Assert.InRange(Seconds(item.FullName), 1.9, 2.2)
@@ -94,7 +94,7 @@ Public Class VideoToMP3Tests
             Trial.StartedDaysAgo(10)
             Dim reminder As frmTrialVersionReminder = FreeMusicDownloaderTests.ClickAndWaitFor(Of frmTrialVersionReminder)(AddressOf dialog.btnAddToDownload.PerformClick)
             OnUI(AddressOf reminder.Close)
-            DownloadTabTests.WaitFor(Function() Not dialog.Visible, "the dialog to close")
+            WaitOnUI(Function() Not dialog.Visible, "the dialog to close")
             Assert.Equal(DialogResult.Cancel, dialog.DialogResult)
             Assert.False(OnUI(Function() DownloadTabTests.DownloadTab.pDownload.Controls.Cast(Of myDownloadItem).Any(Function(i) i.linkUrl = url)))
         Finally
@@ -122,7 +122,7 @@ Public Class VideoToMP3Tests
                                                      converter.btnStart.PerformClick()
                                                      Return converter.lvConvert.Items.Cast(Of myConvertItem).ToArray()
                                                  End Function)
-            DownloadTabTests.WaitFor(Function() items(1).ConvertStatus = VideoToMP3.ConvertStatus.error OrElse items(1).ConvertStatus = VideoToMP3.ConvertStatus.Complete, "the conversions")
+            WaitOnUI(Function() items(1).ConvertStatus = VideoToMP3.ConvertStatus.error OrElse items(1).ConvertStatus = VideoToMP3.ConvertStatus.Complete, "the conversions")
             Assert.Equal(VideoToMP3.ConvertStatus.Complete, items(0).ConvertStatus)
             Dim output As Dictionary(Of String, String) = Probe(Path.Combine(Config.Convert_OutputFolder, "local tone.mp3"))
             Assert.Equal({"mp3", "128000"}, {output("codec_name"), output("bit_rate")})
@@ -161,7 +161,7 @@ Public Class VideoToMP3Tests
                      back.Queued = True
                      tab.StartNext()
                  End Sub)
-            DownloadTabTests.WaitFor(Function() back.DownloadStatus = DownloadStatus.Complete OrElse back.DownloadStatus = DownloadStatus.Error, "the kept task")
+            WaitOnUI(Function() back.DownloadStatus = DownloadStatus.Complete OrElse back.DownloadStatus = DownloadStatus.Error, "the kept task")
             Assert.True(back.DownloadStatus = DownloadStatus.Complete, back.Log)
             Assert.Equal(clip, File.ReadAllBytes(back.VideoToMP3Info.OutputVideoFullName))
             Assert.Equal("vorbis", Probe(back.FullName)("codec_name"))
