@@ -180,6 +180,27 @@ Public Class FreeMusicDownloaderTagsTests
     End Sub
 
     <Fact>
+    Public Sub AfterTheReminderOkIdentifyingGoesOnAndClosingTheWindowLeavesTheProgramRunning()
+        Dim river As String = Mp3("late1", WebStandIn.Catalogue.Songs(1).Mp3)
+        Dim summer As String = Mp3("late2", WebStandIn.Catalogue.Songs(4).Mp3)
+        Trial.StartedDaysAgo(10)
+        Try
+            Dim form As frmBatchIdentifyID3 = Batch(river, summer)
+            OnUI(Sub() form.cbCheckAll.Checked = True)
+            Click(form.btnStart)
+            Dim reminder As frmTrialVersionReminder = WaitFor(Of frmTrialVersionReminder)()
+            Dim ok As Button = OnUI(Function() reminder.Controls.OfType(Of Button).Single(Function(b) b.Text.StartsWith(Lang.btnOK)))
+            Assert.True(Until(Function() ok.Enabled))
+            Click(ok)
+            Assert.True(Until(Function() form.lv.Items.Cast(Of myMusicID3Item).All(Function(i) i.Status = myMusicID3Item.actionStatus.success) AndAlso form.btnAddMusics.Enabled))
+            OnUI(AddressOf form.Close)
+            Assert.True(OnUI(Function() Main.Visible AndAlso Not form.Visible))
+        Finally
+            Trial.StartedDaysAgo(0)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub StopEndsTheRunAfterTheRowUnderWay()
         Dim files As String() = Enumerable.Range(1, 10).Select(Function(i) Mp3("stop" & i, WebStandIn.Media.Tone(5, 1000, "mp3"))).ToArray()
         Dim form As frmBatchIdentifyID3 = Batch(files)

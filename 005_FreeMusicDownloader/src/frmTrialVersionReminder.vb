@@ -75,5 +75,8 @@ Public Class frmTrialVersionReminder
 
     Private Sub frmTrialVersionReminder_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         countDown.Stop()
+        ' Let go of the owner once answered, so that closing the owner later (its image lists already
+        ' disposed) doesn't lay out its buttons again to remove this window.
+        Owner = Nothing
     End Sub
 End Class
