@@ -28,6 +28,14 @@ Public Class RecordTabTests
         FreeMusicDownloaderApp.Ensure()
     End Sub
 
+    Private Shared closeAsked As Boolean = False
+
+    ''' <summary>Where the program would end, the tests keep it open and note that it asked to.</summary>
+    Private Shared Sub KeepOpen(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+        closeAsked = True
+        e.Cancel = True
+    End Sub
+
     Private Shared ReadOnly Property RecordTab As myTab_Record
         Get
             Return Main.tabControl.tabRecord
@@ -221,13 +229,8 @@ Public Class RecordTabTests
     Public Sub ATaskDueRestartsTheRecordingStopsItAfterItsDurationAndShutsDown()
         OnRecordTab(
             Sub()
-                Dim closing As Boolean = False
-                ' The program would end here: the test keeps it open.
-                Dim keepOpen As FormClosingEventHandler = Sub(s, e)
-                                                              closing = True
-                                                              e.Cancel = True
-                                                          End Sub
-                AddHandler Main.FormClosing, keepOpen
+                closeAsked = False
+                AddHandler Main.FormClosing, AddressOf KeepOpen
                 Dim task As New ScheduleTasks.clsTasks With {.name = "News", .start_time = Now.AddSeconds(2), .duration = 4, .shutdown = True}
                 Try
                     OnUI(AddressOf RecordTab.btnRecord.PerformClick)
@@ -239,16 +242,84 @@ Public Class RecordTabTests
                     Dim items As myRecordingItem() = Recordings()
                     Dim taskRecording As myRecordingItem = OnUI(Function() items.Single(Function(i) i.RecStatus = RecordingStatus.Recording))
                     Assert.Equal(RecordingStatus.Completed, OnUI(Function() items.Single(Function(i) i IsNot taskRecording).RecStatus))
-                    Assert.False(closing)
+                    Assert.False(closeAsked)
 
                     Assert.True(WaitFor(Function() RecordTab.RecStatus = RecordingStatus.Stopped, 8))
                     Assert.Equal(RecordingStatus.Completed, OnUI(Function() taskRecording.RecStatus))
                     Assert.InRange(OnUI(Function() taskRecording.Duration.TotalSeconds), 3, 4.6)
                     Assert.False(OnUI(Function() RecordTab.isRestartedByScheduleTask))
-                    Assert.True(closing)
+                    Assert.True(closeAsked)
                 Finally
-                    RemoveHandler Main.FormClosing, keepOpen
+                    RemoveHandler Main.FormClosing, AddressOf KeepOpen
                     ScheduleTasks.Tasks = Nothing
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheRecorderStartsOnTheInputThatTheChosenSourceRecordsFrom()
+        OnRecordTab(
+            Sub()
+                Dim xp As Boolean = CoreAudio.isXP
+                CoreAudio.isXP = False
+                Dim log As String = EvneTia.EvneTia.Tools.fileLog
+                Dim before As Integer = If(File.Exists(log), File.ReadAllText(log).Length, 0)
+                Try
+                    For Each source As EvneTia.EvneTia.RecordFrom In {EvneTia.EvneTia.RecordFrom.DeviceSound, EvneTia.EvneTia.RecordFrom.Microphone}
+                        OnUI(Sub() RecordTab.cbSource.SelectedIndex = source)
+                        Main.BeginInvoke(New MethodInvoker(AddressOf RecordTab.btnRecord.PerformClick))
+                        WaitOnUI(Function() RecordTab.RecStatus = RecordingStatus.Recording, "the recording of " & source.ToString())
+                        OnUI(AddressOf RecordTab.btnRecord.PerformClick)
+                    Next
+                Finally
+                    CoreAudio.isXP = xp
+                End Try
+                Dim written As String = File.ReadAllText(log).Substring(before)
+                Assert.Contains("record from WASAPI: 1, Microphone (Stand-in Audio)", written)
+                Assert.Contains("record from WASAPI: 1, Speakers (Stand-in Audio)", written)
+                Assert.Equal({RecordingStatus.Completed, RecordingStatus.Completed}, OnUI(Function() Recordings().Select(Function(i) i.RecStatus).ToArray()))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TasksDueTogetherStartOnceEachAndKeepTheirOwnFiles()
+        OnRecordTab(
+            Sub()
+                Dim start As Date = Now.AddSeconds(2)
+                Dim alpha As New ScheduleTasks.clsTasks With {.name = "Alpha", .start_time = start, .duration = 3}
+                Dim beta As New ScheduleTasks.clsTasks With {.name = "Beta", .start_time = start, .duration = 3}
+                Try
+                    ScheduleTasks.Tasks = {alpha, beta}
+                    WaitUntil(Function() ScheduleTasks.CurrentRunningTask IsNot Nothing, "a task to start", 5)
+                    WaitOnUI(Function() RecordTab.RecStatus = RecordingStatus.Stopped, "the task to end", 8)
+                    Dim files As String() = OnUI(Function() Recordings().Select(Function(i) i.FullName).ToArray())
+                    Assert.Equal(2, files.Distinct().Count())
+                    Assert.All(files, Sub(f) Assert.True(File.Exists(f), f))
+                Finally
+                    ScheduleTasks.Tasks = Nothing
+                End Try
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ATaskThatTheTrialCutsEndsWithItsShutdown()
+        OnRecordTab(
+            Sub()
+                Dim device As AudioSoundRecorder.AudioSoundRecorder = CoreAudio.ASR
+                CoreAudio.ASR = New AheadRecorder With {.Ahead = TimeSpan.FromSeconds(178)}
+                closeAsked = False
+                AddHandler Main.FormClosing, AddressOf KeepOpen
+                Dim task As New ScheduleTasks.clsTasks With {.name = "Long", .start_time = Now.AddSeconds(1), .duration = 600, .shutdown = True}
+                Try
+                    ScheduleTasks.Tasks = {task}
+                    WaitUntil(Function() ScheduleTasks.CurrentRunningTask Is task, "the task to start", 5)
+                    WaitUntil(Function() closeAsked, "the shutdown", 10)
+                    Assert.Equal(RecordingStatus.Stopped, OnUI(Function() RecordTab.RecStatus))
+                    Assert.InRange(OnUI(Function() Recordings().Single().Duration.TotalSeconds), 180, 181.5)
+                Finally
+                    RemoveHandler Main.FormClosing, AddressOf KeepOpen
+                    ScheduleTasks.Tasks = Nothing
+                    CoreAudio.ASR = device
                 End Try
             End Sub)
     End Sub

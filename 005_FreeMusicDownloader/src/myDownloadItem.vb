@@ -180,10 +180,10 @@ Public Class myDownloadItem
     End Sub
 
     ''' <summary>
-    ''' A file name in the download folder made from the title, not yet taken.
+    ''' A file name in the folder (the download folder unless given) made from the title, not yet taken.
     ''' </summary>
-    Friend Shared Function NewFileName(ByVal title As String, ByVal extension As String) As String
-        Dim folder As String = Config.Download_OutputFolder
+    Friend Shared Function NewFileName(ByVal title As String, ByVal extension As String, Optional ByVal folder As String = "") As String
+        If folder = "" Then folder = Config.Download_OutputFolder
         IO.Directory.CreateDirectory(folder)
         Dim name As String = String.Join("_", title.Split(IO.Path.GetInvalidFileNameChars())).Trim()
         If name = "" Then name = Tools.GetAutoNameFromTime()

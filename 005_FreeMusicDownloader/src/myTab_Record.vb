@@ -22,7 +22,7 @@ Public Class myTab_Record
 
     Private current As myRecordingItem = Nothing
     Private scheduleEnd As Date = Date.MaxValue
-    Private lastScheduleTask As ScheduleTasks.clsTasks = Nothing
+    Private ReadOnly startedScheduleTasks As New ArrayList
     Private _recStatus As RecordingStatus = RecordingStatus.Stopped
 
     Public Sub New()
@@ -103,10 +103,10 @@ Public Class myTab_Record
             Msgbox.Show(Lang.TabRecord_NoInputDeviceDetected, MsgBoxStyle.Critical, FindForm(), False)
             Return False
         End If
-        IO.Directory.CreateDirectory(Config.Record_OutputFolder)
-        Dim file As String = IO.Path.Combine(Config.Record_OutputFolder, Tools.GetAutoNameFromTime() & ".mp3")
-        If Not Func.ACA.Start(CType(cbSource.SelectedIndex, RecordFrom)) Then Tools.Log("The sound could not be routed to the recording device.")
-        If CoreAudio.ASR.StartRecordingToFile(file) <> AudioSoundRecorder.enumErrorCodes.erOk Then
+        Dim file As String = myDownloadItem.NewFileName(Tools.GetAutoNameFromTime(), "mp3", Config.Record_OutputFolder)
+        Dim source As RecordFrom = CType(cbSource.SelectedIndex, RecordFrom)
+        If Not Func.ACA.Start(source) Then Tools.Log("The sound could not be routed to the recording device.")
+        If StartRecorder(source, file) <> AudioSoundRecorder.enumErrorCodes.erOk Then
             Func.ACA.Stop()
             Msgbox.Show(Lang.TabRecord_CouldNotStartRecording, MsgBoxStyle.Critical, FindForm(), False)
             If CoreAudio.isXP AndAlso Config.Recording_ShowXPHelp Then frmXP.ShowDialog(FindForm())
@@ -117,6 +117,27 @@ Public Class myTab_Record
         current.BringToFront()
         RecStatus = RecordingStatus.Recording
         Return True
+    End Function
+
+    ''' <summary>
+    ''' Starts the recorder on the input that the source records from: on XP the default playback
+    ''' device's stereo mix, elsewhere a WASAPI device; where none is found, on its default input.
+    ''' </summary>
+    Private Function StartRecorder(ByVal source As RecordFrom, ByVal file As String) As AudioSoundRecorder.enumErrorCodes
+        Dim device As Integer = 0
+        Dim channel As Integer = 0
+        If CoreAudio.isXP Then
+            If CoreAudio.canRecordFromStereoMixDevice(device, channel, Func.ACA.PlaybackDevice.DefaultPlaybackDevice_Name, Func.ACA.RecordingDevice.Devices) Then
+                Return CoreAudio.ASR.StartRecordingFromInputChannel(device, channel, file)
+            End If
+        ElseIf CoreAudio.canRecordFromWASAPIDevice(source, device, Func.ACA) Then
+            ' The device sound is found among the capture devices, the rest among the loopbacks.
+            If source = RecordFrom.DeviceSound Then
+                Return CoreAudio.ASR.StartRecordingFromWasapi(device, AudioSoundRecorder.enumWasapiDeviceTypes.wdtCapture, file)
+            End If
+            Return CoreAudio.ASR.StartRecordingFromWasapi(device, AudioSoundRecorder.enumWasapiDeviceTypes.wdtLoopback, file)
+        End If
+        Return CoreAudio.ASR.StartRecordingToFile(file)
     End Function
 
     Public Sub PauseRecording()
@@ -163,7 +184,14 @@ Public Class myTab_Record
         If current IsNot Nothing AndAlso _recStatus <> RecordingStatus.Stopped Then
             current.Duration = CoreAudio.ASR.RecordedDuration
             current.ChangeLanguageText()
-            If Not Reg.Registered AndAlso current.Duration.TotalSeconds >= TrialSeconds Then StopRecording()
+            If Not Reg.Registered AndAlso current.Duration.TotalSeconds >= TrialSeconds Then
+                ' A task's recording cut by the trial ends the task, as its duration does.
+                If ScheduleTasks.CurrentRunningTask Is Nothing Then
+                    StopRecording()
+                Else
+                    scheduleEnd = Now
+                End If
+            End If
         End If
         RunSchedule()
         ShowStatus()
@@ -187,8 +215,8 @@ Public Class myTab_Record
         Dim closest As ScheduleTasks.clsTasks = Nothing
         For Each task As ScheduleTasks.clsTasks In If(ScheduleTasks.Tasks, New ScheduleTasks.clsTasks() {})
             Dim wait As Double = (task.start_time - Now).TotalSeconds
-            If wait <= 0 AndAlso wait > -2 AndAlso task IsNot lastScheduleTask Then
-                lastScheduleTask = task
+            If wait <= 0 AndAlso wait > -2 AndAlso Not startedScheduleTasks.Contains(task) Then
+                startedScheduleTasks.Add(task)
                 StopRecording()
                 If StartRecording() Then
                     ScheduleTasks.CurrentRunningTask = task

@@ -1,6 +1,7 @@
-' Stand-in for the commercial recording component: its recorder. Nothing is heard on this machine,
-' so a recording is silence as long as it ran (pauses left out), written when it stops by Debian's
-' ffmpeg in the format of the file's extension (wav, mp3, ogg, ...).
+' Stand-in for the commercial recording component: its recorder, on its default input or on one that
+' the device calls list (an input it doesn't have is refused). Nothing is heard on this machine, so a
+' recording is silence as long as it ran (pauses left out), written when it stops by Debian's ffmpeg
+' in the format of the file's extension (wav, mp3, ogg, ...).
 Imports System.Globalization
 
 Partial Public Class AudioSoundRecorder
@@ -22,6 +23,18 @@ Partial Public Class AudioSoundRecorder
         recordingFile = fileName
         clock.Restart()
         Return enumErrorCodes.erOk
+    End Function
+
+    ''' <summary>Starts recording from a DirectSound input's channel (on XP, a stereo mix).</summary>
+    Public Function StartRecordingFromInputChannel(ByVal index As Integer, ByVal channelIndex As Integer, ByVal fileName As String) As enumErrorCodes
+        If GetInputDeviceChannelDesc(index, channelIndex) = "" Then Return enumErrorCodes.erInvalidIndex
+        Return StartRecordingToFile(fileName)
+    End Function
+
+    ''' <summary>Starts recording from a WASAPI device: a capture device, or an output's loopback.</summary>
+    Public Function StartRecordingFromWasapi(ByVal index As Integer, ByVal type As enumWasapiDeviceTypes, ByVal fileName As String) As enumErrorCodes
+        If WASAPI.DeviceGetDesc(index, type) = "" Then Return enumErrorCodes.erInvalidIndex
+        Return StartRecordingToFile(fileName)
     End Function
 
     Public Function PauseRecording() As enumErrorCodes
