@@ -29,6 +29,23 @@ Public Class EvneTiaTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Runs the test with aca on the path of the systems after XP (Core Audio and WASAPI), its playback
+    ''' devices listed again on that path, whichever path the machine's system version gave it.
+    ''' </summary>
+    Friend Shared Sub OnWasapiPath(ByVal aca As CoreAudio, ByVal test As Action)
+        Dim wasXP As Boolean = CoreAudio.isXP
+        Dim playback As CoreAudio.Playback = aca.PlaybackDevice
+        CoreAudio.isXP = False
+        Try
+            aca.PlaybackDevice = New CoreAudio.Playback
+            test()
+        Finally
+            aca.PlaybackDevice = playback
+            CoreAudio.isXP = wasXP
+        End Try
+    End Sub
+
     Private Shared Sub AssertRealDeviceIsBack(ByVal aca As CoreAudio)
         Assert.Equal(aca.PlaybackDevice.DefaultPlaybackDevice_Name, SoundMapperPlayback())
         Assert.False(CoreAudio.changedPlaybackDevice)
@@ -85,13 +102,15 @@ Public Class EvneTiaTests
     <Fact>
     Public Sub WasapiDeviceIsTheMicrophoneForDeviceSoundAndTheDefaultOutputsLoopbackOtherwise()
         Dim aca As New CoreAudio(New AudioSoundRecorder.AudioSoundRecorder(), NewLog())
-        Dim device As Integer = -1
-        Assert.True(CoreAudio.canRecordFromWASAPIDevice(RecordFrom.DeviceSound, device, aca))
-        Assert.Equal("Microphone (Stand-in Audio)", CoreAudio.ASR.WASAPI.DeviceGetDesc(device, enumWasapiDeviceTypes.wdtCapture))
-        device = -1
-        Assert.True(CoreAudio.canRecordFromWASAPIDevice(RecordFrom.Microphone, device, aca))
-        Assert.Equal(aca.PlaybackDevice.DefaultPlaybackDevice_ID, device)
-        Assert.Equal("Speakers (Stand-in Audio)", CoreAudio.ASR.WASAPI.DeviceGetDesc(device, enumWasapiDeviceTypes.wdtLoopback))
+        OnWasapiPath(aca, Sub()
+                              Dim device As Integer = -1
+                              Assert.True(CoreAudio.canRecordFromWASAPIDevice(RecordFrom.DeviceSound, device, aca))
+                              Assert.Equal("Microphone (Stand-in Audio)", CoreAudio.ASR.WASAPI.DeviceGetDesc(device, enumWasapiDeviceTypes.wdtCapture))
+                              device = -1
+                              Assert.True(CoreAudio.canRecordFromWASAPIDevice(RecordFrom.Microphone, device, aca))
+                              Assert.Equal(aca.PlaybackDevice.DefaultPlaybackDevice_ID, device)
+                              Assert.Equal("Speakers (Stand-in Audio)", CoreAudio.ASR.WASAPI.DeviceGetDesc(device, enumWasapiDeviceTypes.wdtLoopback))
+                          End Sub)
     End Sub
 
     <Fact>

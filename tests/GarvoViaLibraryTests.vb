@@ -182,6 +182,14 @@ Public Class GarvoViaLibraryTests
             Dim playlist As SearchInfo = VideoSearch.getVevoPlaylistVideos("http://www.vevo.com/watch/playlist/neon-avenue")
             Assert.Equal({"City Lights", "Midnight Drive"}, Titles(playlist))
             Assert.Equal({0, 1, 2}, started)
+            ' Stopped during the first video, the run ends before the next.
+            Dim stopper As VideoSearch.onVevoPlaylistGettingEventHandler = Sub(name, count, index) If index = 1 Then VideoSearch.getVevoPlaylistVideosStop()
+            AddHandler VideoSearch.onVevoPlaylistGetting, stopper
+            Try
+                Assert.Equal({"City Lights"}, Titles(VideoSearch.getVevoPlaylistVideos("http://www.vevo.com/watch/playlist/neon-avenue")))
+            Finally
+                RemoveHandler VideoSearch.onVevoPlaylistGetting, stopper
+            End Try
         Finally
             RemoveHandler VideoSearch.onVevoPlaylistGetting, handler
         End Try

@@ -260,20 +260,16 @@ Public Class RecordTabTests
     Public Sub TheRecorderStartsOnTheInputThatTheChosenSourceRecordsFrom()
         OnRecordTab(
             Sub()
-                Dim xp As Boolean = CoreAudio.isXP
-                CoreAudio.isXP = False
                 Dim log As String = EvneTia.EvneTia.Tools.fileLog
                 Dim before As Integer = If(File.Exists(log), File.ReadAllText(log).Length, 0)
-                Try
-                    For Each source As EvneTia.EvneTia.RecordFrom In {EvneTia.EvneTia.RecordFrom.DeviceSound, EvneTia.EvneTia.RecordFrom.Microphone}
-                        OnUI(Sub() RecordTab.cbSource.SelectedIndex = source)
-                        Main.BeginInvoke(New MethodInvoker(AddressOf RecordTab.btnRecord.PerformClick))
-                        WaitOnUI(Function() RecordTab.RecStatus = RecordingStatus.Recording, "the recording of " & source.ToString())
-                        OnUI(AddressOf RecordTab.btnRecord.PerformClick)
-                    Next
-                Finally
-                    CoreAudio.isXP = xp
-                End Try
+                EvneTiaTests.OnWasapiPath(Func.ACA, Sub()
+                                                        For Each source As EvneTia.EvneTia.RecordFrom In {EvneTia.EvneTia.RecordFrom.DeviceSound, EvneTia.EvneTia.RecordFrom.Microphone}
+                                                            OnUI(Sub() RecordTab.cbSource.SelectedIndex = source)
+                                                            Main.BeginInvoke(New MethodInvoker(AddressOf RecordTab.btnRecord.PerformClick))
+                                                            WaitOnUI(Function() RecordTab.RecStatus = RecordingStatus.Recording, "the recording of " & source.ToString())
+                                                            OnUI(AddressOf RecordTab.btnRecord.PerformClick)
+                                                        Next
+                                                    End Sub)
                 Dim written As String = File.ReadAllText(log).Substring(before)
                 Assert.Contains("record from WASAPI: 1, Microphone (Stand-in Audio)", written)
                 Assert.Contains("record from WASAPI: 1, Speakers (Stand-in Audio)", written)

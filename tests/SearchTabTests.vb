@@ -169,6 +169,13 @@ Public Class SearchTabTests
              End Sub)
         WaitForSearch()
         Assert.Equal({"Neon Avenue - Midnight Drive"}, Rows().Select(Function(r) r.Title))
+        ' An album's click, in the list opened by its header, searches its name, which finds its songs.
+        OnUI(Sub()
+                 albums.Expand()
+                 albums.Items.Cast(Of XPExplorerBar.TaskItem)().First().PerformClick()
+             End Sub)
+        WaitForSearch()
+        Assert.Equal({"The Quiet Hills - Morning Light", "The Quiet Hills - River Song"}, Rows().Select(Function(r) r.Title).OrderBy(Function(t) t))
     End Sub
 
     <Fact>

@@ -129,6 +129,8 @@ Public Class VideoToMP3Tests
             Assert.InRange(Seconds(Path.Combine(Config.Convert_OutputFolder, "local tone.mp3")), 2.9, 3.2)
             Assert.Equal(VideoToMP3.ConvertStatus.error, items(1).ConvertStatus)
             Assert.Equal("The 'not media.mp3' file is incorrect!", OnUI(Function() items(1).SubItems(4).Text))
+            ' Once the run is over, Start reads Convert again.
+            WaitOnUI(Function() converter.btnStart.Text = Lang.btnConvert, "Start to read Convert", 5)
         Finally
             OnUI(AddressOf converter.Close)
         End Try

@@ -1546,7 +1546,8 @@ Public Class VideoSearch
     Public Shared Event onVevoPlaylistGetting(ByVal title As String, ByVal totalCount As Integer, ByVal currentIndex As Integer)
     Private Shared _stoppedGettingVevoPlaylistVideos As Boolean = False
     ''' <summary>
-    ''' Sets the shared flag that getVevoPlaylistVideos clears at the start of each run.
+    ''' Sets the shared flag that getVevoPlaylistVideos clears at the start of each run and reads
+    ''' before each video, so the run ends at the next video.
     ''' </summary>
     Public Shared Sub getVevoPlaylistVideosStop()
         _stoppedGettingVevoPlaylistVideos = True
@@ -1578,6 +1579,7 @@ Public Class VideoSearch
             ' Entrys.
             Dim k As Integer = 1
             For Each str As String In videoUrlAndDurations
+                If _stoppedGettingVevoPlaylistVideos Then Exit For
                 RaiseEvent onVevoPlaylistGetting(result.AuthorName, CInt(result.TotalResults), k)
                 Dim videoUrl As String = getUrl(str)
                 Dim titile As String = ""

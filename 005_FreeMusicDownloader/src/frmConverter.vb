@@ -81,7 +81,7 @@ Public Class frmConverter
         lblFormat.Text = Lang.commFormat & ":"
         lblOutput.Text = Lang.commOutput & ":"
         btnOpenFolder.Text = Lang.btnOpenFolder
-        btnStart.Text = If(worker IsNot Nothing AndAlso worker.IsAlive, Lang.btnStop, Lang.btnConvert)
+        btnStart.Text = If(Converting(), Lang.btnStop, Lang.btnConvert)
         btnClose.Text = Lang.btnClose
         Lang.Layout.b(btnAdd, btnRemove, btnClear, Nothing, Nothing, Nothing, Nothing)
         Lang.Layout.Align2Label4Textbox(lblFormat, cbFormat, cbBitrate, Nothing, Nothing, Nothing, Nothing)
@@ -200,7 +200,16 @@ Public Class frmConverter
             converter.StartConvert()
         Next
         converter = Nothing
-        If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf ChangeLanguageText))
+        If IsHandleCreated Then BeginInvoke(New MethodInvoker(AddressOf ConvertEnded))
+    End Sub
+
+    ''' <summary>
+    ''' The worker's last step, on the window's thread, where the worker may still be alive: no
+    ''' conversion runs any more.
+    ''' </summary>
+    Private Sub ConvertEnded()
+        worker = Nothing
+        ChangeLanguageText()
     End Sub
 
     Private Sub StopConvert()

@@ -36,9 +36,9 @@ Public Class Song
         End Get
     End Property
 
-    ''' <summary>True when every word of the keyword stands among the words of the full title.</summary>
+    ''' <summary>True when every word of the keyword stands among the words of the artist, title or album.</summary>
     Public Function Matches(ByVal keyword As String) As Boolean
-        Dim words As String() = Catalogue.Words(FullTitle)
+        Dim words As String() = Catalogue.Words(FullTitle & " " & Album)
         Dim wanted As String() = Catalogue.Words(keyword)
         Return wanted.Length > 0 AndAlso wanted.All(Function(w) words.Contains(w))
     End Function
