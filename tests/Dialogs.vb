@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Waiting for the program's windows in the tests: a form that opens (a modal one included, whose
-''' loop still runs OnUI's steps) and the text a message box shows.
+''' loop still runs OnUI's steps) and the text a message box shows; and raising their controls'
+''' events as the mouse and the keyboard do.
 ''' </summary>
 Public Module Dialogs
     ''' <summary>Waits until the condition holds (at most the seconds given, a minute unless said).</summary>
@@ -26,6 +27,26 @@ Public Module Dialogs
                   End Function)
         Return form
     End Function
+
+    ''' <summary>Clicks a menu entry (which may open a modal dialog) and waits for a form of type T to open.</summary>
+    Public Function ClickAndWaitFor(Of T As Form)(ByVal item As ToolStripMenuItem) As T
+        Return ClickAndWaitFor(Of T)(AddressOf item.PerformClick)
+    End Function
+
+    ''' <summary>Clicks (on the window's thread, not waiting) and waits for a form of type T to open.</summary>
+    Public Function ClickAndWaitFor(Of T As Form)(ByVal click As MethodInvoker) As T
+        Main.BeginInvoke(click)
+        Return OpenForm(Of T)()
+    End Function
+
+    ''' <summary>Calls a control's own On... method, as the mouse or the keyboard does.</summary>
+    Public Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
+        control.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
+    End Sub
+
+    Public Sub ClickLink(ByVal link As LinkLabel)
+        Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+    End Sub
 
     ''' <summary>Waits for the program's message box, reads its text and closes it.</summary>
     Public Function CloseMessage() As String

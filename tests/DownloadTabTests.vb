@@ -173,7 +173,7 @@ Public Class DownloadTabTests
             WaitOnUI(Function() item.DownloadStatus = DownloadStatus.Error, "the error state")
             Assert.False(File.Exists(item.FullName))
             Assert.False(OnUI(Function() DownloadTab.pDownload.Controls.Cast(Of myDownloadItem).Any(Function(i) i.DownloadStatus = DownloadStatus.Downloading)))
-            Dim logWindow As frmDownloadLog = FreeMusicDownloaderTests.ClickAndWaitFor(Of frmDownloadLog)(Main.menuDownloadLogs)
+            Dim logWindow As frmDownloadLog = ClickAndWaitFor(Of frmDownloadLog)(Main.menuDownloadLogs)
             Dim text As String = OnUI(Function() logWindow.rtbInformation.Text)
             OnUI(AddressOf logWindow.Close)
             Assert.Contains("Nobody - No Such Song - http://mp3skull.com/songs/999.mp3", text)

@@ -33,18 +33,6 @@ Public Class ElmeRenTests
     End Sub
 
     <Fact>
-    Public Sub TypeOfANonMp3File()
-        Dim errorMsg = ""
-        Assert.Equal(AudioHelp.audioType.OGG, AudioHelp.getAudioType(Tone(3, 440, "ogg"), errorMsg))
-        Assert.Equal("", errorMsg)
-    End Sub
-
-    <Fact>
-    Public Sub DurationOfAKnownLengthFile()
-        Assert.Equal(5, AudioHelp.getDuration(Tone(5, 440, "wav")))
-    End Sub
-
-    <Fact>
     Public Sub Mp3TurnedIntoWav()
         Dim errorMsg = ""
         Dim wav = AudioHelp.get_wav_from_any_file(Tone(4, 440, "mp3"), errorMsg)

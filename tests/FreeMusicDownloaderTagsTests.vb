@@ -15,51 +15,21 @@ Public Class FreeMusicDownloaderTagsTests
         Return file
     End Function
 
-    ''' <summary>Waits for a form of type T (named typeName where given) to be open and shown.</summary>
-    Private Shared Function WaitFor(Of T As Form)(Optional ByVal typeName As String = Nothing) As T
-        For i As Integer = 1 To 150
-            Dim form As T = OnUI(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso (typeName Is Nothing OrElse f.GetType().Name = typeName)))
-            If form IsNot Nothing Then Return form
-            Threading.Thread.Sleep(100)
-        Next
-        Throw New Exception(GetType(T).Name & " didn't open")
-    End Function
-
     ''' <summary>Clicks a button without waiting, as it may open a modal dialog.</summary>
     Private Shared Sub Click(ByVal button As Button)
         Main.BeginInvoke(New MethodInvoker(AddressOf button.PerformClick))
     End Sub
 
-    ''' <summary>Waits up to a minute for the condition (checked on the UI thread).</summary>
-    Private Shared Function Until(ByVal condition As Func(Of Boolean)) As Boolean
-        For i As Integer = 1 To 600
-            If OnUI(condition) Then Return True
-            Threading.Thread.Sleep(100)
-        Next
-        Return False
-    End Function
-
     ''' <summary>Picks files in the file dialog that a click on button opens.</summary>
     Private Shared Sub ChooseFiles(ByVal button As Button, ByVal ParamArray files As String())
         Click(button)
-        Dim dialog As Form = WaitFor(Of Form)("DialogForm")
+        Dim dialog As Form = OpenForm(Of Form)(Function(f) f.GetType().Name = "DialogForm")
         OnUI(Sub()
                  Dim box = dialog.Controls.OfType(Of ComboBox)().Single(Function(c) c.Text = "")
                  box.Text = If(files.Length = 1, files(0), String.Join(" ", files.Select(Function(f) """" & f & """")))
                  dialog.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Open").PerformClick()
              End Sub)
     End Sub
-
-    ''' <summary>Closes the message box that a click on button shows and returns its text.</summary>
-    Private Shared Function MessageOf(ByVal button As Button) As String
-        Click(button)
-        Dim box As Msgbox = WaitFor(Of Msgbox)()
-        Return OnUI(Function()
-                        Dim text As String = box.Controls.OfType(Of Label)().Single().Text
-                        box.Close()
-                        Return text
-                    End Function)
-    End Function
 
     Private Shared Function Field(ByVal editor As frmID3Tags, ByVal name As String) As Control
         Return editor.g.Controls(name)
@@ -68,18 +38,18 @@ Public Class FreeMusicDownloaderTagsTests
     ''' <summary>Opens the tag editor from the menu and loads the file by its button.</summary>
     Private Shared Function Editor(ByVal file As String) As frmID3Tags
         Main.BeginInvoke(New MethodInvoker(AddressOf Main.menuID3.PerformClick))
-        Dim form As frmID3Tags = WaitFor(Of frmID3Tags)()
+        Dim form As frmID3Tags = OpenForm(Of frmID3Tags)()
         ChooseFiles(form.btnLoadfile, file)
-        Until(Function() form.btnSave.Enabled)
+        WaitOnUI(Function() form.btnSave.Enabled)
         Return form
     End Function
 
     ''' <summary>Opens the batch identifier from the menu and adds the files by its button.</summary>
     Private Shared Function Batch(ByVal ParamArray files As String()) As frmBatchIdentifyID3
         Main.BeginInvoke(New MethodInvoker(AddressOf Main.menuIdentifyID3.PerformClick))
-        Dim form As frmBatchIdentifyID3 = WaitFor(Of frmBatchIdentifyID3)()
+        Dim form As frmBatchIdentifyID3 = OpenForm(Of frmBatchIdentifyID3)()
         ChooseFiles(form.btnAddMusics, files)
-        Assert.True(Until(Function() form.lv.Items.Count > 0 AndAlso Not form.ploading.Visible))
+        WaitOnUI(Function() form.lv.Items.Count > 0 AndAlso Not form.ploading.Visible)
         Return form
     End Function
 
@@ -87,7 +57,7 @@ Public Class FreeMusicDownloaderTagsTests
     Private Shared Function Identify(ByVal form As frmBatchIdentifyID3) As String()
         OnUI(Sub() form.cbCheckAll.Checked = True)
         Click(form.btnStart)
-        Assert.True(Until(Function() form.lv.Items.Cast(Of myMusicID3Item).All(Function(i) i.Status > myMusicID3Item.actionStatus.identifying) AndAlso form.btnAddMusics.Enabled))
+        WaitOnUI(Function() form.lv.Items.Cast(Of myMusicID3Item).All(Function(i) i.Status > myMusicID3Item.actionStatus.identifying) AndAlso form.btnAddMusics.Enabled)
         Return OnUI(Function() form.lv.Items.Cast(Of myMusicID3Item).Select(Function(i) i.Status.ToString()).ToArray())
     End Function
 
@@ -107,8 +77,9 @@ Public Class FreeMusicDownloaderTagsTests
                  form.cbbGenre.Text = "Folk"
              End Sub)
         ChooseFiles(form.btnAddImage, cover)
-        Assert.True(Until(Function() form.picCover.Image IsNot Nothing))
-        Assert.Equal(Lang.ID3_Success, MessageOf(form.btnSave))
+        WaitOnUI(Function() form.picCover.Image IsNot Nothing)
+        Click(form.btnSave)
+        Assert.Equal(Lang.ID3_Success, CloseMessage())
         OnUI(AddressOf form.Close)
 
         form = Editor(file)
@@ -116,7 +87,8 @@ Public Class FreeMusicDownloaderTagsTests
                      OnUI(Function() {Field(form, "txtTitle").Text, Field(form, "txtArtist").Text, Field(form, "txtAlbum").Text, Field(form, "txtYear").Text, form.cbbGenre.Text}))
         Assert.Equal(New Size(120, 80), OnUI(Function() form.picCover.Image.Size))
         OnUI(AddressOf form.btnClearID3.PerformClick)
-        Assert.Equal(Lang.ID3_Success, MessageOf(form.btnSave))
+        Click(form.btnSave)
+        Assert.Equal(Lang.ID3_Success, CloseMessage())
         OnUI(AddressOf form.Close)
         Dim read As GNTags = AudioIdentify.get_tags_from_File(file)
         Assert.Equal("", read.m_title & read.m_artist & read.m_albumTitle & read.m_year & read.m_genre)
@@ -163,13 +135,13 @@ Public Class FreeMusicDownloaderTagsTests
             Dim tags As frmID3Tags = Editor(file)
             OnUI(Sub() Field(tags, "txtTitle").Text = "Not saved")
             Click(tags.btnSave)
-            OnUI(AddressOf WaitFor(Of frmTrialVersionReminder)().Close)
+            OnUI(AddressOf OpenForm(Of frmTrialVersionReminder)().Close)
             OnUI(AddressOf tags.Close)
 
             form = Batch(file)
             OnUI(Sub() form.cbCheckAll.Checked = True)
             Click(form.btnStart)
-            OnUI(AddressOf WaitFor(Of frmTrialVersionReminder)().Close)
+            OnUI(AddressOf OpenForm(Of frmTrialVersionReminder)().Close)
             Threading.Thread.Sleep(1000)
             Assert.Equal("waiting", OnUI(Function() CType(form.lv.Items(0), myMusicID3Item).Status.ToString()))
             Assert.Equal(before, IO.File.ReadAllBytes(file))
@@ -188,11 +160,11 @@ Public Class FreeMusicDownloaderTagsTests
             Dim form As frmBatchIdentifyID3 = Batch(river, summer)
             OnUI(Sub() form.cbCheckAll.Checked = True)
             Click(form.btnStart)
-            Dim reminder As frmTrialVersionReminder = WaitFor(Of frmTrialVersionReminder)()
+            Dim reminder As frmTrialVersionReminder = OpenForm(Of frmTrialVersionReminder)()
             Dim ok As Button = OnUI(Function() reminder.Controls.OfType(Of Button).Single(Function(b) b.Text.StartsWith(Lang.btnOK)))
-            Assert.True(Until(Function() ok.Enabled))
+            WaitOnUI(Function() ok.Enabled)
             Click(ok)
-            Assert.True(Until(Function() form.lv.Items.Cast(Of myMusicID3Item).All(Function(i) i.Status = myMusicID3Item.actionStatus.success) AndAlso form.btnAddMusics.Enabled))
+            WaitOnUI(Function() form.lv.Items.Cast(Of myMusicID3Item).All(Function(i) i.Status = myMusicID3Item.actionStatus.success) AndAlso form.btnAddMusics.Enabled)
             OnUI(AddressOf form.Close)
             Assert.True(OnUI(Function() Main.Visible AndAlso Not form.Visible))
         Finally
@@ -207,10 +179,10 @@ Public Class FreeMusicDownloaderTagsTests
         Try
             OnUI(Sub() form.cbCheckAll.Checked = True)
             Click(form.btnStart)
-            Assert.True(Until(Function() CType(form.lv.Items(0), myMusicID3Item).Status = myMusicID3Item.actionStatus.notFound))
+            WaitOnUI(Function() CType(form.lv.Items(0), myMusicID3Item).Status = myMusicID3Item.actionStatus.notFound)
             Assert.Equal(Lang.btnStop, OnUI(Function() form.btnStart.Text))
             OnUI(AddressOf form.btnStart.PerformClick)
-            Assert.True(Until(Function() form.btnAddMusics.Enabled))
+            WaitOnUI(Function() form.btnAddMusics.Enabled)
             Assert.Equal("waiting", OnUI(Function() CType(form.lv.Items(9), myMusicID3Item).Status.ToString()))
             Assert.Equal(Lang.btnIdentifyID3, OnUI(Function() form.btnStart.Text))
         Finally
@@ -230,10 +202,10 @@ Public Class FreeMusicDownloaderTagsTests
             Assert.Equal(1, OnUI(Function() form.lv.Items.Count))
             ' The same file again is refused with a message; the broken one is taken.
             ChooseFiles(form.btnAddMusics, song, broken)
-            Dim message As Form = WaitFor(Of Form)("MessageBoxForm")
+            Dim message As Form = OpenForm(Of Form)(Function(f) f.GetType().Name = "MessageBoxForm")
             Assert.Equal(App.AppName, OnUI(Function() message.Text))
             OnUI(AddressOf message.Close)
-            Assert.True(Until(Function() form.lv.Items.Count = 2 AndAlso Not form.ploading.Visible))
+            WaitOnUI(Function() form.lv.Items.Count = 2 AndAlso Not form.ploading.Visible)
             Assert.Equal({"success", "error"}, Identify(form))
             Assert.Equal("no sound here", IO.File.ReadAllText(broken))
         Finally

@@ -2,27 +2,6 @@ Imports FreeMusicDownloader
 
 Public Class FreeMusicDownloaderTests
 
-    ''' <summary>A form of type T open now, or Nothing.</summary>
-    Friend Shared Function OpenForm(Of T As Form)() As T
-        Return OnUI(Function() Application.OpenForms.OfType(Of T)().FirstOrDefault())
-    End Function
-
-    ''' <summary>Clicks a menu entry (which may open a modal dialog) and waits for a form of type T to open.</summary>
-    Friend Shared Function ClickAndWaitFor(Of T As Form)(ByVal item As ToolStripMenuItem) As T
-        Return ClickAndWaitFor(Of T)(AddressOf item.PerformClick)
-    End Function
-
-    ''' <summary>Clicks (on the window's thread, not waiting) and waits for a form of type T to open.</summary>
-    Friend Shared Function ClickAndWaitFor(Of T As Form)(ByVal click As MethodInvoker) As T
-        Main.BeginInvoke(click)
-        For i As Integer = 1 To 100
-            Dim form As T = OpenForm(Of T)()
-            If form IsNot Nothing AndAlso OnUI(Function() form.Visible) Then Return form
-            Threading.Thread.Sleep(100)
-        Next
-        Throw New Exception(GetType(T).Name & " didn't open")
-    End Function
-
     Private Shared Function TabTitles() As String()
         Return OnUI(Function() Main.tabControl.Controls.OfType(Of myTabSwitch)().Single().Controls.OfType(Of myTabButton)().OrderBy(Function(b) b.WhichTab).Select(Function(b) b.Title).ToArray())
     End Function
@@ -63,10 +42,7 @@ Public Class FreeMusicDownloaderTests
         Opens(Of frmBatchIdentifyID3)(Main.menuIdentifyID3)
         Dim itunes As frmiTunes = ClickAndWaitFor(Of frmiTunes)(Main.menuiTunes)
         ' Its loading thread hands its answer to the window: close it once the answer has come.
-        For i As Integer = 1 To 100
-            If Not OnUI(Function() itunes.pLoading.Visible) Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
+        WaitOnUI(Function() Not itunes.pLoading.Visible, "the iTunes look-up")
         OnUI(AddressOf itunes.Close)
         Opens(Of frmScheduleTask)(Main.menuScheduleTask)
         Opens(Of frmDownloadLog)(Main.menuDownloadLogs)

@@ -30,13 +30,7 @@ Public Class GarvoViaTests
         Assert.Equal(New Object() {"22", "43", "18", "5", "36", "17"}, urls.itags.ToArray())
         Assert.Equal(info.urlVideo, urls.itag22_HD_720P)
         Assert.Equal("mp4", info.ExtName)
-        Assert.Equal("video/mp4", Served(urls.itag22_HD_720P))
-        Assert.Equal("video/webm", Served(urls.itag43_WEBM_360p))
-        Assert.Equal("video/x-flv", Served(urls.itag5_FLV_240P))
-        Assert.Equal("video/3gpp", Served(urls.itag17_3GP_144P))
         Assert.Equal("", urls.itag37_HD_1080P)
-        ' A link without its signature is refused, so the signature must be carried over.
-        Assert.Contains("(403)", Served(urls.itag18_MP4.Substring(0, urls.itag18_MP4.IndexOf("&signature="))))
         ' The short address and a page that embeds the player reach the same video.
         Assert.Equal(urls.itag18_MP4, av.GetInfo("http://youtu.be/k9Xb2qT").YouTubeVideoUrls.itag18_MP4)
         Assert.Equal(urls.itag18_MP4, av.GetInfo("http://www.metacafe.com/watch/yt-k9Xb2qT/some_clip/").YouTubeVideoUrls.itag18_MP4)

@@ -57,13 +57,8 @@ Public Class PlayerAndPlaylistTests
         Return file
     End Function
 
-    ''' <summary>Runs a control's own handler of a mouse or click event, as a real one does.</summary>
-    Private Shared Sub Raise(ByVal control As Control, ByVal handler As String, ByVal e As EventArgs)
-        OnUI(Sub() GetType(Control).GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(control, New Object() {e}))
-    End Sub
-
     Private Shared Sub Click(ByVal control As Control)
-        Raise(control, "OnClick", EventArgs.Empty)
+        OnUI(Sub() Raise(control, "OnClick", EventArgs.Empty))
     End Sub
 
     ''' <summary>
@@ -87,11 +82,7 @@ Public Class PlayerAndPlaylistTests
                                             done.Set()
                                         End Try
                                     End Sub))
-        Dim dialog As T = Nothing
-        WaitOnUI(Function()
-                      dialog = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-                      Return dialog IsNot Nothing
-                  End Function, GetType(T).Name & " didn't open")
+        Dim dialog As T = OpenForm(Of T)(Function(f) f.Modal)
         OnUI(Sub() answer(dialog))
         Assert.True(done.WaitOne(TimeSpan.FromSeconds(60)), "the dialog didn't close")
     End Sub
@@ -269,7 +260,7 @@ Public Class PlayerAndPlaylistTests
     Public Sub PlayingARowMarksItAndNextAndPreviousWrapRound()
         Dim files As String() = PlaylistOfThree("Test Player", 20)
         SelectRow(Rows()(0))
-        Raise(playTab.lvMusics, "OnDoubleClick", EventArgs.Empty)
+        OnUI(Sub() Raise(playTab.lvMusics, "OnDoubleClick", EventArgs.Empty))
         Assert.Equal(PlayStatus.Playing, OnUI(Function() player.PlayerStatus))
         Assert.Equal(player.NowPlaying & " first", OnUI(Function() player.lblNowPlaying.Text))
         Assert.Equal({True, False, False}, Rows().Select(Function(r) r.IsPlaying).ToArray())
@@ -288,15 +279,17 @@ Public Class PlayerAndPlaylistTests
     Public Sub SeekingAndPausingChangeThePositionAndTheState()
         PlaylistOfThree("Test Seek", 20)
         SelectRow(Rows()(0))
-        Raise(playTab.lvMusics, "OnDoubleClick", EventArgs.Empty)
+        OnUI(Sub() Raise(playTab.lvMusics, "OnDoubleClick", EventArgs.Empty))
         WaitOnUI(Function() player.lblTime.Text.EndsWith("/ 00:20"), "the length isn't shown")
         Assert.InRange(ShownPosition(), 0, 1)
 
         ' A click halfway along the slider.
         Dim slider As myTrackBar = player.tbPosition
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, OnUI(Function() slider.Width) \ 2, 3, 0)
-        Raise(slider, "OnMouseDown", e)
-        Raise(slider, "OnMouseUp", e)
+        OnUI(Sub()
+                 Raise(slider, "OnMouseDown", e)
+                 Raise(slider, "OnMouseUp", e)
+             End Sub)
         WaitOnUI(Function() ShownPosition() >= 9, "the player didn't seek")
         Assert.InRange(ShownPosition(), 9, 12)
 
@@ -312,8 +305,10 @@ Public Class PlayerAndPlaylistTests
         WaitOnUI(Function() ShownPosition() > paused, "the player didn't resume")
         Assert.True(OnUI(Function() slider.Enabled))
         e = New MouseEventArgs(MouseButtons.Left, 1, OnUI(Function() slider.Width) \ 4, 3, 0)
-        Raise(slider, "OnMouseDown", e)
-        Raise(slider, "OnMouseUp", e)
+        OnUI(Sub()
+                 Raise(slider, "OnMouseDown", e)
+                 Raise(slider, "OnMouseUp", e)
+             End Sub)
         WaitOnUI(Function() ShownPosition() < paused, "the player didn't seek after resuming")
     End Sub
 

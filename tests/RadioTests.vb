@@ -35,7 +35,7 @@ Public Class RadioTests
     End Function
 
     Private Sub FollowPage(ByVal page As String)
-        OnUI(Sub() SearchTabTests.ClickLink(View.pPages.Controls.OfType(Of LinkLabel).Single(Function(l) l.Text = page)))
+        OnUI(Sub() ClickLink(View.pPages.Controls.OfType(Of LinkLabel).Single(Function(l) l.Text = page)))
         WaitOnUI(Function() Pages().Contains("[" & page & "]") AndAlso View.lvStations.Items.Count > 0)
     End Sub
 
@@ -122,7 +122,7 @@ Public Class RadioTests
             Config.Radio_ShowRecordTip = True
             OnUI(Sub()
                      ' Stopped as by its button, which ends the radio's recording and its status in the title.
-                     SearchTabTests.Raise(player.btnPlay, "OnClick", EventArgs.Empty)
+                     Raise(player.btnPlay, "OnClick", EventArgs.Empty)
                      player.Stop()
                      While Main.tabControl.tabRecord.pRecord.Controls.Count > recordings
                          Main.tabControl.tabRecord.pRecord.Controls(0).Dispose()
@@ -139,7 +139,7 @@ Public Class RadioTests
     End Sub
 
     Private Sub ShowFavorites()
-        OnUI(Sub() SearchTabTests.ClickLink(View.llFavorites))
+        OnUI(Sub() ClickLink(View.llFavorites))
     End Sub
 
     <Fact>

@@ -46,16 +46,6 @@ Public Class RecordTabTests
         Return OnUI(Function() RecordTab.pRecord.Controls.Cast(Of myRecordingItem).ToArray())
     End Function
 
-    ''' <summary>Waits up to the given seconds for a condition read on the UI thread.</summary>
-    Private Shared Function WaitFor(ByVal condition As Func(Of Boolean), ByVal seconds As Double) As Boolean
-        Dim clock As Stopwatch = Stopwatch.StartNew()
-        Do
-            If OnUI(condition) Then Return True
-            Thread.Sleep(100)
-        Loop While clock.Elapsed.TotalSeconds < seconds
-        Return False
-    End Function
-
     ''' <summary>
     ''' Runs a test on the record tab, then leaves the tab stopped, its list empty and the window
     ''' on the tab it was on.
@@ -126,7 +116,7 @@ Public Class RecordTabTests
                     Assert.False(Reg.Registered)
                     Dim clock As Stopwatch = Stopwatch.StartNew()
                     OnUI(AddressOf RecordTab.btnRecord.PerformClick)
-                    Assert.True(WaitFor(Function() RecordTab.RecStatus = RecordingStatus.Stopped, 10))
+                    WaitOnUI(Function() RecordTab.RecStatus = RecordingStatus.Stopped, "the trial's stop", 10)
                     ' It ran until its length reached 3:00, not less.
                     Assert.True(clock.Elapsed.TotalSeconds >= 1.9)
                     Dim item As myRecordingItem = Recordings().Single()
@@ -150,11 +140,9 @@ Public Class RecordTabTests
                 Try
                     For Each showHelp As Boolean In {True, False}
                         Main.BeginInvoke(New MethodInvoker(AddressOf RecordTab.btnRecord.PerformClick))
-                        Assert.True(WaitFor(Function() FreeMusicDownloaderTests.OpenForm(Of Tools.Msgbox)() IsNot Nothing, 10))
-                        OnUI(AddressOf FreeMusicDownloaderTests.OpenForm(Of Tools.Msgbox)().Close)
+                        CloseMessage()
                         If showHelp Then
-                            Assert.True(WaitFor(Function() FreeMusicDownloaderTests.OpenForm(Of frmXP)() IsNot Nothing, 10))
-                            Dim help As frmXP = FreeMusicDownloaderTests.OpenForm(Of frmXP)()
+                            Dim help As frmXP = OpenForm(Of frmXP)()
                             OnUI(Sub()
                                      help.ckDontShow.Checked = True
                                      help.btnClose.PerformClick()
@@ -162,7 +150,7 @@ Public Class RecordTabTests
                             Assert.False(Config.Recording_ShowXPHelp)
                         Else
                             Thread.Sleep(1000)
-                            Assert.Null(FreeMusicDownloaderTests.OpenForm(Of frmXP)())
+                            Assert.False(OnUI(Function() Application.OpenForms.OfType(Of frmXP)().Any()))
                         End If
                         Assert.Equal(RecordingStatus.Stopped, OnUI(Function() RecordTab.RecStatus))
                         Assert.Empty(Recordings())
@@ -180,7 +168,7 @@ Public Class RecordTabTests
         Dim morning As Date = Now.AddHours(1)
         Dim night As Date = Now.AddHours(2)
         Try
-            Dim dialog As frmScheduleTask = FreeMusicDownloaderTests.ClickAndWaitFor(Of frmScheduleTask)(Main.menuScheduleTask)
+            Dim dialog As frmScheduleTask = ClickAndWaitFor(Of frmScheduleTask)(Main.menuScheduleTask)
             OnUI(Sub()
                      dialog.txtTaskName.Text = "Morning"
                      dialog.dtpStartTime.Value = morning
@@ -210,7 +198,7 @@ Public Class RecordTabTests
             ScheduleTasks.LoadTask()
             Assert.Equal({"Morning", "Night"}, ScheduleTasks.Tasks.Select(Function(t) t.name))
 
-            dialog = FreeMusicDownloaderTests.ClickAndWaitFor(Of frmScheduleTask)(Main.menuScheduleTask)
+            dialog = ClickAndWaitFor(Of frmScheduleTask)(Main.menuScheduleTask)
             OnUI(Sub()
                      Assert.Equal({"Morning", "Night"}, dialog.lvTaskList.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
                      dialog.lvTaskList.Items(0).Selected = True
@@ -235,8 +223,8 @@ Public Class RecordTabTests
                 Try
                     OnUI(AddressOf RecordTab.btnRecord.PerformClick)
                     ScheduleTasks.Tasks = {task}
-                    Assert.True(WaitFor(Function() RecordTab.lblSchedule.Text.Contains("[ News ]"), 2))
-                    Assert.True(WaitFor(Function() ScheduleTasks.CurrentRunningTask Is task, 5))
+                    WaitOnUI(Function() RecordTab.lblSchedule.Text.Contains("[ News ]"), "the task's notice", 2)
+                    WaitUntil(Function() ScheduleTasks.CurrentRunningTask Is task, "the task to start", 5)
                     Assert.True(OnUI(Function() RecordTab.isRestartedByScheduleTask))
                     ' The recording already running was stopped and a new one started for the task.
                     Dim items As myRecordingItem() = Recordings()
@@ -244,7 +232,7 @@ Public Class RecordTabTests
                     Assert.Equal(RecordingStatus.Completed, OnUI(Function() items.Single(Function(i) i IsNot taskRecording).RecStatus))
                     Assert.False(closeAsked)
 
-                    Assert.True(WaitFor(Function() RecordTab.RecStatus = RecordingStatus.Stopped, 8))
+                    WaitOnUI(Function() RecordTab.RecStatus = RecordingStatus.Stopped, "the task to end", 8)
                     Assert.Equal(RecordingStatus.Completed, OnUI(Function() taskRecording.RecStatus))
                     Assert.InRange(OnUI(Function() taskRecording.Duration.TotalSeconds), 3, 4.6)
                     Assert.False(OnUI(Function() RecordTab.isRestartedByScheduleTask))

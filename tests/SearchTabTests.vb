@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Drawing
 Imports FreeMusicDownloader
 
@@ -28,15 +27,6 @@ Public Class SearchTabTests
              End Sub)
     End Sub
 
-    ''' <summary>Calls a control's own On... method, as the mouse or the keyboard does.</summary>
-    Friend Shared Sub Raise(ByVal control As Control, ByVal method As String, ByVal e As EventArgs)
-        control.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(control, {e})
-    End Sub
-
-    Friend Shared Sub ClickLink(ByVal link As LinkLabel)
-        Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
-    End Sub
-
     ''' <summary>Types the words into the search bar and presses Enter, or the search button.</summary>
     Private Shared Sub Type(ByVal words As String, ByVal pressEnter As Boolean)
         Main.mySearch1.txtKey.Text = words
@@ -60,26 +50,6 @@ Public Class SearchTabTests
         OnUI(Sub() Type(words, True))
         WaitForSearch()
     End Sub
-
-    ''' <summary>The text of the message box open now (closing it), or Nothing.</summary>
-    Private Shared Function CloseMessage() As String
-        Return OnUI(Function()
-                        Dim box As Form = Application.OpenForms.OfType(Of Tools.Msgbox)().FirstOrDefault()
-                        If box Is Nothing Then Return Nothing
-                        Dim text As String = box.Controls.OfType(Of Label)().Single().Text
-                        box.Close()
-                        Return text
-                    End Function)
-    End Function
-
-    Private Shared Function WaitForMessage() As String
-        Dim text As String = Nothing
-        WaitOnUI(Function()
-                      text = If(text, CloseMessage())
-                      Return text IsNot Nothing
-                  End Function, "a message box")
-        Return text
-    End Function
 
     ''' <summary>Drags the mouse over the panel between two of its points, as to select rows.</summary>
     Private Shared Sub Drag(ByVal panel As myPanel, ByVal from As Point, ByVal [to] As Point)
@@ -142,13 +112,13 @@ Public Class SearchTabTests
     <Fact>
     Public Sub SearchWithoutMatchShowsTheNoResultTextAndThePromptSearchesNothing()
         OnUI(Sub() Type("nothing like this", True))
-        Assert.Equal(Lang.TabSearch_NoMusic, WaitForMessage())
+        Assert.Equal(Lang.TabSearch_NoMusic, CloseMessage())
         WaitForSearch()
         Assert.Empty(Rows())
         Assert.Equal(Lang.TabSearch_SearchResults & ": 0", OnUI(Function() tabSearch.lblTotalSearchCount.Text))
         ' The box still holding its prompt asks for words instead.
         Main.BeginInvoke(New MethodInvoker(Sub() Type(Lang.commInputKeywords, True)))
-        Assert.Equal(Lang.commInputKeywords, WaitForMessage())
+        Assert.Equal(Lang.commInputKeywords, CloseMessage())
         Assert.False(OnUI(Function() tabSearch.pLoading.Visible))
     End Sub
 

@@ -22,7 +22,7 @@ Public Class VideoToMP3Tests
     Private Shared Function OpenVideoToMP3() As frmVideoToMP3
         OnUI(Sub() Main.tabControl.ChangeTab(Tab.Download, True))
         Dim item As XPExplorerBar.TaskItem = DownloadTabTests.DownloadTab.treeviewDownload.TaskItem_Video2MP3
-        Return FreeMusicDownloaderTests.ClickAndWaitFor(Of frmVideoToMP3)(AddressOf item.PerformClick)
+        Return ClickAndWaitFor(Of frmVideoToMP3)(AddressOf item.PerformClick)
     End Function
 
     ''' <summary>Adds a video page's audio to the downloads through the dialog, as a user does.</summary>
@@ -92,7 +92,7 @@ Public Class VideoToMP3Tests
             Assert.Equal(New Object() {True, "dailymotion.com", Drawing.Color.Green}, typed(url))
             ' Once the trial is over, Add asks first; leaving the reminder adds nothing.
             Trial.StartedDaysAgo(10)
-            Dim reminder As frmTrialVersionReminder = FreeMusicDownloaderTests.ClickAndWaitFor(Of frmTrialVersionReminder)(AddressOf dialog.btnAddToDownload.PerformClick)
+            Dim reminder As frmTrialVersionReminder = ClickAndWaitFor(Of frmTrialVersionReminder)(AddressOf dialog.btnAddToDownload.PerformClick)
             OnUI(AddressOf reminder.Close)
             WaitOnUI(Function() Not dialog.Visible, "the dialog to close")
             Assert.Equal(DialogResult.Cancel, dialog.DialogResult)
@@ -113,7 +113,7 @@ Public Class VideoToMP3Tests
         File.WriteAllBytes(tone, WebStandIn.Media.Tone(3, 440, "wav"))
         Dim junk As String = Path.Combine(DataFolder, "not media.mp3")
         File.WriteAllText(junk, "only text")
-        Dim converter As frmConverter = FreeMusicDownloaderTests.ClickAndWaitFor(Of frmConverter)(Main.menuAudioConverter)
+        Dim converter As frmConverter = ClickAndWaitFor(Of frmConverter)(Main.menuAudioConverter)
         Try
             Dim items As myConvertItem() = OnUI(Function()
                                                      converter.AddFiles({tone, junk})

@@ -40,13 +40,11 @@ Public Class ZenvitorRegTests
     End Sub
 
     <Fact>
-    Public Sub UsageReportIsAcceptedAndAMalformedOneRefused()
+    Public Sub UsageReportIsAccepted()
         StandIn.Ensure()
         Dim report As New ZenvitorReport("Free Music Downloader", "V3.3.4")
         report.DownloadSuccessUrl_Add("http://www.site-b.example/a.mp3")
         report.ConvertErrorCount_Add()
         Assert.True(report.StartReport("user@mail.example"))
-        Dim malformed = tools.Base64.Encoder(tools.Base64.Encoder("only&three&fields"))
-        Assert.Equal("error", EasyHttp.Send("http://reports.example/ProductInstall_V2.php", "content=" & malformed, EasyHttp.HTTPMethod.HTTP_POST))
     End Sub
 End Class

@@ -4,14 +4,14 @@ Imports System.Text.RegularExpressions
 Imports System.Web
 
 ''' <summary>
-''' Text, page and time helpers of the video page parsers.
+''' Text, page and time helpers of the video page parsers; regGet, the URL and Base64 texts hand on
+''' to LorviVio.tools.
 ''' </summary>
 Public Module Tools
 
-    ''' <summary>The first match of the pattern, trimmed; "" when none.</summary>
+    ''' <summary>The first match of the pattern (case aside), trimmed; "" when none.</summary>
     Public Function regGet(ByVal content As String, ByVal pattern As String) As String
-        If content Is Nothing Then Return ""
-        Return Regex.Match(content, pattern).Value.Trim
+        Return LorviVio.tools.GetRegExp(If(content, ""), pattern)
     End Function
 
     Public Function regGetAll(ByVal content As String, ByVal pattern As String) As ArrayList
@@ -74,11 +74,11 @@ Public Module Tools
     End Function
 
     Public Function UrlDecode(ByVal text As String) As String
-        Return HttpUtility.UrlDecode(text)
+        Return LorviVio.tools.UrlDecode(text)
     End Function
 
     Public Function UrlEncode(ByVal text As String) As String
-        Return HttpUtility.UrlEncode(text)
+        Return LorviVio.tools.UrlEncode(text)
     End Function
 
     Public Function HtmlDecode(ByVal text As String) As String
@@ -161,11 +161,11 @@ Public Module Tools
 
     Public Class Base64
         Public Shared Function Encoder(ByVal content As String) As String
-            Return Convert.ToBase64String(Encoding.UTF8.GetBytes(content))
+            Return LorviVio.tools.Base64.Encoder(content)
         End Function
 
         Public Shared Function Decoder(ByVal content As String) As String
-            Return Encoding.UTF8.GetString(Convert.FromBase64String(content.Trim))
+            Return LorviVio.tools.Base64.Decoder(content)
         End Function
     End Class
 End Module

@@ -7,7 +7,7 @@ Imports System.Threading
 Public Class frmConverter
     Inherits Form
 
-    Friend WithEvents lvConvert As New MyListView With {.View = View.Details, .FullRowSelect = True, .HideSelection = False, .AllowDrop = True,
+    Friend WithEvents lvConvert As New MyListView With {.View = View.Details, .FullRowSelect = True, .HideSelection = False,
         .Location = New Point(8, 8), .Size = New Size(620, 260), .Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom}
     Private WithEvents btnAdd As New Button With {.AutoSize = True}
     Private WithEvents btnRemove As New Button With {.AutoSize = True, .Enabled = False}
@@ -118,14 +118,6 @@ Public Class frmConverter
         Using dialog As New OpenFileDialog With {.Multiselect = True, .Filter = Config.AllMediaFilter}
             If dialog.ShowDialog(Me) = DialogResult.OK Then AddFiles(dialog.FileNames)
         End Using
-    End Sub
-
-    Private Sub lvConvert_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvConvert.DragEnter
-        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
-    End Sub
-
-    Private Sub lvConvert_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvConvert.DragDrop
-        If Not Converting() Then AddFiles(CType(e.Data.GetData(DataFormats.FileDrop), String()))
     End Sub
 
     Private Sub lvConvert_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles lvConvert.SelectedIndexChanged

@@ -6,7 +6,7 @@ Public Class myTab_Playlist
     Inherits UserControl
 
     Friend WithEvents treeviewPlaylist As New myTreeview_Playlist With {.Dock = DockStyle.Left, .Width = 133}
-    Friend WithEvents lvMusics As New MyListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True, .HideSelection = False, .AllowDrop = True}
+    Friend WithEvents lvMusics As New MyListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True, .HideSelection = False}
     Friend WithEvents radioView As New myRadioView With {.Dock = DockStyle.Fill, .Visible = False}
     Friend WithEvents menuMusic As New ContextMenuStrip
     Friend WithEvents menuPlay As New ToolStripMenuItem
@@ -113,14 +113,6 @@ Public Class myTab_Playlist
         Using dialog As New FolderBrowserDialog With {.Description = Lang.commSelectFolder}
             If dialog.ShowDialog(FindForm()) = DialogResult.OK Then AddMusics(playlist, IO.Directory.GetFiles(dialog.SelectedPath))
         End Using
-    End Sub
-
-    Private Sub lvMusics_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvMusics.DragEnter
-        If e.Data.GetDataPresent(DataFormats.FileDrop) Then e.Effect = DragDropEffects.Copy
-    End Sub
-
-    Private Sub lvMusics_DragDrop(ByVal sender As Object, ByVal e As DragEventArgs) Handles lvMusics.DragDrop
-        If CurrentPlaylist <> "" Then AddMusics(CurrentPlaylist, CType(e.Data.GetData(DataFormats.FileDrop), String()))
     End Sub
 #End Region
 

@@ -28,7 +28,7 @@ Namespace AudioOutput
 
     ''' <summary>
     ''' The play position of one piece of media: a clock that runs while playing and stops at the
-    ''' end of the media (a live stream, Duration 0, has no end).
+    ''' end of the media.
     ''' </summary>
     Friend Class Playback
         Private ReadOnly clock As New Stopwatch

@@ -1,7 +1,6 @@
 ' Stand-in for the Windows Media Player control (AxWMPLib/WMPLib, a host program's output
 ' device): it fetches the media at URL (a local path, or http through the default proxy), reads
-' its length and plays it on a clock, raising the player's state changes. A response without a
-' length is a live stream: it is read until stopped and has no end.
+' its length and plays it on a clock, raising the player's state changes.
 Imports System.ComponentModel
 Imports System.Net
 Imports System.Threading
@@ -34,7 +33,6 @@ Namespace AxWMPLib
         Friend ReadOnly clock As New Playback
         Private WithEvents endTimer As New System.Windows.Forms.Timer With {.Interval = 200}
         Private generation As Integer = 0
-        Private liveStream As IO.Stream = Nothing
         Private _url As String = ""
         Private _state As WMPLib.WMPPlayState = WMPLib.WMPPlayState.wmppsStopped
 
@@ -103,38 +101,29 @@ Namespace AxWMPLib
         ''' </summary>
         Private Sub Open(ByVal address As String, ByVal mine As Integer)
             Dim seconds As Double = -1
-            Dim stream As IO.Stream = Nothing
             Dim temp As String = Nothing
             Try
                 If IO.File.Exists(address) Then
                     seconds = MediaProbe.Duration(address)
                 Else
                     Dim response As WebResponse = WebRequest.Create(address).GetResponse()
-                    If response.ContentLength < 0 Then
-                        stream = response.GetResponseStream()
-                        seconds = 0
-                    Else
-                        temp = IO.Path.GetTempFileName()
-                        Using input As IO.Stream = response.GetResponseStream(), output As IO.Stream = IO.File.Create(temp)
-                            input.CopyTo(output)
-                        End Using
-                        response.Close()
-                        seconds = MediaProbe.Duration(temp)
-                    End If
+                    temp = IO.Path.GetTempFileName()
+                    Using input As IO.Stream = response.GetResponseStream(), output As IO.Stream = IO.File.Create(temp)
+                        input.CopyTo(output)
+                    End Using
+                    response.Close()
+                    seconds = MediaProbe.Duration(temp)
                 End If
             Catch ex As Exception
                 seconds = -1
             Finally
                 If temp IsNot Nothing Then IO.File.Delete(temp)
             End Try
-            OnOwnThread(Sub() Opened(mine, seconds, stream))
+            OnOwnThread(Sub() Opened(mine, seconds))
         End Sub
 
-        Private Sub Opened(ByVal mine As Integer, ByVal seconds As Double, ByVal stream As IO.Stream)
-            If mine <> generation OrElse _state <> WMPLib.WMPPlayState.wmppsTransitioning Then
-                If stream IsNot Nothing Then stream.Close()
-                Return
-            End If
+        Private Sub Opened(ByVal mine As Integer, ByVal seconds As Double)
+            If mine <> generation OrElse _state <> WMPLib.WMPPlayState.wmppsTransitioning Then Return
             If seconds < 0 Then
                 SetState(WMPLib.WMPPlayState.wmppsStopped)
                 Return
@@ -142,26 +131,8 @@ Namespace AxWMPLib
             clock.Reset()
             clock.Duration = seconds
             clock.Start()
-            If stream IsNot Nothing Then
-                liveStream = stream
-                Dim t As New Thread(Sub() Drain(stream, mine)) With {.IsBackground = True}
-                t.Start()
-            End If
             endTimer.Start()
             SetState(WMPLib.WMPPlayState.wmppsPlaying)
-        End Sub
-
-        ''' <summary>
-        ''' Reads a live stream as it comes; when the server ends it, the player stops.
-        ''' </summary>
-        Private Sub Drain(ByVal stream As IO.Stream, ByVal mine As Integer)
-            Dim buffer(8191) As Byte
-            Try
-                While stream.Read(buffer, 0, buffer.Length) > 0
-                End While
-            Catch ex As Exception
-            End Try
-            OnOwnThread(Sub() If mine = generation AndAlso _state <> WMPLib.WMPPlayState.wmppsStopped Then Ctlcontrols.stop())
         End Sub
 
         ''' <summary>
@@ -194,13 +165,6 @@ Namespace AxWMPLib
             generation += 1
             endTimer.Stop()
             clock.Reset()
-            If liveStream IsNot Nothing Then
-                Try
-                    liveStream.Close()
-                Catch ex As Exception
-                End Try
-                liveStream = Nothing
-            End If
             If _state <> WMPLib.WMPPlayState.wmppsStopped Then SetState(WMPLib.WMPPlayState.wmppsStopped)
         End Sub
     End Class

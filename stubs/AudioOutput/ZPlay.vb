@@ -4,12 +4,6 @@ Imports AudioOutput
 
 Namespace FreeMusicDownloader.libZPlay
     Public Enum TStreamFormat
-        sfUnknown
-        sfMp3
-        sfOgg
-        sfWav
-        sfFLAC
-        sfAac
         sfAutodetect
     End Enum
 
@@ -41,24 +35,10 @@ Namespace FreeMusicDownloader.libZPlay
         Private right As Integer = 100
 
         ''' <summary>
-        ''' The format told by the file's first bytes.
+        ''' The stand-in reads the format from the media itself as it opens it.
         ''' </summary>
         Public Function GetFileFormat(ByVal fileName As String) As TStreamFormat
-            Dim head(11) As Byte
-            Try
-                Using f As IO.FileStream = IO.File.OpenRead(fileName)
-                    f.Read(head, 0, head.Length)
-                End Using
-            Catch ex As Exception
-                Return TStreamFormat.sfUnknown
-            End Try
-            Dim text As String = System.Text.Encoding.ASCII.GetString(head)
-            If text.StartsWith("ID3") OrElse (head(0) = &HFF AndAlso (head(1) And &HE6) = &HE2) Then Return TStreamFormat.sfMp3
-            If text.StartsWith("OggS") Then Return TStreamFormat.sfOgg
-            If text.StartsWith("RIFF") Then Return TStreamFormat.sfWav
-            If text.StartsWith("fLaC") Then Return TStreamFormat.sfFLAC
-            If head(0) = &HFF AndAlso (head(1) And &HF6) = &HF0 Then Return TStreamFormat.sfAac
-            Return TStreamFormat.sfUnknown
+            Return TStreamFormat.sfAutodetect
         End Function
 
         Public Function OpenFile(ByVal fileName As String, ByVal format As TStreamFormat) As Boolean
