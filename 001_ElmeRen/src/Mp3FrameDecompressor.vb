@@ -140,9 +140,12 @@ Friend Class Mp3FrameDecompressor
         Public ReadOnly Property Version As NLayer.MpegVersion Implements NLayer.IMpegFrame.Version
             Get
                 Select Case frame.MpegVersion
-                    Case MpegVersion.Version1 : Return NLayer.MpegVersion.Version1
-                    Case MpegVersion.Version2 : Return NLayer.MpegVersion.Version2
-                    Case Else : Return NLayer.MpegVersion.Version25
+                    Case MpegVersion.Version1
+                        Return NLayer.MpegVersion.Version1
+                    Case MpegVersion.Version2
+                        Return NLayer.MpegVersion.Version2
+                    Case Else
+                        Return NLayer.MpegVersion.Version25
                 End Select
             End Get
         End Property

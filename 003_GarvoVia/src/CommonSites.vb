@@ -1,57 +1,167 @@
 ' The video sites whose pages take the common form (see PageVideo), each under the name that
 ' GarvoVia.GetInfo calls.
-Class _4tube_com : Inherits PageVideo : End Class
-Class AVHere : Inherits PageVideo : End Class
-Class Bangbros : Inherits PageVideo : End Class
-Class beeg : Inherits PageVideo : End Class
-Class bild_de : Inherits PageVideo : End Class
-Class Blip : Inherits PageVideo : End Class
-Class Break : Inherits PageVideo : End Class
-Class bundesliga_de : Inherits PageVideo : End Class
-Class canalplus : Inherits PageVideo : End Class
-Class clipfish_de : Inherits PageVideo : End Class
-Class cliphunter : Inherits PageVideo : End Class
-Class CNN : Inherits PageVideo : End Class
-Class cntv_cn : Inherits PageVideo : End Class
-Class cspanVideo : Inherits PageVideo : End Class
-Class CurrentTV : Inherits PageVideo : End Class
-Class Daturaonline : Inherits PageVideo : End Class
-Class DocsGoogleCom : Inherits PageVideo : End Class
-Class DotSub : Inherits PageVideo : End Class
-Class drtuber : Inherits PageVideo : End Class
-Class ehow : Inherits PageVideo : End Class
-Class Empflix : Inherits PageVideo : End Class
-Class ExtremeTube : Inherits PageVideo : End Class
-Class GayTube : Inherits PageVideo : End Class
-Class jizzhut : Inherits PageVideo : End Class
-Class KoosTube : Inherits PageVideo : End Class
-Class LubeTube : Inherits PageVideo : End Class
-Class mofosex : Inherits PageVideo : End Class
-Class MoviesAnd : Inherits PageVideo : End Class
-Class porn : Inherits PageVideo : End Class
-Class PornCor : Inherits PageVideo : End Class
-Class pornerbros : Inherits PageVideo : End Class
-Class Pornfish : Inherits PageVideo : End Class
-Class PornoTube : Inherits PageVideo : End Class
-Class PornRabbit : Inherits PageVideo : End Class
-Class porntube_com : Inherits PageVideo : End Class
-Class RedTube : Inherits PageVideo : End Class
-Class SexTube : Inherits PageVideo : End Class
-Class Shufuni : Inherits PageVideo : End Class
-Class spankwire : Inherits PageVideo : End Class
-Class sunporno : Inherits PageVideo : End Class
-Class TimTube : Inherits PageVideo : End Class
-Class TnAflix : Inherits PageVideo : End Class
-Class vid2c_com : Inherits PageVideo : End Class
-Class xBurro : Inherits PageVideo : End Class
-Class Xhamster : Inherits PageVideo : End Class
-Class XTube : Inherits PageVideo : End Class
-Class XVideohost : Inherits PageVideo : End Class
-Class Xvideos_XNXX : Inherits PageVideo : End Class
-Class xxxbunker : Inherits PageVideo : End Class
-Class XXXStash : Inherits PageVideo : End Class
-Class xxxtube : Inherits PageVideo : End Class
-Class YouJizz : Inherits PageVideo : End Class
-Class Youporn : Inherits PageVideo : End Class
-Class YourPornTube : Inherits PageVideo : End Class
-Class yuvutu : Inherits PageVideo : End Class
+Class _4tube_com
+    Inherits PageVideo
+End Class
+Class AVHere
+    Inherits PageVideo
+End Class
+Class Bangbros
+    Inherits PageVideo
+End Class
+Class beeg
+    Inherits PageVideo
+End Class
+Class bild_de
+    Inherits PageVideo
+End Class
+Class Blip
+    Inherits PageVideo
+End Class
+Class Break
+    Inherits PageVideo
+End Class
+Class bundesliga_de
+    Inherits PageVideo
+End Class
+Class canalplus
+    Inherits PageVideo
+End Class
+Class clipfish_de
+    Inherits PageVideo
+End Class
+Class cliphunter
+    Inherits PageVideo
+End Class
+Class CNN
+    Inherits PageVideo
+End Class
+Class cntv_cn
+    Inherits PageVideo
+End Class
+Class cspanVideo
+    Inherits PageVideo
+End Class
+Class CurrentTV
+    Inherits PageVideo
+End Class
+Class Daturaonline
+    Inherits PageVideo
+End Class
+Class DocsGoogleCom
+    Inherits PageVideo
+End Class
+Class DotSub
+    Inherits PageVideo
+End Class
+Class drtuber
+    Inherits PageVideo
+End Class
+Class ehow
+    Inherits PageVideo
+End Class
+Class Empflix
+    Inherits PageVideo
+End Class
+Class ExtremeTube
+    Inherits PageVideo
+End Class
+Class GayTube
+    Inherits PageVideo
+End Class
+Class jizzhut
+    Inherits PageVideo
+End Class
+Class KoosTube
+    Inherits PageVideo
+End Class
+Class LubeTube
+    Inherits PageVideo
+End Class
+Class mofosex
+    Inherits PageVideo
+End Class
+Class MoviesAnd
+    Inherits PageVideo
+End Class
+Class porn
+    Inherits PageVideo
+End Class
+Class PornCor
+    Inherits PageVideo
+End Class
+Class pornerbros
+    Inherits PageVideo
+End Class
+Class Pornfish
+    Inherits PageVideo
+End Class
+Class PornoTube
+    Inherits PageVideo
+End Class
+Class PornRabbit
+    Inherits PageVideo
+End Class
+Class porntube_com
+    Inherits PageVideo
+End Class
+Class RedTube
+    Inherits PageVideo
+End Class
+Class SexTube
+    Inherits PageVideo
+End Class
+Class Shufuni
+    Inherits PageVideo
+End Class
+Class spankwire
+    Inherits PageVideo
+End Class
+Class sunporno
+    Inherits PageVideo
+End Class
+Class TimTube
+    Inherits PageVideo
+End Class
+Class TnAflix
+    Inherits PageVideo
+End Class
+Class vid2c_com
+    Inherits PageVideo
+End Class
+Class xBurro
+    Inherits PageVideo
+End Class
+Class Xhamster
+    Inherits PageVideo
+End Class
+Class XTube
+    Inherits PageVideo
+End Class
+Class XVideohost
+    Inherits PageVideo
+End Class
+Class Xvideos_XNXX
+    Inherits PageVideo
+End Class
+Class xxxbunker
+    Inherits PageVideo
+End Class
+Class XXXStash
+    Inherits PageVideo
+End Class
+Class xxxtube
+    Inherits PageVideo
+End Class
+Class YouJizz
+    Inherits PageVideo
+End Class
+Class Youporn
+    Inherits PageVideo
+End Class
+Class YourPornTube
+    Inherits PageVideo
+End Class
+Class yuvutu
+    Inherits PageVideo
+End Class

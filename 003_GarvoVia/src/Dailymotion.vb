@@ -26,7 +26,10 @@ Public Class Dailymotion
         Public Shared Function getVideoUrlFromHtml(ByVal html As String) As String
             Dim urls As VideoInfo.Dailymotion = getUrls(html)
             If urls Is Nothing Then Return ""
-            Return {urls.hd1080URL, urls.hd720URL, urls.hqURL, urls.sdURL, urls.ldURL}.FirstOrDefault(Function(u) u <> "")
+            For Each u As String In New String() {urls.hd1080URL, urls.hd720URL, urls.hqURL, urls.sdURL, urls.ldURL}
+                If u <> "" Then Return u
+            Next
+            Return ""
         End Function
     End Class
 
@@ -38,8 +41,19 @@ Public Class Dailymotion
         If json = "" Then Return Nothing
         Dim qualities As JToken = JObject.Parse(json)("qualities")
         If qualities Is Nothing Then Return Nothing
-        Dim link = Function(height As String) If(qualities(height) Is Nothing, "", CStr(qualities(height)(0)("url")))
-        Return New VideoInfo.Dailymotion With {.ldURL = link("240"), .sdURL = link("380"), .hqURL = link("480"), .hd720URL = link("720"), .hd1080URL = link("1080")}
+        Dim urls As New VideoInfo.Dailymotion
+        urls.ldURL = qualityUrl(qualities, "240")
+        urls.sdURL = qualityUrl(qualities, "380")
+        urls.hqURL = qualityUrl(qualities, "480")
+        urls.hd720URL = qualityUrl(qualities, "720")
+        urls.hd1080URL = qualityUrl(qualities, "1080")
+        Return urls
+    End Function
+
+    ''' <summary>The first link of the quality of that height, "" when the page has none.</summary>
+    Private Shared Function qualityUrl(ByVal qualities As JToken, ByVal height As String) As String
+        If qualities(height) Is Nothing Then Return ""
+        Return CStr(qualities(height)(0)("url"))
     End Function
 
     Public Shared Function getInfo(ByVal url As String) As VideoInfo

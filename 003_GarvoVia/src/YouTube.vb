@@ -38,6 +38,48 @@ Public Class YouTube
         Return formats
     End Function
 
+    ''' <summary>Keeps the link in the property of its itag; an itag without one is only listed.</summary>
+    Private Shared Sub setItagUrl(ByVal urls As VideoInfo.YouTube, ByVal itag As String, ByVal url As String)
+        Select Case itag
+            Case "38"
+                urls.itag38_HD_3072p = url
+            Case "37"
+                urls.itag37_HD_1080P = url
+            Case "22"
+                urls.itag22_HD_720P = url
+            Case "18"
+                urls.itag18_MP4 = url
+            Case "46"
+                urls.itag46_WEBM_1080P = url
+            Case "45"
+                urls.itag45_WEBM_720P = url
+            Case "44"
+                urls.itag44_WEBM_480P = url
+            Case "43"
+                urls.itag43_WEBM_360p = url
+            Case "35"
+                urls.itag35_FLV_480P = url
+            Case "34"
+                urls.itag34_FLV_360P = url
+            Case "6"
+                urls.itag6_FLV_270P = url
+            Case "5"
+                urls.itag5_FLV_240P = url
+            Case "36"
+                urls.itag36_3GP_240P = url
+            Case "17"
+                urls.itag17_3GP_144P = url
+            Case "85"
+                urls.itag85_3D_1080P = url
+            Case "84"
+                urls.itag84_3D_720P = url
+            Case "83"
+                urls.itag83_3D_480P = url
+            Case "82"
+                urls.itag82_3D_360P = url
+        End Select
+    End Sub
+
     Public Shared Function GetInfo(ByVal url As String) As VideoInfo
         Dim vidInfo As New VideoInfo
         Try
@@ -53,7 +95,10 @@ Public Class YouTube
             Dim formats As List(Of NameValueCollection) = getFormats(html)
             If formats.Count = 0 Then
                 RaiseEvent needLogin(url)
-                If info.keptPage(url) <> "" Then html = info.keptPage(url) : formats = getFormats(html)
+                If info.keptPage(url) <> "" Then
+                    html = info.keptPage(url)
+                    formats = getFormats(html)
+                End If
             End If
             PageVideo.ReadTitleAndImage(html, vidInfo)
             vidInfo.Title = vidInfo.Title.Replace(" - YouTube", "")
@@ -64,8 +109,7 @@ Public Class YouTube
             Dim urls As New VideoInfo.YouTube
             For Each format As NameValueCollection In formats
                 urls.itags.Add(format("itag"))
-                Dim holder As Reflection.PropertyInfo = GetType(VideoInfo.YouTube).GetProperties().FirstOrDefault(Function(p) p.Name.StartsWith("itag" & format("itag") & "_"))
-                If holder IsNot Nothing Then holder.SetValue(urls, format("url"))
+                setItagUrl(urls, format("itag"), format("url"))
             Next
             vidInfo.YouTubeVideoUrls = urls
             PageVideo.SetLink(vidInfo, formats(0)("url"), If(formats(0)("type"), ""))
