@@ -5,59 +5,25 @@ Imports System.Threading
 ''' files of the chosen format and bitrate in the conversion folder.
 ''' </summary>
 Public Class frmConverter
-    Inherits Form
-
-    Friend WithEvents lvConvert As New MyListView With {.View = View.Details, .FullRowSelect = True, .HideSelection = False,
-        .Location = New Point(8, 8), .Size = New Size(620, 260), .Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom}
-    Private WithEvents btnAdd As New Button With {.AutoSize = True}
-    Private WithEvents btnRemove As New Button With {.AutoSize = True, .Enabled = False}
-    Private WithEvents btnClear As New Button With {.AutoSize = True}
-    Private ReadOnly lblFormat As New Label With {.AutoSize = True}
-    Friend WithEvents cbFormat As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 70}
-    Friend ReadOnly cbBitrate As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 90}
-    Private ReadOnly lblOutput As New Label With {.AutoSize = True}
-    Private ReadOnly txtOutput As New TextBox With {.Width = 290}
-    Private WithEvents btnBrowse As New Button With {.AutoSize = True, .Text = "..."}
-    Private WithEvents btnOpenFolder As New Button With {.AutoSize = True}
-    Friend WithEvents btnStart As New Button With {.AutoSize = True, .Enabled = False}
-    Private WithEvents btnClose As New Button With {.AutoSize = True}
 
     Private worker As Thread = Nothing
     Private converter As VideoToMP3.Converter = Nothing
     Private stopped As Boolean = False
+    Private convertItems As myConvertItem() = Nothing
 
     ''' <summary>
     ''' Opens the converter with files in its list (Nothing for none).
     ''' </summary>
     Public Sub New(ByVal files As ArrayList)
+        InitializeComponent()
         Icon = My.Resources.logo
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(636, 370)
-        MinimumSize = New Size(560, 300)
-        Font = New Font("Tahoma", 8.25!)
-        Dim images As New ImageList With {.ColorDepth = ColorDepth.Depth32Bit}
+        Dim images As New ImageList
+        images.ColorDepth = ColorDepth.Depth32Bit
         images.Images.Add("convert_converting.png", My.Resources.convertting)
         images.Images.Add("convert_complete.png", My.Resources.download_complete)
         images.Images.Add("convert_error.png", My.Resources.error_small)
         images.Images.Add("convert_wait.png", My.Resources.download_waiting)
         lvConvert.SmallImageList = images
-        For Each width As Integer In {30, 260, 80, 80, 150}
-            lvConvert.Columns.Add("", width)
-        Next
-        Dim bottom As AnchorStyles = AnchorStyles.Bottom Or AnchorStyles.Left
-        For Each c As Control In New Control() {btnAdd, btnRemove, btnClear}
-            c.Top = 276 : c.Anchor = bottom
-        Next
-        For Each c As Control In New Control() {lblFormat, cbFormat, cbBitrate}
-            c.Top = 308 : c.Anchor = bottom
-        Next
-        For Each c As Control In New Control() {lblOutput, txtOutput, btnBrowse, btnOpenFolder}
-            c.Top = 338 : c.Anchor = bottom
-        Next
-        btnStart.Top = 276 : btnStart.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
-        btnClose.Top = 336 : btnClose.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
-        btnAdd.Left = 8 : lblFormat.Left = 8 : lblOutput.Left = 8
-        Controls.AddRange(New Control() {lvConvert, btnAdd, btnRemove, btnClear, lblFormat, cbFormat, cbBitrate, lblOutput, txtOutput, btnBrowse, btnOpenFolder, btnStart, btnClose})
         cbFormat.Items.AddRange(Config.All_ConvertOutputFormat)
         For Each br As Integer In Config.All_MP3_Supported_Bitrate
             cbBitrate.Items.Add(String.Format("{0} Kbps", br))
@@ -66,7 +32,7 @@ Public Class frmConverter
         cbFormat.SelectedIndex = 0
         txtOutput.Text = Config.Convert_OutputFolder
         ChangeLanguageText()
-        If files IsNot Nothing Then AddFiles(files.Cast(Of String))
+        If files IsNot Nothing Then AddFiles(CType(files.ToArray(GetType(String)), String()))
     End Sub
 
     Public Sub ChangeLanguageText()
@@ -105,7 +71,7 @@ Public Class frmConverter
         Dim media As String() = Config.AllMediaFilter.Split("|"c)(1).Split(";"c)
         For Each f As String In files
             If Not IO.File.Exists(f) Then Continue For
-            If media.Contains("*" & IO.Path.GetExtension(f).ToLower()) Then
+            If Array.IndexOf(media, "*" & IO.Path.GetExtension(f).ToLower()) >= 0 Then
                 lvConvert.Items.Add(New myConvertItem(f))
             Else
                 Msgbox.Show(Lang.commFileIncorrect.Replace("[#FileName#]", f), MsgBoxStyle.Critical, Me, False)
@@ -115,7 +81,9 @@ Public Class frmConverter
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnAdd.Click
-        Using dialog As New OpenFileDialog With {.Multiselect = True, .Filter = Config.AllMediaFilter}
+        Using dialog As New OpenFileDialog
+            dialog.Multiselect = True
+            dialog.Filter = Config.AllMediaFilter
             If dialog.ShowDialog(Me) = DialogResult.OK Then AddFiles(dialog.FileNames)
         End Using
     End Sub
@@ -125,7 +93,9 @@ Public Class frmConverter
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRemove.Click
-        For Each item As ListViewItem In lvConvert.SelectedItems.Cast(Of ListViewItem).ToArray()
+        Dim items(lvConvert.SelectedItems.Count - 1) As ListViewItem
+        lvConvert.SelectedItems.CopyTo(items, 0)
+        For Each item As ListViewItem In items
             lvConvert.Items.Remove(item)
         Next
         btnStart.Enabled = lvConvert.Items.Count > 0
@@ -145,7 +115,9 @@ Public Class frmConverter
     End Sub
 
     Private Sub btnBrowse_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnBrowse.Click
-        Using dialog As New FolderBrowserDialog With {.Description = Lang.commSelectFolder, .SelectedPath = txtOutput.Text}
+        Using dialog As New FolderBrowserDialog
+            dialog.Description = Lang.commSelectFolder
+            dialog.SelectedPath = txtOutput.Text
             If dialog.ShowDialog(Me) = DialogResult.OK Then txtOutput.Text = dialog.SelectedPath
         End Using
     End Sub
@@ -169,7 +141,8 @@ Public Class frmConverter
         Config.Convert_OutputFolder = txtOutput.Text.Trim()
         Dim format As VideoToMP3.ConvertToAudioFormat = CType(cbFormat.SelectedIndex, VideoToMP3.ConvertToAudioFormat)
         Dim bitrate As Integer = Config.All_MP3_Supported_Bitrate(Math.Max(0, cbBitrate.SelectedIndex))
-        Dim items As myConvertItem() = lvConvert.Items.Cast(Of myConvertItem).ToArray()
+        Dim items(lvConvert.Items.Count - 1) As myConvertItem
+        lvConvert.Items.CopyTo(items, 0)
         For Each item As myConvertItem In items
             With item.VideoToMP3Info
                 .OutputFormat = format
@@ -180,13 +153,15 @@ Public Class frmConverter
             item.ConvertStatus = VideoToMP3.ConvertStatus.Waitting
         Next
         stopped = False
-        worker = New Thread(Sub() ConvertAll(items)) With {.IsBackground = True}
+        convertItems = items
+        worker = New Thread(AddressOf ConvertAll)
+        worker.IsBackground = True
         worker.Start()
         ChangeLanguageText()
     End Sub
 
-    Private Sub ConvertAll(ByVal items As myConvertItem())
-        For Each item As myConvertItem In items
+    Private Sub ConvertAll()
+        For Each item As myConvertItem In convertItems
             If stopped Then Exit For
             converter = New VideoToMP3.Converter(item)
             converter.StartConvert()
