@@ -3,32 +3,14 @@
 ''' the job, only after five seconds. Registering here also goes on.
 ''' </summary>
 Public Class frmTrialVersionReminder
-    Inherits Form
 
     Private Const WaitSeconds As Integer = 5
 
-    Private ReadOnly lblLimitations As New Label With {.AutoSize = True, .Location = New Point(16, 14), .Font = New Font("Tahoma", 8.25!, FontStyle.Bold)}
-    Private ReadOnly lblLines As New Label With {.AutoSize = True, .Location = New Point(16, 38)}
-    Private WithEvents llLearnMore As New LinkLabel With {.AutoSize = True, .Location = New Point(16, 100)}
-    Private WithEvents btnOK As New Button With {.AutoSize = True, .Top = 130}
-    Private WithEvents btnRegister As New Button With {.AutoSize = True, .Top = 130}
-    Private WithEvents btnCancel As New Button With {.AutoSize = True, .Top = 130, .DialogResult = DialogResult.Cancel}
-    Private WithEvents countDown As New Timer With {.Interval = 1000}
     Private secondsLeft As Integer = WaitSeconds
 
     Public Sub New()
+        InitializeComponent()
         Icon = My.Resources.logo
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(420, 170)
-        Font = New Font("Tahoma", 8.25!)
-        Controls.AddRange(New Control() {lblLimitations, lblLines, llLearnMore, btnOK, btnRegister, btnCancel})
-        CancelButton = btnCancel
-        ' The buttons line up leftwards from Cancel's place at the right edge.
-        btnCancel.Left = ClientSize.Width - btnCancel.Width - 12
     End Sub
 
     Private Sub frmTrialVersionReminder_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
@@ -49,6 +31,7 @@ Public Class frmTrialVersionReminder
     Private Sub ShowCountDown()
         btnOK.Enabled = secondsLeft <= 0
         btnOK.Text = If(secondsLeft > 0, String.Format("{0} ({1})", Lang.btnOK, secondsLeft), Lang.btnOK)
+        ' The buttons line up leftwards from Cancel's place at the right edge.
         Lang.Layout.Align2RightWindow(Me, btnCancel, btnOK, btnRegister, Nothing, Nothing)
     End Sub
 
