@@ -3,17 +3,15 @@
 ''' cover picture.
 ''' </summary>
 Public Class ctl_id3Tag
-    Inherits UserControl
 
-    Private ReadOnly labels As Label() = Enumerable.Range(0, 5).Select(Function(i) New Label With {.AutoSize = True, .Location = New Point(0, 6 + i * 28)}).ToArray()
-    Private ReadOnly boxes As TextBox() = Enumerable.Range(0, 5).Select(Function(i) New TextBox With {.ReadOnly = True, .Location = New Point(60, 3 + i * 28), .Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right}).ToArray()
-    Private ReadOnly picCover As New PictureBox With {.Location = New Point(0, 148), .Size = New Size(160, 160), .SizeMode = PictureBoxSizeMode.Zoom, .BorderStyle = BorderStyle.FixedSingle}
+    Private labels As Label()
+    Private boxes As TextBox()
     Private _item As myMusicID3Item = Nothing
 
     Public Sub New()
-        Controls.AddRange(labels)
-        Controls.AddRange(boxes)
-        Controls.Add(picCover)
+        InitializeComponent()
+        labels = New Label() {lblTitle, lblArtist, lblAlbum, lblYear, lblGenre}
+        boxes = New TextBox() {txtTitle, txtArtist, txtAlbum, txtYear, txtGenre}
         ChangeLanguageText()
     End Sub
 
@@ -33,7 +31,11 @@ Public Class ctl_id3Tag
         For i As Integer = 0 To 4
             labels(i).Text = texts(i) & ":"
         Next
-        Dim left As Integer = labels.Max(Function(l) l.Right) + 5
+        Dim left As Integer = 0
+        For Each l As Label In labels
+            left = Math.Max(left, l.Right)
+        Next
+        left += 5
         For Each box As TextBox In boxes
             box.Left = left
             box.Width = Math.Max(20, Width - left - 2)
