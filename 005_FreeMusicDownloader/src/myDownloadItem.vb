@@ -8,18 +8,9 @@ Imports System.Threading
 ''' status and links to start or pause, remove, play and open its folder.
 ''' </summary>
 Public Class myDownloadItem
-    Inherits UserControl
 
     Public Event eventStatusChanged(ByVal item As myDownloadItem)
     Public Event eventRemove(ByVal item As myDownloadItem)
-
-    Private ReadOnly lblTitle As New Label With {.AutoSize = False, .AutoEllipsis = True, .Location = New Point(8, 4), .Height = 16}
-    Private ReadOnly progress As New ProgressBar With {.Location = New Point(8, 22), .Height = 10, .Maximum = 1000}
-    Private ReadOnly lblStatus As New Label With {.AutoSize = False, .AutoEllipsis = True, .Location = New Point(8, 35), .Height = 15, .ForeColor = Color.Gray}
-    Private WithEvents llStart As New LinkLabel With {.AutoSize = True}
-    Private WithEvents llRemove As New LinkLabel With {.AutoSize = True}
-    Private WithEvents llOpen As New LinkLabel With {.AutoSize = True}
-    Private WithEvents refreshTimer As New System.Windows.Forms.Timer With {.Interval = 500}
 
     Private ReadOnly logText As New System.Text.StringBuilder
     Private worker As Thread = Nothing
@@ -30,17 +21,13 @@ Public Class myDownloadItem
     Private _status As DownloadStatus = DownloadStatus.Waitting
 
     Public Sub New(ByVal url As String, ByVal fileUrl As String, ByVal title As String, ByVal p As Panel)
+        InitializeComponent()
         linkUrl = url
         Me.fileUrl = fileUrl
         Me.Title = title
-        Height = 54
-        Font = New Font("Tahoma", 8.25!)
-        BackColor = Color.White
         lblTitle.Text = title
-        lblTitle.ForeColor = Color.FromArgb(37, 128, 190)
         llRemove.Text = Lang.btnRemove
         llOpen.Text = Lang.btnOpenFolder
-        Controls.AddRange(New Control() {lblTitle, progress, lblStatus, llStart, llRemove, llOpen})
         ShowStatus()
         ' The row's handle, made on the window's thread now, takes its status changes there from
         ' the download's thread, also while its tab has not been shown yet.
@@ -111,12 +98,18 @@ Public Class myDownloadItem
     Private Sub ShowStatus()
         Dim text As String
         Select Case _status
-            Case DownloadStatus.Downloading : text = Lang.TabDownload_Downloading
-            Case DownloadStatus.Paused : text = Lang.TabRecord_StatusPaused
-            Case DownloadStatus.Converting : text = Lang.commConverting
-            Case DownloadStatus.Complete : text = Lang.commCompleted
-            Case DownloadStatus.Error : text = Lang.commFileIncorrect.Replace("[#FileName#]", Title)
-            Case Else : text = Lang.commPreparing
+            Case DownloadStatus.Downloading
+                text = Lang.TabDownload_Downloading
+            Case DownloadStatus.Paused
+                text = Lang.TabRecord_StatusPaused
+            Case DownloadStatus.Converting
+                text = Lang.commConverting
+            Case DownloadStatus.Complete
+                text = Lang.commCompleted
+            Case DownloadStatus.Error
+                text = Lang.commFileIncorrect.Replace("[#FileName#]", Title)
+            Case Else
+                text = Lang.commPreparing
         End Select
         If TotalSize > 0 Then
             progress.Value = CInt(Math.Min(1000, DownloadSize * 1000 \ TotalSize))
@@ -156,7 +149,8 @@ Public Class myDownloadItem
         stopping = False
         Queued = False
         DownloadStatus = DownloadStatus.Downloading
-        worker = New Thread(AddressOf Work) With {.IsBackground = True}
+        worker = New Thread(AddressOf Work)
+        worker.IsBackground = True
         worker.Start()
     End Sub
 
@@ -200,7 +194,8 @@ Public Class myDownloadItem
     ''' A finished download of an earlier session, as the download history keeps it.
     ''' </summary>
     Friend Shared Function FromHistory(ByVal done As DownloadTask.DownloadInfo, ByVal p As Panel) As myDownloadItem
-        Dim d As New myDownloadItem("", "", IO.Path.GetFileNameWithoutExtension(done.path), p) With {.FullName = done.path}
+        Dim d As New myDownloadItem("", "", IO.Path.GetFileNameWithoutExtension(done.path), p)
+        d.FullName = done.path
         d.TotalSize = New IO.FileInfo(done.path).Length
         d.DownloadSize = d.TotalSize
         d._status = DownloadStatus.Complete
