@@ -3,24 +3,15 @@
 ''' open its folder. A click selects it (the player plays the selected recordings first).
 ''' </summary>
 Public Class myRecordingItem
-    Inherits UserControl
 
-    Private ReadOnly lblName As New Label With {.AutoSize = False, .AutoEllipsis = True, .Location = New Point(8, 5), .Height = 16}
-    Private ReadOnly lblInfo As New Label With {.AutoSize = False, .Location = New Point(8, 23), .Height = 15, .ForeColor = Color.Gray}
-    Friend WithEvents llPlay As New LinkLabel With {.AutoSize = True}
-    Private WithEvents llOpen As New LinkLabel With {.AutoSize = True}
     Private _status As RecordingStatus = RecordingStatus.Recording
     Private _selected As Boolean = False
 
     Public Sub New(ByVal fileName As String)
+        InitializeComponent()
         FullName = fileName
-        Height = 42
         Dock = DockStyle.Top
-        Font = New Font("Tahoma", 8.25!)
-        BackColor = Color.White
         lblName.Text = IO.Path.GetFileName(fileName)
-        lblName.ForeColor = Color.FromArgb(37, 128, 190)
-        Controls.AddRange(New Control() {lblName, lblInfo, llPlay, llOpen})
         For Each c As Control In Controls
             AddHandler c.Click, AddressOf Item_Click
         Next
@@ -66,10 +57,14 @@ Public Class myRecordingItem
     Public Sub ChangeLanguageText()
         Dim state As String
         Select Case _status
-            Case RecordingStatus.Recording : state = Lang.TabRecord_StatusRecording
-            Case RecordingStatus.Paused : state = Lang.TabRecord_StatusPaused
-            Case RecordingStatus.Completed : state = Lang.commCompleted
-            Case Else : state = Lang.TabRecord_StatusIdle
+            Case RecordingStatus.Recording
+                state = Lang.TabRecord_StatusRecording
+            Case RecordingStatus.Paused
+                state = Lang.TabRecord_StatusPaused
+            Case RecordingStatus.Completed
+                state = Lang.commCompleted
+            Case Else
+                state = Lang.TabRecord_StatusIdle
         End Select
         lblInfo.Text = Tools.GetDuration(CLng(Duration.TotalSeconds)) & "   " & state
         llPlay.Text = Lang.btnPlay
