@@ -5,29 +5,25 @@ Imports GarvoVia.ZenvitorMP3
 ''' listen to it and to download it.
 ''' </summary>
 Public Class mySearchItem
-    Inherits UserControl
 
     Public Event eventDownloadSearchItem(ByVal item As mySearchItem)
     Public Event eventListenSearchItem(ByVal item As mySearchItem)
     Public Event eventCheckedChanged(ByVal item As mySearchItem)
 
-    Private WithEvents ckChecked As New CheckBox With {.AutoSize = True, .Location = New Point(6, 12)}
-    Friend WithEvents lblTitle As New Label With {.AutoSize = False, .AutoEllipsis = True, .Location = New Point(26, 4), .Height = 17}
-    Private ReadOnly lblInfo As New Label With {.AutoSize = False, .Location = New Point(26, 22), .Height = 15, .ForeColor = Color.Gray}
-    Friend WithEvents llListen As New LinkLabel With {.AutoSize = True}
-    Friend WithEvents llDownload As New LinkLabel With {.AutoSize = True}
-
     Public Sub New(ByVal info As Mp3Info)
+        InitializeComponent()
         MP3SearchInfo = info
-        Height = 42
         Dock = DockStyle.Top
-        Font = New Font("Tahoma", 8.25!)
         lblTitle.Text = info.Title
-        lblTitle.ForeColor = Color.FromArgb(37, 128, 190)
-        lblInfo.Text = String.Join("   ", New String() {info.Duration, info.Size, info.Bitrate}.Where(Function(s) s <> ""))
+        Dim text As String = ""
+        For Each s As String In New String() {info.Duration, info.Size, info.Bitrate}
+            If s = "" Then Continue For
+            If text <> "" Then text &= "   "
+            text &= s
+        Next
+        lblInfo.Text = text
         llListen.Text = Lang.TabSearch_Audition
         llDownload.Text = Lang.TabSearch_AddToDownload
-        Controls.AddRange(New Control() {ckChecked, lblTitle, lblInfo, llListen, llDownload})
     End Sub
 
     Public ReadOnly Property MP3SearchInfo As Mp3Info
