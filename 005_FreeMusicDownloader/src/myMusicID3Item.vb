@@ -28,7 +28,7 @@ Public Class myMusicID3Item
         For i As Integer = 1 To 6
             SubItems.Add("")
         Next
-        canAdded = IO.File.Exists(file) AndAlso {".mp3", ".aac"}.Contains(IO.Path.GetExtension(file).ToLower())
+        canAdded = IO.File.Exists(file) AndAlso Array.IndexOf(New String() {".mp3", ".aac"}, IO.Path.GetExtension(file).ToLower()) >= 0
         If Not canAdded Then Return
         SubItems(1).Text = MediaInfo.getMediaInfo(file).duration
         Tags = AudioIdentify.get_tags_from_File(file)
@@ -50,11 +50,16 @@ Public Class myMusicID3Item
         Set(ByVal value As actionStatus)
             _status = value
             Select Case value
-                Case actionStatus.identifying : ImageKey = "loading0.png"
-                Case actionStatus.success : ImageKey = "statusSuccess.png"
-                Case actionStatus.notFound : ImageKey = "statusWarning.png"
-                Case actionStatus.error : ImageKey = "statusError.png"
-                Case Else : ImageKey = ""
+                Case actionStatus.identifying
+                    ImageKey = "loading0.png"
+                Case actionStatus.success
+                    ImageKey = "statusSuccess.png"
+                Case actionStatus.notFound
+                    ImageKey = "statusWarning.png"
+                Case actionStatus.error
+                    ImageKey = "statusError.png"
+                Case Else
+                    ImageKey = ""
             End Select
         End Set
     End Property
