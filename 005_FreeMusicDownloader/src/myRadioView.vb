@@ -9,18 +9,6 @@ Imports System.Text.RegularExpressions
 ''' station once its stream address is found.
 ''' </summary>
 Public Class myRadioView
-    Inherits UserControl
-
-    Friend WithEvents cbGenre As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 150, .DisplayMember = "Name"}
-    Friend WithEvents llFavorites As New LinkLabel With {.AutoSize = True, .Margin = New Padding(6, 6, 3, 0)}
-    Private ReadOnly pTop As New FlowLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True}
-    Friend ReadOnly pSearch As New FlowLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True}
-    Friend ReadOnly pPages As New FlowLayoutPanel With {.Dock = DockStyle.Top, .AutoSize = True}
-    Friend ReadOnly lblStatus As New Label With {.AutoSize = True, .Margin = New Padding(4, 3, 8, 0)}
-    Friend WithEvents lvStations As New ListView With {.View = View.Details, .FullRowSelect = True, .HideSelection = False, .Dock = DockStyle.Fill}
-    Private WithEvents menuStation As New ContextMenuStrip
-    Friend WithEvents menuListen As New ToolStripMenuItem
-    Friend WithEvents menuFavorite As New ToolStripMenuItem
 
     Private showingFavorites As Boolean = False
     Private loaded As Boolean = False
@@ -34,21 +22,48 @@ Public Class myRadioView
     Public Property CurrentGenre As String = ""
 
     Public Sub New()
-        lvStations.Columns.Add("", 170)
-        lvStations.Columns.Add("", 90)
-        lvStations.Columns.Add("", 200)
-        menuStation.Items.AddRange(New ToolStripItem() {menuListen, menuFavorite})
-        lvStations.ContextMenuStrip = menuStation
-        pTop.Controls.AddRange(New Control() {cbGenre, llFavorites})
-        ' Docked from the last added: the genres on top, then the search form, the page links, the stations.
-        Controls.AddRange(New Control() {lvStations, pPages, pSearch, pTop})
+        InitializeComponent()
         AddHandler Radio.Listen.eventGetRadioStreamUrlCompleted, AddressOf StreamUrlFound
-        AddHandler Radio.eventInitGenreCompleted, Sub(html) OnUIThread(Sub() ShowGenres(html))
-        AddHandler Radio.eventInitSearchCompleted, Sub(html) OnUIThread(Sub() ShowSearchForm(html))
+        AddHandler Radio.eventInitGenreCompleted, AddressOf InitGenreCompleted
+        AddHandler Radio.eventInitSearchCompleted, AddressOf InitSearchCompleted
     End Sub
 
-    Private Sub OnUIThread(ByVal action As Action)
-        If IsHandleCreated Then BeginInvoke(action)
+    Private Sub InitGenreCompleted(ByVal html As String)
+        OnUIThread("show_genres", html)
+    End Sub
+
+    Private Sub InitSearchCompleted(ByVal html As String)
+        OnUIThread("show_search_form", html)
+    End Sub
+
+    Private Sub OnUIThread(ByVal ActionType As String, ByVal Args As Object)
+        If IsHandleCreated Then BeginInvoke(DoSomething, ActionType, Args)
+    End Sub
+
+    ''' <summary>
+    ''' What the threads and Radio's events hand on to the UI thread, through OnUIThread.
+    ''' </summary>
+    Dim DoSomething As New delegateDoSomething(AddressOf Do_Something)
+    Private Delegate Sub delegateDoSomething(ByVal ActionType As String, ByVal Args As Object)
+    Private Sub Do_Something(ByVal ActionType As String, ByVal Args As Object)
+        Select Case ActionType
+            Case "show_genres"
+                ShowGenres(CStr(Args))
+            Case "show_search_form"
+                ShowSearchForm(CStr(Args))
+            Case "end_loading_genres"
+                loadingGenres = False
+            Case "show_stations"
+                Dim load As StationsLoad = CType(Args, StationsLoad)
+                If load.Number = loads Then ShowStations(load.Result, load.Nav)
+            Case "play_station"
+                Dim entry As Radio.RadioEntry = CType(Args, Radio.RadioEntry)
+                If entry.StreamUrl = "" OrElse Player Is Nothing Then Return
+                Player.mediaFrom = PlayAudioFrom.Radio
+                Player.mediaTitle = entry.Name
+                Player.mediaURL = entry.StreamUrl
+                Player.Play()
+        End Select
     End Sub
 
     Public Sub ChangeLanguageText()
@@ -57,8 +72,8 @@ Public Class myRadioView
         lvStations.Columns(1).Text = Lang.commGenre
         lvStations.Columns(2).Text = Lang.commTitle
         menuListen.Text = Lang.btnPlay
-        For Each b As Button In pSearch.Controls.OfType(Of Button)()
-            b.Text = Lang.tab_Search
+        For Each c As Control In pSearch.Controls
+            If TypeOf c Is Button Then c.Text = Lang.tab_Search
         Next
     End Sub
 
@@ -68,16 +83,19 @@ Public Class myRadioView
     Public Sub Init()
         If loaded OrElse loadingGenres Then Return
         loadingGenres = True
-        Dim t As New Thread(Sub()
-                                Try
-                                    Radio.InitTemplate(IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "images", "radio", "radio.html")))
-                                    Radio.InitGenreAndSearch()
-                                Catch ex As Exception
-                                    Tools.Log(ex.ToString)
-                                End Try
-                                OnUIThread(Sub() loadingGenres = False)
-                            End Sub) With {.IsBackground = True}
+        Dim t As New Thread(AddressOf LoadGenres)
+        t.IsBackground = True
         t.Start()
+    End Sub
+
+    Private Sub LoadGenres()
+        Try
+            Radio.InitTemplate(IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "images", "radio", "radio.html")))
+            Radio.InitGenreAndSearch()
+        Catch ex As Exception
+            Tools.Log(ex.ToString)
+        End Try
+        OnUIThread("end_loading_genres", Nothing)
     End Sub
 
     ''' <summary>
@@ -87,7 +105,10 @@ Public Class myRadioView
         loaded = True
         cbGenre.Items.Clear()
         For Each m As Match In Regex.Matches(html, "<a href=""#(.*?)"">(.*?)</a>")
-            cbGenre.Items.Add(New Radio.Genres With {.ID = m.Groups(1).Value, .Name = Tools.RemoveHtmlTags(m.Groups(2).Value)})
+            Dim genre As New Radio.Genres
+            genre.ID = m.Groups(1).Value
+            genre.Name = Tools.RemoveHtmlTags(m.Groups(2).Value)
+            cbGenre.Items.Add(genre)
         Next
         If cbGenre.Items.Count > 0 Then cbGenre.SelectedIndex = 0
     End Sub
@@ -101,18 +122,30 @@ Public Class myRadioView
         For Each m As Match In Regex.Matches(html, "<input[^>]*>|<select[^>]*>([\s\S]*?)</select>")
             Dim name As String = Tools.regGet(Tools.regGet(m.Value, "name="".*?"""), """.*?""").Trim(""""c)
             If m.Value.StartsWith("<select") Then
-                Dim list As New ComboBox With {.Name = name, .DropDownStyle = ComboBoxStyle.DropDownList, .Width = 110, .DisplayMember = "Name"}
+                Dim list As New ComboBox
+                list.Name = name
+                list.DropDownStyle = ComboBoxStyle.DropDownList
+                list.Width = 110
+                list.DisplayMember = "Name"
                 For Each o As Match In Regex.Matches(m.Groups(1).Value, "<option value=""(.*?)"">(.*?)</option>")
-                    list.Items.Add(New Radio.Genres With {.ID = o.Groups(1).Value, .Name = Tools.RemoveHtmlTags(o.Groups(2).Value)})
+                    Dim item As New Radio.Genres
+                    item.ID = o.Groups(1).Value
+                    item.Name = Tools.RemoveHtmlTags(o.Groups(2).Value)
+                    list.Items.Add(item)
                 Next
                 If list.Items.Count > 0 Then list.SelectedIndex = 0
                 pSearch.Controls.Add(list)
             ElseIf m.Value.Contains("type=""button""") Then
-                Dim button As New Button With {.Name = name, .AutoSize = True}
+                Dim button As New Button
+                button.Name = name
+                button.AutoSize = True
                 AddHandler button.Click, AddressOf Search
                 pSearch.Controls.Add(button)
             Else
-                pSearch.Controls.Add(New TextBox With {.Name = name, .Width = 120})
+                Dim box As New TextBox
+                box.Name = name
+                box.Width = 120
+                pSearch.Controls.Add(box)
             End If
         Next
         ChangeLanguageText()
@@ -122,14 +155,19 @@ Public Class myRadioView
         Dim genre As Radio.Genres = TryCast(cbGenre.SelectedItem, Radio.Genres)
         If genre Is Nothing Then Return
         CurrentGenre = genre.ID
-        LoadStations(Function() Radio.getStationFromGenre(genre.ID, 1))
+        LoadStations(False, genre.ID, "", "", "", 1)
     End Sub
 
     ''' <summary>The search form's value of a field: a list's chosen value or a text box's text.</summary>
     Private Function SearchValue(ByVal name As String) As String
         Dim field As Control = pSearch.Controls(name)
-        If TypeOf field Is ComboBox Then Return If(TryCast(CType(field, ComboBox).SelectedItem, Radio.Genres)?.ID, "")
-        Return If(field?.Text.Trim(), "")
+        If TypeOf field Is ComboBox Then
+            Dim item As Radio.Genres = TryCast(CType(field, ComboBox).SelectedItem, Radio.Genres)
+            If item Is Nothing OrElse item.ID Is Nothing Then Return ""
+            Return item.ID
+        End If
+        If field Is Nothing Then Return ""
+        Return field.Text.Trim()
     End Function
 
     ''' <summary>
@@ -137,22 +175,28 @@ Public Class myRadioView
     ''' page links send them).
     ''' </summary>
     Private Sub Search(ByVal sender As Object, ByVal e As EventArgs)
-        Dim genre As String = SearchValue("genre"), language As String = SearchValue("language"), country As String = SearchValue("country")
+        Dim genre As String = SearchValue("genre")
+        Dim language As String = SearchValue("language")
+        Dim country As String = SearchValue("country")
         Dim keywords As String = SearchValue("keywords")
-        If keywords = "" AndAlso {genre, language, country}.All(Function(v) v = "" OrElse v = "0") Then
+        Dim none As Boolean = keywords = ""
+        For Each v As String In New String() {genre, language, country}
+            If v <> "" AndAlso v <> "0" Then none = False
+        Next
+        If none Then
             lblStatus.Text = Lang.commSelectCriterion
             Return
         End If
-        LoadStations(Function() Radio.getStationFromSearch(genre, language, country, Tools.Base64.Encoder(keywords), 1))
+        LoadStations(True, genre, language, country, Tools.Base64.Encoder(keywords), 1)
     End Sub
 
     Private Sub Page_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs)
         Dim page As Integer = CInt(CType(sender, LinkLabel).Text)
         Dim a As Dictionary(Of String, String) = pageArgs
         If a("from") = "search" Then
-            LoadStations(Function() Radio.getStationFromSearch(a("genre"), a("language"), a("country"), a("keywords"), page))
+            LoadStations(True, a("genre"), a("language"), a("country"), a("keywords"), page)
         Else
-            LoadStations(Function() Radio.getStationFromGenre(a("genre"), page))
+            LoadStations(False, a("genre"), "", "", "", page)
         End If
     End Sub
 
@@ -160,25 +204,54 @@ Public Class myRadioView
     ''' Fetches a page of stations and its page links off the UI thread, one fetch at a time
     ''' (Radio keeps the last list for the links), and shows them unless a later fetch was asked.
     ''' </summary>
-    Private Sub LoadStations(ByVal fetch As Func(Of Radio.Station))
+    Private Sub LoadStations(ByVal fromSearch As Boolean, ByVal genre As String, ByVal language As String, ByVal country As String, ByVal keywords As String, ByVal page As Integer)
         lvStations.Items.Clear()
         loads += 1
-        Dim mine As Integer = loads
-        Dim t As New Thread(Sub()
-                                Dim result As Radio.Station = Nothing
-                                Dim nav As String = ""
-                                SyncLock fetching
-                                    Try
-                                        result = fetch()
-                                        If result IsNot Nothing Then nav = Radio.getPagesNav()
-                                    Catch ex As Exception
-                                        Tools.Log(ex.ToString)
-                                    End Try
-                                End SyncLock
-                                OnUIThread(Sub() If mine = loads Then ShowStations(result, nav))
-                            End Sub) With {.IsBackground = True}
+        Dim load As New StationsLoad
+        load.View = Me
+        load.Number = loads
+        load.FromSearch = fromSearch
+        load.Genre = genre
+        load.Language = language
+        load.Country = country
+        load.Keywords = keywords
+        load.Page = page
+        Dim t As New Thread(AddressOf load.Fetch)
+        t.IsBackground = True
         t.Start()
     End Sub
+
+    ''' <summary>
+    ''' A fetch of LoadStations: what it asks for, and what it found for the UI thread.
+    ''' </summary>
+    Private Class StationsLoad
+        Public View As myRadioView
+        Public Number As Integer
+        Public FromSearch As Boolean
+        Public Genre As String
+        Public Language As String
+        Public Country As String
+        Public Keywords As String
+        Public Page As Integer
+        Public Result As Radio.Station = Nothing
+        Public Nav As String = ""
+
+        Public Sub Fetch()
+            SyncLock fetching
+                Try
+                    If FromSearch Then
+                        Result = Radio.getStationFromSearch(Genre, Language, Country, Keywords, Page)
+                    Else
+                        Result = Radio.getStationFromGenre(Genre, Page)
+                    End If
+                    If Result IsNot Nothing Then Nav = Radio.getPagesNav()
+                Catch ex As Exception
+                    Tools.Log(ex.ToString)
+                End Try
+            End SyncLock
+            View.OnUIThread("show_stations", Me)
+        End Sub
+    End Class
 
     ''' <summary>
     ''' The stations, their count (the total where there are pages) and the page links: the
@@ -197,11 +270,17 @@ Public Class myRadioView
         For Each m As Match In Regex.Matches(nav, "<li[^>]*>(.*?)</li>")
             Dim page As String = Tools.RemoveHtmlTags(m.Groups(1).Value)
             If m.Groups(1).Value.Contains("<a ") Then
-                Dim link As New LinkLabel With {.Text = page, .AutoSize = True}
+                Dim link As New LinkLabel
+                link.Text = page
+                link.AutoSize = True
                 AddHandler link.LinkClicked, AddressOf Page_LinkClicked
                 pPages.Controls.Add(link)
             Else
-                pPages.Controls.Add(New Label With {.Text = page, .AutoSize = True, .Font = New Font(Font, FontStyle.Bold)})
+                Dim current As New Label
+                current.Text = page
+                current.AutoSize = True
+                current.Font = New Font(Font, FontStyle.Bold)
+                pPages.Controls.Add(current)
             End If
         Next
     End Sub
@@ -212,7 +291,8 @@ Public Class myRadioView
         If entries IsNot Nothing Then
             For Each entry As Radio.RadioEntry In entries
                 If entry Is Nothing Then Continue For
-                Dim row As New ListViewItem(New String() {entry.Name, entry.Genre, entry.Description}) With {.Tag = entry}
+                Dim row As New ListViewItem(New String() {entry.Name, entry.Genre, entry.Description})
+                row.Tag = entry
                 lvStations.Items.Add(row)
             Next
         End If
@@ -255,17 +335,12 @@ Public Class myRadioView
         Dim entry As Radio.RadioEntry = SelectedEntry()
         If entry Is Nothing Then Return
         Radio.Listen.station_id = entry.StationID
-        Dim t As New Thread(AddressOf Radio.Listen.GetStreamUrl) With {.IsBackground = True}
+        Dim t As New Thread(AddressOf Radio.Listen.GetStreamUrl)
+        t.IsBackground = True
         t.Start()
     End Sub
 
     Private Sub StreamUrlFound(ByVal entry As Radio.RadioEntry)
-        OnUIThread(Sub()
-                       If entry.StreamUrl = "" OrElse Player Is Nothing Then Return
-                       Player.mediaFrom = PlayAudioFrom.Radio
-                       Player.mediaTitle = entry.Name
-                       Player.mediaURL = entry.StreamUrl
-                       Player.Play()
-                   End Sub)
+        OnUIThread("play_station", entry)
     End Sub
 End Class
