@@ -2,6 +2,7 @@
 Partial Class frmMain
     Inherits System.Windows.Forms.Form
 
+    'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
@@ -13,8 +14,12 @@ Partial Class frmMain
         End Try
     End Sub
 
+    'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.menuMain = New System.Windows.Forms.MenuStrip()
@@ -53,7 +58,7 @@ Partial Class frmMain
         '
         'menuExit
         '
-        Me.menuExit.Image = My.Resources.ExitApplication
+        Me.menuExit.Image = Global.FreeMusicDownloader.My.Resources.Resources.ExitApplication
         Me.menuExit.Name = "menuExit"
         Me.menuExit.Text = "Exit"
         '
@@ -65,13 +70,13 @@ Partial Class frmMain
         '
         'menuAudioConverter
         '
-        Me.menuAudioConverter.Image = My.Resources.menu_convert
+        Me.menuAudioConverter.Image = Global.FreeMusicDownloader.My.Resources.Resources.menu_convert
         Me.menuAudioConverter.Name = "menuAudioConverter"
         Me.menuAudioConverter.Text = "Audio Converter"
         '
         'menuID3
         '
-        Me.menuID3.Image = My.Resources.tag_blue_edit
+        Me.menuID3.Image = Global.FreeMusicDownloader.My.Resources.Resources.tag_blue_edit
         Me.menuID3.Name = "menuID3"
         Me.menuID3.Text = "ID3 Tag Editor"
         '
@@ -82,13 +87,13 @@ Partial Class frmMain
         '
         'menuiTunes
         '
-        Me.menuiTunes.Image = My.Resources.iTunes_16
+        Me.menuiTunes.Image = Global.FreeMusicDownloader.My.Resources.Resources.iTunes_16
         Me.menuiTunes.Name = "menuiTunes"
         Me.menuiTunes.Text = "Transfer music to iTunes"
         '
         'menuScheduleTask
         '
-        Me.menuScheduleTask.Image = My.Resources.menu_schedule_task
+        Me.menuScheduleTask.Image = Global.FreeMusicDownloader.My.Resources.Resources.menu_schedule_task
         Me.menuScheduleTask.Name = "menuScheduleTask"
         Me.menuScheduleTask.Text = "Create schedule task"
         '
@@ -115,13 +120,13 @@ Partial Class frmMain
         '
         'menuOnlineSupport
         '
-        Me.menuOnlineSupport.Image = My.Resources.menuhelp
+        Me.menuOnlineSupport.Image = Global.FreeMusicDownloader.My.Resources.Resources.menuhelp
         Me.menuOnlineSupport.Name = "menuOnlineSupport"
         Me.menuOnlineSupport.Text = "Online Support"
         '
         'menuRegister
         '
-        Me.menuRegister.Image = My.Resources.register
+        Me.menuRegister.Image = Global.FreeMusicDownloader.My.Resources.Resources.register
         Me.menuRegister.Name = "menuRegister"
         Me.menuRegister.Text = "Register"
         '

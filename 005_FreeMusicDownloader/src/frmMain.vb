@@ -23,8 +23,12 @@ Public Class frmMain
         TopMost = Config.AppOnTop
         Lang.InitLanguage()
         If Lang.Languages IsNot Nothing Then
-            Dim current As LanguageInfo = Lang.Languages.FirstOrDefault(Function(l) l.FileSafeName = Config.AppLanguage)
-            If current IsNot Nothing Then Lang.SetLanguage(current)
+            For Each current As LanguageInfo In Lang.Languages
+                If current.FileSafeName = Config.AppLanguage Then
+                    Lang.SetLanguage(current)
+                    Exit For
+                End If
+            Next
         End If
         AddHandler Lang.onLangugeChagned, AddressOf ChangeLanguageText
         AddHandler Reg.eventRegisterStatusChanged, AddressOf ShowTitle
@@ -58,7 +62,8 @@ Public Class frmMain
         ShowLanguages()
         ChangeLanguageText()
 
-        Dim topTen As New Thread(AddressOf LoadTopTen) With {.IsBackground = True}
+        Dim topTen As New Thread(AddressOf LoadTopTen)
+        topTen.IsBackground = True
         topTen.Start()
     End Sub
 
@@ -84,9 +89,14 @@ Public Class frmMain
             Tools.Log(ex.ToString)
         End Try
         ' The usage report goes while the program ends, given a few seconds at most.
-        Dim report As New Thread(Sub() Func.RP.StartReport(Reg.UserEmail)) With {.IsBackground = True}
+        Dim report As New Thread(AddressOf SendReport)
+        report.IsBackground = True
         report.Start()
         report.Join(5000)
+    End Sub
+
+    Private Sub SendReport()
+        Func.RP.StartReport(Reg.UserEmail)
     End Sub
 
     ''' <summary>
@@ -149,10 +159,15 @@ Public Class frmMain
         menuLanguage.DropDownItems.Clear()
         If Lang.Languages Is Nothing Then Return
         For Each info As LanguageInfo In Lang.Languages
-            Dim item As New ToolStripMenuItem(info.DisplayName, info.Image) With {.Tag = info}
-            AddHandler item.Click, Sub(s, a) Lang.SetLanguage(CType(CType(s, ToolStripMenuItem).Tag, LanguageInfo))
+            Dim item As New ToolStripMenuItem(info.DisplayName, info.Image)
+            item.Tag = info
+            AddHandler item.Click, AddressOf menuLanguageItem_Click
             menuLanguage.DropDownItems.Add(item)
         Next
+    End Sub
+
+    Private Sub menuLanguageItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+        Lang.SetLanguage(CType(CType(sender, ToolStripMenuItem).Tag, LanguageInfo))
     End Sub
 #End Region
 
@@ -164,7 +179,8 @@ Public Class frmMain
         If ctlPlayer.mediaFrom <> PlayAudioFrom.Radio Then Return
         If tabControl.tabRecord.RecStatus = RecordingStatus.Stopped Then radioStartedRecording = tabControl.tabRecord.StartRecording()
         If radioStartedRecording AndAlso Config.Radio_ShowRecordTip AndAlso RecordRadioTips Is Nothing Then
-            RecordRadioTips = New frmRecordRadioTips With {.StartPosition = FormStartPosition.Manual}
+            RecordRadioTips = New frmRecordRadioTips
+            RecordRadioTips.StartPosition = FormStartPosition.Manual
             ' Above the tab strip, its pointer at the record tab.
             RecordRadioTips.Location = tabControl.PointToScreen(New Point(0, -RecordRadioTips.Height))
             RecordRadioTips.Show(Me)
