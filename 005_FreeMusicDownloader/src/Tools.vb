@@ -194,38 +194,37 @@ Public Module Tools
     ''' question and OK otherwise.
     ''' </summary>
     Public Class Msgbox
-        Inherits Form
 
         Private Sub New(ByVal text As String, ByVal style As MsgBoxStyle)
+            InitializeComponent()
             Me.Text = App.AppName
-            Me.Icon = My.Resources.logo
-            FormBorderStyle = FormBorderStyle.FixedDialog
-            MaximizeBox = False
-            MinimizeBox = False
-            ShowInTaskbar = False
-            StartPosition = FormStartPosition.CenterScreen
-            AutoSize = True
-            AutoSizeMode = AutoSizeMode.GrowAndShrink
-            Padding = New Padding(12)
-            Dim image As Image = My.Resources.message_information
+            SuspendLayout()
             If (style And MsgBoxStyle.Critical) = MsgBoxStyle.Critical Then
-                image = My.Resources.message_error
+                picIcon.Image = My.Resources.message_error
             ElseIf (style And MsgBoxStyle.Question) = MsgBoxStyle.Question Then
-                image = My.Resources.message_question
+                picIcon.Image = My.Resources.message_question
             End If
-            Dim icon As New PictureBox With {.Image = image, .SizeMode = PictureBoxSizeMode.AutoSize, .Location = New Point(12, 12)}
-            Dim label As New Label With {.Text = text, .AutoSize = True, .MaximumSize = New Size(420, 0), .Location = New Point(icon.Right + 12, 14)}
-            Dim buttons As New FlowLayoutPanel With {.AutoSize = True, .FlowDirection = FlowDirection.RightToLeft, .Location = New Point(12, Math.Max(icon.Bottom, label.Bottom) + 14)}
-            Controls.AddRange(New Control() {icon, label, buttons})
+            lblText.Text = text
+            lblText.AutoSize = True
+            lblText.MaximumSize = New Size(420, 0)
+            lblText.Location = New Point(picIcon.Right + 12, 14)
+            pButtons.Location = New Point(12, Math.Max(picIcon.Bottom, lblText.Bottom) + 14)
+            ResumeLayout()
             If (style And MsgBoxStyle.YesNo) = MsgBoxStyle.YesNo Or (style And MsgBoxStyle.Question) = MsgBoxStyle.Question Then
-                Dim no As New Button With {.Text = Lang.btnNo, .DialogResult = DialogResult.No}
-                Dim yes As New Button With {.Text = Lang.btnYes, .DialogResult = DialogResult.Yes}
-                buttons.Controls.AddRange(New Control() {no, yes})
+                Dim no As New Button
+                no.Text = Lang.btnNo
+                no.DialogResult = DialogResult.No
+                Dim yes As New Button
+                yes.Text = Lang.btnYes
+                yes.DialogResult = DialogResult.Yes
+                pButtons.Controls.AddRange(New Control() {no, yes})
                 AcceptButton = yes
                 CancelButton = no
             Else
-                Dim ok As New Button With {.Text = Lang.btnOK, .DialogResult = DialogResult.OK}
-                buttons.Controls.Add(ok)
+                Dim ok As New Button
+                ok.Text = Lang.btnOK
+                ok.DialogResult = DialogResult.OK
+                pButtons.Controls.Add(ok)
                 AcceptButton = ok
                 CancelButton = ok
             End If
