@@ -63,11 +63,16 @@ Public Class VideoToMP3
         Private Function Arguments() As String
             Dim codec As String
             Select Case info.OutputFormat
-                Case ConvertToAudioFormat.WAV : codec = "-c:a pcm_s16le"
-                Case ConvertToAudioFormat.OGG : codec = "-c:a libvorbis -q:a 5"
-                Case ConvertToAudioFormat.AAC : codec = "-c:a aac -b:a " & info.OutputBitrate & "k"
-                Case ConvertToAudioFormat.WMA : codec = "-c:a wmav2 -b:a " & info.OutputBitrate & "k"
-                Case Else : codec = "-c:a libmp3lame -b:a " & info.OutputBitrate & "k"
+                Case ConvertToAudioFormat.WAV
+                    codec = "-c:a pcm_s16le"
+                Case ConvertToAudioFormat.OGG
+                    codec = "-c:a libvorbis -q:a 5"
+                Case ConvertToAudioFormat.AAC
+                    codec = "-c:a aac -b:a " & info.OutputBitrate & "k"
+                Case ConvertToAudioFormat.WMA
+                    codec = "-c:a wmav2 -b:a " & info.OutputBitrate & "k"
+                Case Else
+                    codec = "-c:a libmp3lame -b:a " & info.OutputBitrate & "k"
             End Select
             ' -nostdin: ffmpeg reads no keys from the program's input (it would be stopped where the
             ' program runs in the background). The full output path, so that ffmpeg gets a name written
@@ -89,8 +94,12 @@ Public Class VideoToMP3
                 IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(IO.Path.GetFullPath(info.OutputAudioFullName)))
                 Dim exe As String = IO.Path.Combine(Application.StartupPath, Func.ffmpegName)
                 If Not IO.File.Exists(exe) Then exe = "ffmpeg"
-                process = New Process With {.StartInfo = New ProcessStartInfo(exe, Arguments()) With {
-                    .UseShellExecute = False, .RedirectStandardError = True, .CreateNoWindow = True}}
+                Dim start As New ProcessStartInfo(exe, Arguments())
+                start.UseShellExecute = False
+                start.RedirectStandardError = True
+                start.CreateNoWindow = True
+                process = New Process
+                process.StartInfo = start
                 process.Start()
                 Dim line As String = process.StandardError.ReadLine()
                 While line IsNot Nothing
