@@ -70,7 +70,13 @@ Public Module Config
     Private Sub SetValue(ByVal name As String, ByVal value As Object)
         If values Is Nothing Then Load()
         values(name) = CStr(value)
-        File.WriteAllLines(file_settings, values.Select(Function(kv) kv.Key & "=" & kv.Value).ToArray())
+        Dim lines(values.Count - 1) As String
+        Dim i As Integer = 0
+        For Each kv As KeyValuePair(Of String, String) In values
+            lines(i) = kv.Key & "=" & kv.Value
+            i += 1
+        Next
+        File.WriteAllLines(file_settings, lines)
     End Sub
 
     Private Function GetBoolean(ByVal name As String, ByVal defaultValue As Boolean) As Boolean
