@@ -22,8 +22,15 @@ Partial Class Lang
     ''' </summary>
     Private Shared defaults As Dictionary(Of String, String) = Nothing
 
-    Private Shared Function Texts() As IEnumerable(Of PropertyInfo)
-        Return GetType(Lang).GetProperties(BindingFlags.Public Or BindingFlags.Static).Where(Function(p) p.PropertyType Is GetType(String))
+    Private Shared Function Texts() As PropertyInfo()
+        Dim found As PropertyInfo() = New PropertyInfo() {}
+        For Each p As PropertyInfo In GetType(Lang).GetProperties(BindingFlags.Public Or BindingFlags.Static)
+            If p.PropertyType Is GetType(String) Then
+                ReDim Preserve found(found.Length)
+                found(found.Length - 1) = p
+            End If
+        Next
+        Return found
     End Function
 
     ''' <summary>
@@ -32,8 +39,15 @@ Partial Class Lang
     ''' onLangugeChagned is raised.
     ''' </summary>
     Public Shared Sub SetLanguage(ByVal info As LanguageInfo)
-        If defaults Is Nothing Then defaults = Texts().ToDictionary(Function(p) p.Name, Function(p) CStr(p.GetValue(Nothing)))
-        Dim doc As New XmlDocument With {.XmlResolver = Nothing}
+        If defaults Is Nothing Then
+            Dim found As New Dictionary(Of String, String)
+            For Each p As PropertyInfo In Texts()
+                found.Add(p.Name, CStr(p.GetValue(Nothing)))
+            Next
+            defaults = found
+        End If
+        Dim doc As New XmlDocument
+        doc.XmlResolver = Nothing
         doc.Load(info.FileFullName)
         Dim given As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         For Each node As XmlNode In doc.SelectSingleNode("/Zenvitor").ChildNodes
@@ -56,7 +70,13 @@ Partial Class Lang
         Private Const Gap As Integer = 5
 
         Private Shared Function Present(ByVal controls As Control()) As Control()
-            Return controls.TakeWhile(Function(c) c IsNot Nothing).ToArray()
+            Dim found As Control() = New Control() {}
+            For Each c As Control In controls
+                If c Is Nothing Then Exit For
+                ReDim Preserve found(found.Length)
+                found(found.Length - 1) = c
+            Next
+            Return found
         End Function
 
         ''' <summary>
