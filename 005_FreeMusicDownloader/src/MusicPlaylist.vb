@@ -195,7 +195,10 @@ Public Class MusicPlaylist
                     If Playlists(i).title = playlist_title Then
                         ' Only the first playlist with this title is removed; the array
                         ' shrinks by one.
-                        Playlists = Playlists.Take(i).Concat(Playlists.Skip(i + 1)).ToArray()
+                        Dim rest(Playlists.Length - 2) As PlaylistInfo
+                        Array.Copy(Playlists, 0, rest, 0, i)
+                        Array.Copy(Playlists, i + 1, rest, i, Playlists.Length - i - 1)
+                        Playlists = rest
                         Exit Sub
                     End If
                 End If
