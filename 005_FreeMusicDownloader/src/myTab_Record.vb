@@ -6,30 +6,13 @@ Imports EvneTia.EvneTia
 ''' and stop recordings at their times. The trial version stops a recording at three minutes.
 ''' </summary>
 Public Class myTab_Record
-    Inherits UserControl
 
     Private Const TrialSeconds As Integer = 180
-
-    Private ReadOnly pTop As New Panel With {.Dock = DockStyle.Top, .Height = 82}
-    Friend WithEvents btnRecord As New Button With {.AutoSize = True, .Location = New Point(8, 6)}
-    Friend WithEvents btnPause As New Button With {.AutoSize = True, .Top = 6, .Enabled = False}
-    Friend ReadOnly cbSource As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 200}
-    Friend ReadOnly lblStatus As New Label With {.AutoSize = True, .Location = New Point(8, 40)}
-    Friend ReadOnly lblDuration As New Label With {.AutoSize = True}
-    Friend ReadOnly lblSchedule As New Label With {.AutoSize = True, .Location = New Point(8, 60), .ForeColor = Color.Gray}
-    Friend WithEvents pRecord As New myPanel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = Color.White, .ItemsType = Tab.Record}
-    Private WithEvents timer As New System.Windows.Forms.Timer With {.Interval = 500}
 
     Private current As myRecordingItem = Nothing
     Private scheduleEnd As Date = Date.MaxValue
     Private ReadOnly startedScheduleTasks As New ArrayList
     Private _recStatus As RecordingStatus = RecordingStatus.Stopped
-
-    Public Sub New()
-        pTop.Controls.AddRange(New Control() {btnRecord, btnPause, cbSource, lblStatus, lblDuration, lblSchedule})
-        Controls.Add(pRecord)
-        Controls.Add(pTop)
-    End Sub
 
     Public Property isRestartedByInterval As Boolean = False
     Public Property isRestartedByScheduleTask As Boolean = False
