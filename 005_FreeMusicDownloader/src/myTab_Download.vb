@@ -6,15 +6,6 @@ Imports GarvoVia.ZenvitorMP3
 ''' trial version runs one at a time.
 ''' </summary>
 Public Class myTab_Download
-    Inherits UserControl
-
-    Friend WithEvents treeviewDownload As New myTreeview_Download With {.Dock = DockStyle.Left, .Width = 133}
-    Friend WithEvents pDownload As New myPanel With {.Dock = DockStyle.Fill, .AutoScroll = True, .BackColor = Color.White, .ItemsType = Tab.Download}
-
-    Public Sub New()
-        Controls.Add(pDownload)
-        Controls.Add(treeviewDownload)
-    End Sub
 
     ''' <summary>
     ''' How many downloads run at once.
@@ -73,7 +64,12 @@ Public Class myTab_Download
         Dim d As New myDownloadItem(link, info.fileUrl, info.Title, pDownload)
         d.FullName = myDownloadItem.NewFileName(info.Title, "mp3")
         ' A YouTube result is a video page: its sound is kept as MP3.
-        If info.SearchFrom = SearchFrom.youtube Then d.VideoToMP3Info = New VideoToMP3.Info With {.VideoUrl = link, .OutputBitrate = Config.Download_Video2MP3Bitrate}
+        If info.SearchFrom = SearchFrom.youtube Then
+            Dim video As New VideoToMP3.Info
+            video.VideoUrl = link
+            video.OutputBitrate = Config.Download_Video2MP3Bitrate
+            d.VideoToMP3Info = video
+        End If
         Queue(d)
         Return True
     End Function
@@ -107,8 +103,13 @@ Public Class myTab_Download
     ''' Starts queued downloads while there is room.
     ''' </summary>
     Public Sub StartNext()
-        Dim running As Integer = pDownload.Controls.Cast(Of myDownloadItem).Count(Function(i) i.DownloadStatus = DownloadStatus.Downloading)
-        For Each item As myDownloadItem In pDownload.Controls.Cast(Of myDownloadItem).Reverse().ToArray()
+        Dim running As Integer = 0
+        For Each item As myDownloadItem In pDownload.Controls
+            If item.DownloadStatus = DownloadStatus.Downloading Then running += 1
+        Next
+        Dim items As New ArrayList(pDownload.Controls)
+        items.Reverse()
+        For Each item As myDownloadItem In items
             If running >= MaxDownloads Then Exit For
             If item.Queued AndAlso item.DownloadStatus <> DownloadStatus.Downloading Then
                 item.StartDownload()
@@ -151,9 +152,12 @@ Public Class myTab_Download
     ''' </summary>
     Private Sub ShowView(ByVal item As myDownloadItem)
         Select Case treeviewDownload.CurrentTab
-            Case DownloadTab.Downloading : item.Visible = item.DownloadStatus <> DownloadStatus.Complete
-            Case DownloadTab.Completed : item.Visible = item.DownloadStatus = DownloadStatus.Complete
-            Case Else : item.Visible = True
+            Case DownloadTab.Downloading
+                item.Visible = item.DownloadStatus <> DownloadStatus.Complete
+            Case DownloadTab.Completed
+                item.Visible = item.DownloadStatus = DownloadStatus.Complete
+            Case Else
+                item.Visible = True
         End Select
     End Sub
 
