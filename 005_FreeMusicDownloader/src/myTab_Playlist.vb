@@ -3,30 +3,8 @@
 ''' playlist, or the radio stations.
 ''' </summary>
 Public Class myTab_Playlist
-    Inherits UserControl
 
-    Friend WithEvents treeviewPlaylist As New myTreeview_Playlist With {.Dock = DockStyle.Left, .Width = 133}
-    Friend WithEvents lvMusics As New MyListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True, .HideSelection = False}
-    Friend WithEvents radioView As New myRadioView With {.Dock = DockStyle.Fill, .Visible = False}
-    Friend WithEvents menuMusic As New ContextMenuStrip
-    Friend WithEvents menuPlay As New ToolStripMenuItem
-    Friend WithEvents menuRemove As New ToolStripMenuItem
-    Friend ReadOnly menuMove As New ToolStripMenuItem
-    Friend WithEvents menuClear As New ToolStripMenuItem
-    Friend WithEvents menuOpenLocation As New ToolStripMenuItem
-    Friend WithEvents menuiTunes As New ToolStripMenuItem
     Private _player As MyPlayer = Nothing
-
-    Public Sub New()
-        lvMusics.Columns.Add("", 240)
-        lvMusics.Columns.Add("", 70)
-        menuMusic.Items.AddRange(New ToolStripItem() {menuPlay, menuRemove, menuMove, menuClear, menuOpenLocation, menuiTunes})
-        lvMusics.ContextMenuStrip = menuMusic
-        Controls.Add(lvMusics)
-        Controls.Add(radioView)
-        Controls.Add(treeviewPlaylist)
-        treeviewPlaylist.lvMusics = lvMusics
-    End Sub
 
     ''' <summary>
     ''' The radio genre shown.
@@ -104,13 +82,16 @@ Public Class myTab_Playlist
     End Sub
 
     Private Sub treeviewPlaylist_eventAddMusicFromFile(ByVal playlist As String) Handles treeviewPlaylist.eventAddMusicFromFile
-        Using dialog As New OpenFileDialog With {.Multiselect = True, .Filter = Config.AllMediaFilter}
+        Using dialog As New OpenFileDialog
+            dialog.Multiselect = True
+            dialog.Filter = Config.AllMediaFilter
             If dialog.ShowDialog(FindForm()) = DialogResult.OK Then AddMusics(playlist, dialog.FileNames)
         End Using
     End Sub
 
     Private Sub treeviewPlaylist_eventAddMusicFromFolder(ByVal playlist As String) Handles treeviewPlaylist.eventAddMusicFromFolder
-        Using dialog As New FolderBrowserDialog With {.Description = Lang.commSelectFolder}
+        Using dialog As New FolderBrowserDialog
+            dialog.Description = Lang.commSelectFolder
             If dialog.ShowDialog(FindForm()) = DialogResult.OK Then AddMusics(playlist, IO.Directory.GetFiles(dialog.SelectedPath))
         End Using
     End Sub
@@ -118,7 +99,11 @@ Public Class myTab_Playlist
 
 #Region "Music menu"
     Private Function SelectedMusics() As myMusicItem()
-        Return lvMusics.SelectedItems.Cast(Of myMusicItem).ToArray()
+        Dim items(lvMusics.SelectedItems.Count - 1) As myMusicItem
+        For i As Integer = 0 To items.Length - 1
+            items(i) = CType(lvMusics.SelectedItems(i), myMusicItem)
+        Next
+        Return items
     End Function
 
     Private Sub lvMusics_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lvMusics.DoubleClick, menuPlay.Click
@@ -140,13 +125,13 @@ Public Class myTab_Playlist
         menuMove.DropDownItems.Clear()
         For Each title As String In If(treeviewPlaylist.GetAllPlaylists(), New String() {})
             If title = CurrentPlaylist.Trim() Then Continue For
-            Dim target As String = title
-            menuMove.DropDownItems.Add(title, Nothing, Sub() MoveMusics(target))
+            menuMove.DropDownItems.Add(title, Nothing, AddressOf MoveMusics)
         Next
         menuMove.Enabled = has AndAlso menuMove.DropDownItems.Count > 0
     End Sub
 
-    Private Sub MoveMusics(ByVal target As String)
+    Private Sub MoveMusics(ByVal sender As Object, ByVal e As EventArgs)
+        Dim target As String = CType(sender, ToolStripItem).Text
         For Each item As myMusicItem In SelectedMusics()
             MusicPlaylist.Move.Music(CurrentPlaylist, target, item)
             lvMusics.Items.Remove(item)
@@ -171,7 +156,12 @@ Public Class myTab_Playlist
     End Sub
 
     Private Sub menuiTunes_Click(ByVal sender As Object, ByVal e As EventArgs) Handles menuiTunes.Click
-        Call New frmiTunes(New ArrayList(SelectedMusics().Select(Function(m) m.FullName).ToArray())).Show(FindForm())
+        Dim files As New ArrayList
+        For Each item As myMusicItem In SelectedMusics()
+            files.Add(item.FullName)
+        Next
+        Dim frm As New frmiTunes(files)
+        frm.Show(FindForm())
     End Sub
 #End Region
 
