@@ -77,16 +77,18 @@ Public Class AudioHelp
 
     ''' <summary>
     ''' Returns the path of a new temporary WAV file, or "" when the type has no converter or
-    ''' conversion fails. Exceptions are swallowed and errorMessage is not set here.
+    ''' conversion fails. An exception's text is written to errorMessage.
     ''' </summary>
     Private Shared Function convertFileToWAV(ByVal file As String, ByVal audioType As audioType, ByRef errorMessage As String) As String
         Dim filename = ""
         Dim arguments = ""
         Dim outputFilePath As String = ""
+        Dim tempFilePath As String = ""
         Try
             ' GetTempFileName creates an empty file. The ".wav" path beside it is a separate
             ' file, and the converters write to that one.
-            outputFilePath = System.IO.Path.GetTempFileName() + ".wav"
+            tempFilePath = System.IO.Path.GetTempFileName()
+            outputFilePath = tempFilePath + ".wav"
             Select Case audioType
                 Case AudioHelp.audioType.MP3
                     ' FileShare.ReadWrite lets the file be read while another process still
@@ -127,40 +129,49 @@ Public Class AudioHelp
 
             ' WAV and UNKNOWN leave both strings empty, so no process is started.
             If filename <> "" AndAlso arguments <> "" Then
-                Dim Proc As New Process()
-                With Proc
-                    Dim StartInfo = Proc.StartInfo
-                    StartInfo.FileName = filename
-                    StartInfo.UseShellExecute = False
-                    StartInfo.RedirectStandardOutput = True
-                    StartInfo.RedirectStandardError = True
-                    StartInfo.CreateNoWindow = True
-                    StartInfo.Arguments = arguments
-                    ' The helpers are named without a folder and run with the application
-                    ' folder as their current directory.
-                    StartInfo.WorkingDirectory = Application.StartupPath
+                Using Proc As New Process()
+                    With Proc
+                        Dim StartInfo = Proc.StartInfo
+                        StartInfo.FileName = filename
+                        StartInfo.UseShellExecute = False
+                        StartInfo.RedirectStandardOutput = True
+                        StartInfo.RedirectStandardError = True
+                        StartInfo.CreateNoWindow = True
+                        StartInfo.Arguments = arguments
+                        ' The helpers are named without a folder and run with the application
+                        ' folder as their current directory.
+                        StartInfo.WorkingDirectory = Application.StartupPath
 
-                    AddHandler Proc.OutputDataReceived, AddressOf OutputDataHandler
-                    AddHandler Proc.ErrorDataReceived, AddressOf OutputDataHandler
-                    .Start()
+                        AddHandler Proc.OutputDataReceived, AddressOf OutputDataHandler
+                        AddHandler Proc.ErrorDataReceived, AddressOf OutputDataHandler
+                        .Start()
 
-                    ' Both redirected streams are drained asynchronously so the child cannot
-                    ' block on a full pipe before WaitForExit returns.
-                    .BeginOutputReadLine()
-                    .BeginErrorReadLine()
-                    .WaitForExit()
-                    ' Only exit code 0 counts as success. Otherwise the partly written output
-                    ' path is not returned.
-                    If .ExitCode = 0 Then
-                        ' Successful
-                        Return outputFilePath
-                    End If
-                End With
+                        ' Both redirected streams are drained asynchronously so the child cannot
+                        ' block on a full pipe before WaitForExit returns.
+                        .BeginOutputReadLine()
+                        .BeginErrorReadLine()
+                        .WaitForExit()
+                        ' Only exit code 0 counts as success. Otherwise the partly written output
+                        ' path is not returned.
+                        If .ExitCode = 0 Then
+                            ' Successful
+                            Return outputFilePath
+                        End If
+                    End With
+                End Using
             End If
 
         Catch e As Exception
+            errorMessage = e.ToString()
+        Finally
+            If tempFilePath <> "" Then
+                System.IO.File.Delete(tempFilePath)
+            End If
         End Try
 
+        If outputFilePath <> "" AndAlso System.IO.File.Exists(outputFilePath) Then
+            System.IO.File.Delete(outputFilePath)
+        End If
         Return ""
     End Function
 
