@@ -90,10 +90,10 @@ Public Class ElmeRenTests
         Assert.True(AudioIdentify.write_tags_to_file(mp3, New GNTags, errorMsg))
         read = AudioIdentify.get_tags_from_File(mp3)
         Assert.Equal("", read.m_title & read.m_genre)
-        ' A file of another type is left as it is.
+        ' A file of another type is left as it is, and the write reports that it failed.
         Dim ogg = Tone(3, 440, "ogg")
         Dim before = File.ReadAllBytes(ogg)
-        Assert.True(AudioIdentify.write_tags_to_file(ogg, New GNTags With {.m_title = "Morning Light"}, errorMsg))
+        Assert.False(AudioIdentify.write_tags_to_file(ogg, New GNTags With {.m_title = "Morning Light"}, errorMsg))
         Assert.Equal(before, File.ReadAllBytes(ogg))
     End Sub
 

@@ -141,9 +141,22 @@ Public Class AudioIdentify
         End If
     End Function
 
+    Private Shared Sub deleteTempFiles(ByVal filePath As String, ByVal wavPath As String, ByVal coverPath As String)
+        Try
+            If wavPath <> "" AndAlso wavPath <> filePath AndAlso File.Exists(wavPath) Then File.Delete(wavPath)
+        Catch ex As Exception
+        End Try
+        Try
+            If coverPath <> "" AndAlso File.Exists(coverPath) Then File.Delete(coverPath)
+        Catch ex As Exception
+        End Try
+    End Sub
+
     '返回音乐的标签信息
     '如果出现异常返回 null
     Public Shared Function get_tags_from_Gracenote(ByVal filePath As String, ByRef errorMessage As String) As GNTags
+        Dim tempCoverArtImgPath As String = ""
+        Dim wav_path As String = ""
         Try
             initGracenoteInfos()
 
@@ -153,9 +166,12 @@ Public Class AudioIdentify
             Dim m_artist As Byte() = New Byte(254) {}
             Dim m_yearInfo As Byte() = New Byte(254) {}
             Dim m_genre As Byte() = New Byte(254) {}
-            Dim tempCoverArtImgPath As String = Path.GetTempFileName()
-            Dim wav_path As String = AudioHelp.get_wav_from_any_file(filePath, errorMessage)
-            If errorMessage <> "" Then Return Nothing
+            tempCoverArtImgPath = Path.GetTempFileName()
+            wav_path = AudioHelp.get_wav_from_any_file(filePath, errorMessage)
+            If errorMessage <> "" Then
+                deleteTempFiles(filePath, wav_path, tempCoverArtImgPath)
+                Return Nothing
+            End If
             If wav_path <> "" AndAlso File.Exists(wav_path) Then
                 Dim duration = AudioHelp.getDuration(wav_path)
                 If duration = 0 Then
@@ -166,6 +182,7 @@ Public Class AudioIdentify
                 Dim rlt As New GNTags
                 If duration < 3 Then
                     errorMessage = "duration is incorrect"
+                    deleteTempFiles(filePath, wav_path, tempCoverArtImgPath)
                     Return rlt
                 End If
                 Dim aryIdxs() As Integer
@@ -205,6 +222,7 @@ Public Class AudioIdentify
                         End If
                     Else
                         errorMessage = "GracenoteInfo is nothing"
+                        deleteTempFiles(filePath, wav_path, tempCoverArtImgPath)
                         Return Nothing
                     End If
                 Next
@@ -218,10 +236,12 @@ Public Class AudioIdentify
                 Return rlt
             Else
                 errorMessage = "wav path is null"
+                deleteTempFiles(filePath, wav_path, tempCoverArtImgPath)
                 Return Nothing
             End If
         Catch ex As Exception
             errorMessage = ex.Message
+            deleteTempFiles(filePath, wav_path, tempCoverArtImgPath)
             Return Nothing
         End Try
     End Function
@@ -392,18 +412,21 @@ Public Class AudioIdentify
                     End Try
                     v2Tag.SetTextFrame("TCON", tag.m_genre)
 
+                    Dim loadedImage As Image = Nothing
                     Try
                         If tag.m_coverArtImgPath <> "" AndAlso File.Exists(tag.m_coverArtImgPath) Then
                             Dim info As New FileInfo(tag.m_coverArtImgPath)
                             If info.Length > 0 Then
                                 Try
                                     tag.m_coverImage = Image.FromFile(tag.m_coverArtImgPath)
+                                    loadedImage = tag.m_coverImage
                                 Catch ex As Exception
                                 End Try
                             End If
                         End If
                         If tag.m_coverImage IsNot Nothing AndAlso tag.m_coverImage.Width > 0 AndAlso tag.m_coverImage.Height > 0 Then
                             tag.m_coverImage = correctMusicCoverImage(tag.m_coverImage)
+                            If loadedImage IsNot Nothing AndAlso loadedImage IsNot tag.m_coverImage Then loadedImage.Dispose()
                             Dim ms As New MemoryStream
                             tag.m_coverImage.Save(ms, ImageFormat.Jpeg)
                             Dim attachedPrictureFrame As AttachedPictureFrame = New AttachedPictureFrame(FrameFlags.AllFlagsCleared, "cover", TextEncodings.Latin1, "image/jpeg", AttachedPictureFrame.PictureTypes.Cover, ms)
@@ -426,23 +449,26 @@ Public Class AudioIdentify
             errorMsg = ex.ToString()
             Return False
         End Try
-        Return True
+        Return False
     End Function
 
     Public Shared Function GetMemoryStream(ByVal FilePath As String) As MemoryStream
         Dim destinationMemoryStream As New MemoryStream
         ' Create A File stream object
-        Dim fs As New FileStream(FilePath, FileMode.Open)
+        Dim fs As New FileStream(FilePath, FileMode.Open, FileAccess.Read)
+        Try
+            ' Initilize a byte array  
+            Dim byteArray(fs.Length - 1) As Byte
 
-        ' Initilize a byte array  
-        Dim byteArray(fs.Length - 1) As Byte
-
-        ' Read the file in to the byte array
-        fs.Read(byteArray, 0, byteArray.Length)
-        ' Write the byte array to the destination memory stream
-        destinationMemoryStream.Write(byteArray, 0, byteArray.Length)
-        ' Close the FileStream object
-        fs.Close()
+            ' Read the file in to the byte array
+            fs.Read(byteArray, 0, byteArray.Length)
+            ' Write the byte array to the destination memory stream
+            destinationMemoryStream.Write(byteArray, 0, byteArray.Length)
+        Finally
+            ' Close the FileStream object
+            fs.Close()
+        End Try
+        destinationMemoryStream.Position = 0
         'Feed back the destination memorystream
         Return destinationMemoryStream
     End Function
@@ -465,7 +491,7 @@ Public Class AudioIdentify
                     v2Tag.HaveTag = False
                 End If
                 v2Tag = Nothing
-                tagInfo.Save()
+                If Not tagInfo.Save() Then Return False
                 RaiseEvent eventID3TagsChanged(filePath, Nothing)
                 Return True
             End If
