@@ -45,7 +45,7 @@ Public Class GNTags
 			' "Rock". Fractional codes are rounded by CInt, so "17.6" becomes index 18.
 			value = value.Replace("(", "").Replace(")", "").Trim()
 			If IsNumeric(value) Then
-				If CDbl(value) >= 0 AndAlso CDbl(value) < Genres.Length Then
+				If CDbl(value) >= 0 AndAlso Math.Round(CDbl(value)) < Genres.Length Then
 					_genre = Genres(CInt(value))
 				Else
 					' A numeric code outside 0..148 clears the genre instead of storing the
