@@ -1030,6 +1030,7 @@ Public Class CoreAudio
                         ' WaveLib with PreferredOnly set to 1. Later reads then find a stored
                         ' value.
                         If (Not regKey Is Nothing) Then
+                            regKey.Close()
                             reStr = My.Computer.Registry.GetValue(xpRegisterKeySoundMapper, xpRegisterKeyNamePlayback, "")
                             If (reStr = "") Then
                                 reStr = getXPDefaultDeviceUseWaveLib()
@@ -1137,7 +1138,7 @@ Public Class CoreAudio
 		Private Shared Function getXPDefaultDeviceUseWaveLib() As String
             Tools.Log("[DefaultDevice] [getDefaultPlaybackDevice] Use WaveLib")
 
-            Dim m As New WaveLib.AudioMixer.Mixer(WaveLib.AudioMixer.MixerType.Recording)
+            Dim m As New WaveLib.AudioMixer.Mixer(WaveLib.AudioMixer.MixerType.Playback)
             Dim count As Integer = m.Devices.Count
             If (count > 0) Then
 
@@ -1187,6 +1188,7 @@ Public Class CoreAudio
                 ' The parameterless WaitForExit also waits until the redirected output has been
                 ' read, so the list is complete when it is scanned.
                 proc.WaitForExit()
+                proc.Dispose()
                 If Not arrayOutputDataHandler Is Nothing AndAlso arrayOutputDataHandler.Count > 0 Then
 
                     For Each info As String In arrayOutputDataHandler
@@ -1221,7 +1223,9 @@ Public Class CoreAudio
 			Try
 				If Not String.IsNullOrEmpty(outLine.Data) Then
 					Dim newline As String = outLine.Data.ToString.Trim
-					arrayOutputDataHandler.Add(newline)
+					SyncLock arrayOutputDataHandler
+						arrayOutputDataHandler.Add(newline)
+					End SyncLock
 					Tools.Log("[getWin7DefaultDeviceUseEndPointController]->[OutputDataHandler] => " & newline)
 				End If
 			Catch ex As Exception

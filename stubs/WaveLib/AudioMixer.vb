@@ -1,10 +1,11 @@
 ' Stand-in for WaveLib's audio mixer, a wrapper of Windows' winmm mixer devices (a device). CoreAudio
-' reads the default recording mixer's name on its XP path. It answers for the machine that the
+' reads the default playback mixer's name on its XP path. It answers for the machine that the
 ' AudioSoundRecorder stand-in answers for: the sound card and the virtual Zenvitor_AudioDevice, the
 ' sound card the default.
 Namespace AudioMixer
     Public Enum MixerType
         Recording
+        Playback
     End Enum
 
     Public Class Mixer
