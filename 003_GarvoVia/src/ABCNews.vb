@@ -72,12 +72,13 @@ Module ABCNews
                 ' address is returned unchecked.
                 Try
 
-                    Dim res As HttpWebResponse = EasyHttp.GetWebResponse(realurl)
-                    If res IsNot Nothing Then
-                        If res.StatusCode = System.Net.HttpStatusCode.Accepted Then
-                            Return video
+                    Using res As HttpWebResponse = EasyHttp.GetWebResponse(realurl)
+                        If res IsNot Nothing Then
+                            If res.StatusCode = System.Net.HttpStatusCode.Accepted Then
+                                Return video
+                            End If
                         End If
-                    End If
+                    End Using
 
                 Catch ex As Exception
                     If realurl.EndsWith(".flv") Then
