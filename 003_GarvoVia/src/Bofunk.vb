@@ -19,22 +19,21 @@ Module Bofunk
             If from = FromType.Download Then
                 Dim title As String = getTitle(src)
                 If title <> "" Then vidInfo.Title = title
+            End If
 
-                If ShowImage Then
-                    Dim Image As String = regGet(src, "thumb.*http.*jpg").Replace("'", "")
-                    If Image <> "" Then
-                        ' Keeps only the text after the first "=" of the match, which is the
-                        ' thumbnail address.
-                        Image = Image.Substring(Image.IndexOf("=") + 1).Trim
-                        vidInfo.urlImage = Image
-                        vidInfo.Image = Tools.GetImage(Image)
-                        ' The video id is the thumbnail's file name without its extension. A video
-                        ' link is built only when a Download run with ShowImage on finds a
-                        ' thumbnail.
-                        id = Image.Substring(Image.LastIndexOf("/") + 1)
-                        id = IO.Path.GetFileNameWithoutExtension(id)
-                    End If
+            Dim Image As String = regGet(src, "thumb.*http.*jpg").Replace("'", "")
+            If Image <> "" Then
+                ' Keeps only the text after the first "=" of the match, which is the
+                ' thumbnail address.
+                Image = Image.Substring(Image.IndexOf("=") + 1).Trim
+                If from = FromType.Download AndAlso ShowImage Then
+                    vidInfo.urlImage = Image
+                    vidInfo.Image = Tools.GetImage(Image)
                 End If
+                ' The video id is the thumbnail's file name without its extension. A video
+                ' link is built whenever a thumbnail is found.
+                id = Image.Substring(Image.LastIndexOf("/") + 1)
+                id = IO.Path.GetFileNameWithoutExtension(id)
             End If
 
             Dim url2 As String = ""
