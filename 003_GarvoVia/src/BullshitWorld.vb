@@ -34,8 +34,8 @@ Module BullshitWorld
 
             ' The path is relative, so the site root is added here, after the thumbnail was built
             ' from it.
-            url2 = "http://www.bullshitworld.com" & url2
             If url2 <> "" Then
+                url2 = "http://www.bullshitworld.com" & url2
                 vidInfo.urlVideo = url2.Trim
                 Return vidInfo
             End If
