@@ -35,7 +35,7 @@ Class CollegeHumor
             ' returned as is. A failure reading the field falls through to the site's own MP4
             ' entries.
             Try
-                If jvideo("youtubeId") IsNot Nothing Then
+                If jvideo("youtubeId") IsNot Nothing AndAlso jvideo("youtubeId").Type <> JTokenType.Null Then
                     Dim yid As String = CStr(jvideo("youtubeId"))
                     Dim surl_yt As String = String.Format("http://www.youtube.com?v={0}", yid)
                     Return YouTube.GetInfo(surl_yt)
