@@ -23,7 +23,7 @@ Module CraveOnline
                 Return vidInfo
             End If
 
-            Dim stream As New MemoryStream(Encoding.Default.GetBytes(s))
+            Dim stream As New StringReader(s)
             Dim xmlDoc As New XmlDocument
             ' With no resolver, external DTDs and entities are not fetched while loading.
             xmlDoc.XmlResolver = Nothing
