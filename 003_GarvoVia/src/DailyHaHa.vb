@@ -30,7 +30,7 @@ Module DailyHaHa
             ' The video link is derived the same way with ".flv". The fetched page supplies only
             ' the title and the early error checks.
             Dim videoUrl As String = url.Replace(".htm", ".flv")
-            If videoUrl <> "" Then
+            If videoUrl <> "" AndAlso videoUrl <> url Then
                 vidInfo.urlVideo = videoUrl.Trim
                 Return vidInfo
             End If
