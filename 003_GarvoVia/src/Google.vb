@@ -34,9 +34,9 @@ Module Google
 
             Dim image As String = Tools.UrlDecode(Tools.regGet(html, "thumbnailUrl.*'")).Replace("'", "").Replace("thumbnailUrl\x3d", "")
             If image <> "" Then
-                ' With no backslash, IndexOf gives -1, Substring throws, and the catch below
-                ' reports the exception.
-                image = image.Substring(0, image.IndexOf("\"))
+                ' With no backslash, IndexOf gives -1 and the whole fragment is kept.
+                Dim cut As Integer = image.IndexOf("\")
+                If cut >= 0 Then image = image.Substring(0, cut)
                 vinfo.urlImage = image
                 vinfo.Image = Tools.GetImage(image)
             End If
