@@ -47,8 +47,8 @@ Public Class Himado
             End If
 
             If (urlVideo <> "") Then
-                ' The address is decoded again here, after the decode inside the extraction.
-                vinfo.urlVideo = Tools.UrlDecode(urlVideo)
+                ' The address is used as is, already decoded inside the extraction.
+                vinfo.urlVideo = urlVideo
                 Return vinfo
             End If
             vinfo.errInfo = Func.ErrorMsg
