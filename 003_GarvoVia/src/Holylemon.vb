@@ -17,7 +17,7 @@ Module Holylemon
                 If Title <> "" Then
                     ' This drops the extension, then everything from the last "--", e.g.
                     ' "high-striding-mutt--weird-walking-dog.html" gives "high-striding-mutt".
-                    Title = Title.Substring(0, Title.LastIndexOf("."))
+                    If Title.LastIndexOf(".") >= 0 Then Title = Title.Substring(0, Title.LastIndexOf("."))
                     If Title.Contains("--") Then
                         Title = RemoveInvalidChars(Title.Substring(0, Title.LastIndexOf("--")))
                     End If
