@@ -39,6 +39,7 @@ Module Megavideo
             keyUrl = "http://nuclear-coffee.com/videoget/videoget_helper.php?action=megavideo&hd_s=" & vs & "&hd_un=" & un & "&hd_k1=" & vkey1 & "&hd_k2=" & vkey2
             ' "#" characters are removed from the reply, and the rest is used as the video link.
             keyword = EasyHttp.Send(keyUrl).Replace("#", "")
+            If keyword.StartsWith("Exception") Then keyword = ""
             videoUrl = keyword
             If videoUrl = "" Then
                 Dim servercontent As String = EasyHttp.Send("http://www.videohelp-vendor.example/support/videohelp/get_megavideo.php?file=" & url)
@@ -51,6 +52,7 @@ Module Megavideo
                     vi.errInfo = servercontent  'err_no_downlaodable_video
                     Return vi
                 End If
+                videoUrl = servercontent
             End If
 
             ' Title and image are set only for a download; the link is handled either way.
