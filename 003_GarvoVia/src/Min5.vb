@@ -51,11 +51,12 @@ Module Min5
                 Try
                     ' The _2 address is used only on status 202 Accepted. Any other status, or a
                     ' failed request, falls back to _1.
-                    Dim request As System.Net.HttpWebResponse = EasyHttp.GetWebResponse(VideoUrl_2)
-                    If request.StatusCode = System.Net.HttpStatusCode.Accepted Then
-                        info.urlVideo = VideoUrl_2
-                        Return info
-                    End If
+                    Using request As System.Net.HttpWebResponse = EasyHttp.GetWebResponse(VideoUrl_2)
+                        If request.StatusCode = System.Net.HttpStatusCode.Accepted Then
+                            info.urlVideo = VideoUrl_2
+                            Return info
+                        End If
+                    End Using
                 Catch ex As Exception
 
                 End Try
