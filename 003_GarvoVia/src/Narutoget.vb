@@ -137,6 +137,6 @@ Class Narutoget
             End If
 
         End If
-        Return videoDownLoadUrl
+        Return ""
     End Function
 End Class
