@@ -37,7 +37,7 @@ Module PlentyofVideos
             End If
 
             ' The file type is recorded as wmv to match the pattern the address was found with.
-            realurl = Tools.regGet(html, "http.*wmv")
+            realurl = Tools.regGet(html, "http[^""'\s<>]*wmv")
             If realurl <> "" Then
                 video.ExtName = "wmv"
                 video.urlVideo = realurl.Trim
