@@ -48,6 +48,7 @@ Module Yikers
                 Dim gid As String = cn("crypId").InnerText.Trim
                 If gid = cid Then
                     title = Tools.RemoveInvalidChars(cn("title").InnerText.Trim)
+                    If title <> "" Then video.Title = title
                     image = cn("thumbnail").InnerText.Trim
                     ' flv8 is the only source of the video address.
                     fv = cn("flv8").InnerText.Trim
@@ -55,14 +56,14 @@ Module Yikers
                 End If
             Next
 
-            ' In download mode the title comes from the URL's last segment minus its extension,
-            ' e.g. Camp-Fire-Rebel.html gives Camp-Fire-Rebel. A segment with no dot makes
-            ' Substring throw, which is reported as an error.
+            ' In download mode without a playlist title, the title comes from the URL's last
+            ' segment minus its extension, e.g. Camp-Fire-Rebel.html gives Camp-Fire-Rebel. A
+            ' segment with no dot makes Substring throw, which is reported as an error.
             If from = FromType.Download Then
                 Dim name As String
                 name = url.Substring(url.LastIndexOf("/") + 1)
                 name = Tools.RemoveInvalidChars(name.Substring(0, name.LastIndexOf(".")))
-                If name <> "" Then
+                If name <> "" AndAlso title = "" Then
                     video.Title = name
                 End If
 
