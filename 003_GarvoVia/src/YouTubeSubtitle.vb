@@ -60,7 +60,7 @@ Public Class YouTubeSubtitle
 
             For Each sub_track As subtitleInfo In retval
                 ' name is sent with code because one language can have several named tracks.
-                Dim subUrl As String = String.Format("http://www.youtube.com/api/timedtext?lang={0}&v={1}&fmt={2}&name={3}", sub_track.code, videoID, "srt", sub_track.name)
+                Dim subUrl As String = String.Format("http://www.youtube.com/api/timedtext?lang={0}&v={1}&fmt={2}&name={3}", Uri.EscapeDataString(sub_track.code), videoID, "srt", Uri.EscapeDataString(sub_track.name))
                 sub_track.subUrl = subUrl
                 ' The "Exception" check used on the list response is not applied here.
                 sub_track.subContent = EasyHttp.Send(subUrl, "", EasyHttp.HTTPMethod.GET, "", Nothing, "")
