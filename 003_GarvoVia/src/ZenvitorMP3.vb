@@ -102,7 +102,7 @@ Public Class ZenvitorMP3
                         End If
                     Next
 
-                    ' Page numbers are string keys, and the last key in this sorted list is
+                    ' Page numbers are integer keys, and the last key in this sorted list is
                     ' compared with the current page to decide whether to stop.
                     Dim pageDic As New SortedList
                     Dim regpage As String = Tools.regGet(tmpContents, "<ol id=" & Chr(34) & "pagination" & Chr(34) & ">[\s\S]+?</ol>")
@@ -111,8 +111,8 @@ Public Class ZenvitorMP3
                         For Each m As String In pageList
                             Dim numstr As String = Tools.regGet(m, "\d+")
                             If IsNumeric(numstr) Then
-                                If Not pageDic.ContainsKey(numstr) Then
-                                    pageDic.Add(numstr, numstr)
+                                If Not pageDic.ContainsKey(CInt(numstr)) Then
+                                    pageDic.Add(CInt(numstr), numstr)
                                 End If
                             End If
                         Next
