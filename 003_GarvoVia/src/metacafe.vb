@@ -62,12 +62,16 @@ Module Metacafe
 				Dim metaUrl As String = String.Format("http://www.metacafe.com/fplayer/{0}/{1}.swf", metaID, System.IO.Path.GetRandomFileName.Replace(".", ""))
 				Dim rp As Net.HttpWebResponse = EasyHttp.GetWebResponse(metaUrl)
 				If Not rp Is Nothing Then
-					Dim realResUrl As String = Tools.UrlDecode(rp.ResponseUri.ToString)
-					If realResUrl <> "" Then
-						videoUrl = Tools.getUrl(Tools.regGet(realResUrl, """mediaURL"":""http.*?""").Replace("\", "").Trim)
-						title = Tools.RemoveInvalidChars(Tools.regGet(realResUrl, "title=.*?&").Replace("title=", "").Replace("&", "").Trim)
-						vi.Title = title
-					End If
+					Try
+						Dim realResUrl As String = Tools.UrlDecode(rp.ResponseUri.ToString)
+						If realResUrl <> "" Then
+							videoUrl = Tools.getUrl(Tools.regGet(realResUrl, """mediaURL"":""http.*?""").Replace("\", "").Trim)
+							title = Tools.RemoveInvalidChars(Tools.regGet(realResUrl, "title=.*?&").Replace("title=", "").Replace("&", "").Trim)
+							vi.Title = title
+						End If
+					Finally
+						rp.Close()
+					End Try
 				End If
 			End If
 			If videoUrl = "" Then
