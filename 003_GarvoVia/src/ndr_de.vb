@@ -36,7 +36,7 @@ Module ndr_de
             '    ], config:{loop:false,title:""}
             '}, 'playerApple');
 
-            playlistPart = Tools.regGet(sPage, "playlist:[\s\[]+[\s\S]+?\]")
+            playlistPart = Tools.regGet(sPage, "playlist:[\s\[]+[\s\S]+?\}\s*\]")
 
             ' Takes the first double-quoted text on the first title: line of the block. When there
             ' is none, the page title is used.
