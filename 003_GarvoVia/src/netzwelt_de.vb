@@ -23,8 +23,8 @@ Public Class netzwelt_de
             title = Tools.getTitle(sPage)
             ' The thumbnail is the first http address ending in jpg.
             urlImage = Tools.regGet(sPage, "http[\/\:\w\.\&]+.jpg")
-            ' &amp; is removed rather than turned into "&", and the result is then URL-decoded.
-            urlVideo = Tools.copyBetween(sPage, "<url>", "</url>").Replace("&amp;", "")
+            ' &amp; is turned into "&", and the result is then URL-decoded.
+            urlVideo = Tools.copyBetween(sPage, "<url>", "</url>").Replace("&amp;", "&")
 
             If ShowImage Then
                 If Not urlImage = "" Then
