@@ -22,8 +22,8 @@ Public Class raitv
 
             If url.Contains("CONTENT=") Then
                 ' The match stops at the first character other than a letter, digit, underscore,
-                ' "+" or "=".
-                sPage = Tools.regGet(url, "CONTENT=[\w\+\=]+").Replace("CONTENT=", "")
+                ' "+", "/" or "=".
+                sPage = Tools.regGet(url, "CONTENT=[\w\+/\=]+").Replace("CONTENT=", "")
                 sPage = Tools.Base64.Decoder(sPage)
                 If Not sPage = "" AndAlso sPage.Contains(",") Then
                     detail = sPage
