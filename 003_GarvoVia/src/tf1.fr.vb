@@ -49,13 +49,14 @@ Module TF1
             End With
             Dim hwRes As System.Net.HttpWebResponse = CType(hwReq.GetResponse(), System.Net.HttpWebResponse)
             r = hwRes.ResponseUri.ToString()
+            hwRes.Close()
             If r = "" Then
                 vi.errInfo = Func.ErrorMsg
                 Return vi
             End If
             ' If the final address has no videoId= part, id stays "" and the content request goes
             ' to the bare interface path.
-            For Each item As String In r.Split("&"c)
+            For Each item As String In r.Split("&"c, "?"c)
                 If item.StartsWith("videoId=") Then
                     id = item.Substring(item.IndexOf("=") + 1).Trim
                     Exit For
