@@ -22,8 +22,9 @@ Module Toppeo
                 Return vi
             End If
             Dim jpg As String = flv.Substring(flv.LastIndexOf("/") + 1)
-            ' Image is never empty because of the fixed prefix, so the check below always passes.
-            Dim Image As String = "http://www.toppeo.com" & Tools.regGet(html, "/files/.*jpg").Replace(" ", "%20")
+            ' The site prefix is added only when a jpg path is found, so Image stays empty otherwise.
+            Dim Image As String = Tools.regGet(html, "/files/.*jpg").Replace(" ", "%20")
+            If Not Image = "" Then Image = "http://www.toppeo.com" & Image
             If Func.from = FromType.Download Then
                 If GarvoVia.ShowImage Then
                     If Not Image = "" Then
@@ -36,7 +37,7 @@ Module Toppeo
                 End If
             End If
             If Not flv = "" Then
-                vi.urlVideo = Tools.UrlDecode(flv)
+                vi.urlVideo = Tools.UrlDecode(flv).Replace(" ", "%20")
                 Return vi
             End If
             vi.errInfo = Func.ErrorMsg
