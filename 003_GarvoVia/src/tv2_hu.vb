@@ -18,10 +18,11 @@ Module tv2_hu
 
             ' The title is read before html is overwritten with the playlist reply below.
             Dim title As String = Tools.getTitle(html)
+            Dim pageHtml As String = html
             Dim playlistUrl As String = Tools.getUrl(Tools.regGet(html, "playlistURL.*'http.*'"))
 
-            ' From here on, html holds the playlist, so the image search below reads the playlist,
-            ' not the page.
+            ' From here on, html holds the playlist; the image search below reads the page kept in
+            ' pageHtml.
             html = EasyHttp.Send(playlistUrl, "", EasyHttp.HTTPMethod.GET, "", Nothing, "")
 
             If html = "" Then
@@ -44,7 +45,7 @@ Module tv2_hu
 
                     'find image url from html
                     pattern = "image_src.*http.*jpg"
-                    Dim imageUrl As String = Tools.getUrl(Tools.regGet(html, pattern))
+                    Dim imageUrl As String = Tools.getUrl(Tools.regGet(pageHtml, pattern))
                     If Not imageUrl = "" Then
 
                         info.urlImage = imageUrl
