@@ -111,6 +111,7 @@ Public Class vevo
                 If uri.AbsolutePath.StartsWith("/watch") Then
                     If uri.Segments.Length >= 5 Then
                         title = RemoveInvalidChars(String.Format("{0} - {1} - {2}", uri.Segments(2), uri.Segments(3), uri.Segments(4)))
+                        result.Title = title
                     End If
                 End If
                 result.errInfo = ErrorMsg
