@@ -33,7 +33,7 @@ Module yourdailymedia
         urlVideo = item.Value.Trim()
       Next
       If Not String.IsNullOrEmpty(urlVideo) Then
-        result.urlVideo = urlVideo
+        result.urlVideo = System.Uri.UnescapeDataString(urlVideo)
         Return result
       End If
       result.errInfo = Func.ErrorMsg()
