@@ -106,7 +106,7 @@ Public Class CommLanguage
                         Return "Foro"
                     Case "Spanish"
                         Return "Foro"
-                    Case "PortugueseBrazil", "Portugese"
+                    Case "PortugueseBrazil", "Portugese", "Portuguese"
                         Return "Fórum"
                     Case "Japanese"
                         Return "フォーラム"
