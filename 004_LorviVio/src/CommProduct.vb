@@ -488,7 +488,7 @@ Public Class CommProduct
         Public Shared Function UrlForum(ByVal lang As String) As String
             Select Case lang
                 Case "French"
-                    Return "http://fr.vendor.example/forum/telecharger-la-video-f3.html "
+                    Return "http://fr.vendor.example/forum/telecharger-la-video-f3.html"
                 Case "Japanese"
                     Return "http://jp.vendor.example/forum/video-download-faq-f5.html"
                 Case Else
