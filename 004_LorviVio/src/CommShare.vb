@@ -102,7 +102,7 @@ Public Class CommShare
 				Dim menuItem = New ToolStripMenuItem(shareInfo.Name, shareInfo.Image)
 				menuItem.Tag = shareInfo
 				menuItem.ImageScaling = ToolStripItemImageScaling.None
-				If lang <> "Japanese" AndAlso lang <> "Turkish" Then
+				If lang <> "Japanese" AndAlso lang <> "Turkish" AndAlso lang <> "Türkçe" Then
 					menuItem.ToolTipText = String.Format("{0} {1}", getLanguageTextShareTo(lang), shareInfo.Name)
 				Else
 					menuItem.ToolTipText = String.Format("{1} {0}", getLanguageTextShareTo(lang), shareInfo.Name)
