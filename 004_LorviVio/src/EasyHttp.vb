@@ -77,6 +77,9 @@ Public Class EasyHttp
             myHtml = sr.ReadToEnd()
         Catch ex As WebException
             myHtml = "Exception:" & ex.Message
+            If ex.Response IsNot Nothing Then
+                ex.Response.Close()
+            End If
 
             Return myHtml
         Finally
