@@ -159,6 +159,7 @@ Public Class ZenvitorReport
                     Return False
                 End If
             Catch wex As WebException
+                If wex.Response IsNot Nothing Then wex.Response.Close()
                 Return False
             Finally
                 If Not sr Is Nothing Then
