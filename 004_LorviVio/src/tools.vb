@@ -52,6 +52,9 @@ Public Class tools
             ' "0a", so 16 bytes always give 32 characters.
             s.Append(Hex(bs(i)).PadLeft(2, "0"c).ToLower())
         Next
+        If Code = 16 Then
+            Return s.ToString().Substring(8, 16)
+        End If
         Return s.ToString()
     End Function
     Public Class Base64
