@@ -20,10 +20,10 @@ Public Class EasyHttp
             .UserAgent = UserAgent
             UserAgent = "Mozilla/5.0 (Windows NT 6.1; rv:11.0) Gecko/20100101 Firefox/11.0"
         End With
-        ' A body is written only for POST with non-empty data and no caller-supplied content type.
+        ' A body is written only for POST with non-empty data, by default form-encoded.
         ' ASCII encoding turns any non-ASCII character into "?".
-        If Method = HTTPMethod.HTTP_POST AndAlso PostData <> "" AndAlso ContentType = "" Then
-            ContentType = "application/x-www-form-urlencoded"
+        If Method = HTTPMethod.HTTP_POST AndAlso PostData <> "" Then
+            If ContentType = "" Then ContentType = "application/x-www-form-urlencoded"
             PostStr = encoding.GetBytes(PostData)
             With HRQ
                 .ContentType = ContentType
@@ -53,11 +53,17 @@ Public Class EasyHttp
                 SR = New IO.StreamReader(HRP.GetResponseStream, System.Text.Encoding.UTF8)
                 Result = SR.ReadToEnd()
             End If
+        Catch Ex As WebException
+            If Ex.Response IsNot Nothing Then Ex.Response.Close()
+            Return "Exception:" & Ex.Message
         Catch Ex As Exception
             Return "Exception:" & Ex.Message
         Finally
             If Not (SR Is Nothing) Then
                 SR.Close()
+            End If
+            If Not (HRP Is Nothing) Then
+                HRP.Close()
             End If
         End Try
         Return Result
