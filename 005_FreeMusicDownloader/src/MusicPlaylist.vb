@@ -292,7 +292,7 @@ Public Class MusicPlaylist
                 End If
             Next
 
-            If isExist = False Then
+            If isExist = False AndAlso targetMusic.path <> "" Then
                 For Each p In Playlists
                     If p.title = toPlaylist Then
                         Dim newIndex As Integer = 0
