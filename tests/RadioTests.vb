@@ -169,7 +169,8 @@ Public Class RadioTests
         Dim folder As String = Path.Combine(Application.StartupPath, "images", "radio")
         Directory.CreateDirectory(folder)
         Dim file As String = Path.Combine(folder, "radioCustom.xml")
-        IO.File.WriteAllText(file, "<Zenvitor><radios><item radioName=""Home Radio"" imageName=""home.png""><streamURL>http://streams.radio.example/1001.mp3</streamURL></item></radios></Zenvitor>")
+        ' The last item has no address, so it is no station.
+        IO.File.WriteAllText(file, "<Zenvitor><radios><item radioName=""Home Radio"" imageName=""home.png""><streamURL>http://streams.radio.example/1001.mp3?from=home&amp;to=me</streamURL></item><item radioName=""No Address"" imageName=""""/></radios></Zenvitor>")
         Try
             Radio.customRadio.Init()
             Radio.InitGenreAndSearch()
@@ -177,6 +178,18 @@ Public Class RadioTests
             ShowGenre("# Others #", 1)
             Assert.Equal({"Home Radio"}, Rows())
             Assert.Empty(Pages())
+            ' Its id is its address, "&" and all; as a favourite it survives a restart.
+            OnUI(Sub()
+                     View.lvStations.Items(0).Selected = True
+                     View.menuFavorite.PerformClick()
+                 End Sub)
+            Restart()
+            ShowFavorites()
+            Assert.Equal({"Home Radio"}, Rows())
+            OnUI(Sub()
+                     View.lvStations.Items(0).Selected = True
+                     View.menuFavorite.PerformClick()
+                 End Sub)
         Finally
             IO.File.Delete(file)
             Radio.customRadio.radios = Nothing

@@ -83,7 +83,7 @@ Public Class Radio
                         radios(i).streamURL = node.Item("streamURL").InnerText
                         i = i + 1
                     Catch ex As Exception
-
+                        If radios IsNot Nothing AndAlso radios.Length > i Then ReDim Preserve radios(i - 1)
                     End Try
                 Next
             End If
@@ -374,8 +374,8 @@ Public Class Radio
                 For Each ent In RadioFavorites
                     If Not ent Is Nothing Then
                         ' Text values go through Tools.UrlEncode here and Tools.UrlDecode in Init;
-                        ' the ID is written as it is.
-                        sb.Append(String.Format("<radio title=""{0}"" id=""{1}"" image=""{2}"" genre=""{3}"" stream=""{4}""/>", Tools.UrlEncode(ent.Name), ent.StationID, Tools.UrlEncode(ent.Image), Tools.UrlEncode(ent.Genre), Tools.UrlEncode(ent.StreamUrl)))
+                        ' the ID is written with XML escaping only.
+                        sb.Append(String.Format("<radio title=""{0}"" id=""{1}"" image=""{2}"" genre=""{3}"" stream=""{4}""/>", Tools.UrlEncode(ent.Name), Tools.XML.Encode(ent.StationID), Tools.UrlEncode(ent.Image), Tools.UrlEncode(ent.Genre), Tools.UrlEncode(ent.StreamUrl)))
                     End If
                 Next
             End If
@@ -864,7 +864,7 @@ Public Class Radio
             If Not item.Value Is Nothing Then
                 Dim value As String = item.Value.ToString.Trim()
                 If Not value = "" Then
-                    If (value <> "0") Then p &= "&" & item.Key & "=" & value
+                    If (value <> "0") Then p &= "&" & item.Key & "=" & Tools.UrlEncode(value)
                 End If
             End If
         Next
