@@ -112,18 +112,13 @@ Public Class frmBatchIdentifyID3
                     If f.canAdded Then
                         AddHandler f.onIdentifyCompleted, AddressOf Me.eventIdentifyCompleted
                         AddHandler f.onCheckedStatusChanged, AddressOf Me.eventItemCheckedStatusChanged
-                        Me.lblloadingFileName.Text = IO.Path.GetFileName(file)
+                        Me.Invoke(Me.DoSomething, "show_loading_file", file)
                         ' The array grows by one per accepted file; for example, 3 new files fill
                         ' item(0) to item(2). All of them go into the list in one AddRange after
                         ' the loop.
                         ReDim Preserve item(pos)
                         item(pos) = f
                         pos += 1
-                        Me.btnClear.Enabled = True
-                        Me.cbCheckAll.Enabled = True
-                        ' Counts only rows already in the list; the new rows are added after the
-                        ' loop.
-                        Me.btnStart.Enabled = Me.lv.CheckedItems.Count > 0
                         Me.mapFiles.Add(file, file)
                     End If
                 Else
@@ -133,9 +128,7 @@ Public Class frmBatchIdentifyID3
 
             ' Stays Nothing when every file was a duplicate or rejected, so nothing is added.
             If Not (item Is Nothing) Then
-                Me.lv.SuspendLayout()
-                Me.lv.Items.AddRange(item)
-                Me.lv.ResumeLayout()
+                Me.Invoke(Me.DoSomething, "add_items", item)
             End If
 
             Me.Invoke(Me.DoSomething, "end_adding_files", Nothing)
@@ -506,6 +499,17 @@ Public Class frmBatchIdentifyID3
                     ploading.Visible = True
                 Case "end_adding_files"
                     ploading.Visible = False
+                Case "show_loading_file"
+                    Me.lblloadingFileName.Text = IO.Path.GetFileName(CStr(Args))
+                    Me.btnClear.Enabled = True
+                    Me.cbCheckAll.Enabled = True
+                    ' Counts only rows already in the list; the new rows are added after the
+                    ' loop.
+                    Me.btnStart.Enabled = Me.lv.CheckedItems.Count > 0
+                Case "add_items"
+                    Me.lv.SuspendLayout()
+                    Me.lv.Items.AddRange(CType(Args, myMusicID3Item()))
+                    Me.lv.ResumeLayout()
                 Case "show_already_exist_error"
                     Interaction.MsgBox(String.Format("'{0}' is already in list.", Args), MsgBoxStyle.Critical, App.AppName)
                 Case "show_trial_version"
