@@ -86,6 +86,18 @@ Public Class FreeMusicDownloaderTagsTests
         Assert.Equal({"Morning Light", "The Quiet Hills", "Open Fields", "2009", "Folk"},
                      OnUI(Function() {Field(form, "txtTitle").Text, Field(form, "txtArtist").Text, Field(form, "txtAlbum").Text, Field(form, "txtYear").Text, form.cbbGenre.Text}))
         Assert.Equal(New Size(120, 80), OnUI(Function() form.picCover.Image.Size))
+        ' A picture picked before the file is loaded again is not the one written.
+        Dim other As String = Path.Combine(folder, "other.png")
+        Using picture As New Bitmap(60, 40)
+            picture.Save(other, Imaging.ImageFormat.Png)
+        End Using
+        ChooseFiles(form.btnAddImage, other)
+        WaitOnUI(Function() form.picCover.Image.Width = 60)
+        ChooseFiles(form.btnLoadfile, file)
+        WaitOnUI(Function() form.picCover.Image.Width = 120)
+        Click(form.btnSave)
+        Assert.Equal(Lang.ID3_Success, CloseMessage())
+        Assert.Equal(New Size(120, 80), AudioIdentify.get_tags_from_File(file).m_coverImage.Size)
         OnUI(AddressOf form.btnClearID3.PerformClick)
         Click(form.btnSave)
         Assert.Equal(Lang.ID3_Success, CloseMessage())

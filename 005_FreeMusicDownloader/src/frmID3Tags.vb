@@ -141,6 +141,7 @@ Public Class frmID3Tags
             cbbGenre.Text = tag.m_genre
             txtArtist.Text = tag.m_artist
             txtAlbum.Text = tag.m_albumTitle
+            picCover.ImageLocation = ""
             picCover.Image = tag.m_coverImage
             btnSave.Enabled = True
             btnClearID3.Enabled = True
@@ -189,7 +190,8 @@ Public Class frmID3Tags
             End If
 
         Catch ex As Exception
-
+            Log(ex.ToString())
+            Tools.Msgbox.Show(ex.Message, MsgBoxStyle.Critical, False, False)
         End Try
     End Sub
 
@@ -206,8 +208,6 @@ Public Class frmID3Tags
         If currentFile <> "" Then
             If File.Exists(currentFile) Then
                 ReadTags(currentFile)
-                btnSave.Enabled = True
-                btnClearID3.Enabled = True
             Else
                 btnSave.Enabled = False
                 btnClearID3.Enabled = False
