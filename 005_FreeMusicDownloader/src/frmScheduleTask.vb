@@ -151,9 +151,9 @@ Public Class frmScheduleTask
 
             Dim starttime As DateTime = Me.dtpStartTime.Value
             Dim dif As Long = DateDiff(DateInterval.Second, Now(), starttime)
-            ' A start time in the same second as now still passes here, although the ValueChanged
+            ' A start time in the same second as now is rejected here, as the ValueChanged
             ' check flags it.
-            If dif < 0 Then
+            If dif <= 0 Then
                 ErrorProvider1.SetError(Me.dtpStartTime, Lang.scheduleErrorStarTime)
                 Exit Sub
             Else
