@@ -83,6 +83,7 @@ Public Class frmVideoToMP3
         ' and wherever it is saved.
         cbDeleteVideoFile.Checked = Not Config.Download_Video2MP3DeleteVideo
         isInit = False
+        cbbOutputFormat_SelectedIndexChanged(cmOutputFormat, EventArgs.Empty)
         Me.TopMost = Config.AppOnTop
     End Sub
 
