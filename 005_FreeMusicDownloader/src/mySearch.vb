@@ -29,7 +29,7 @@ Public Class mySearch
         End With
     End Sub
     Private Sub txtKey_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtKey.MouseDown
-        txtKey.Text = ""
+        If txtKey.Text = Lang.commInputKeywords Then txtKey.Text = ""
         txtKey.ForeColor = Color.FromArgb(37, 128, 190)
     End Sub
     Private Sub txtKey_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtKey.KeyDown
