@@ -267,8 +267,9 @@ Partial Public Class myPanel
                                                     selection.Height - 1)
 
                 'Draw the inner selection rectangle.
-                Dim b As New SolidBrush(colorSelectionBackground)
-                e.Graphics.FillRectangle(b, innerSelection)
+                Using b As New SolidBrush(colorSelectionBackground)
+                    e.Graphics.FillRectangle(b, innerSelection)
+                End Using
             End Using
         End If
     End Sub
