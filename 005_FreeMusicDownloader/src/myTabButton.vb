@@ -149,6 +149,9 @@ Public Class myTabButton
             ' Centres the line: a 120-wide button and a 20-wide line give 50.
             Dim thumbsX As Integer = (Me.Width - linecenter.Width) / 2
             g.DrawImage(linecenter, New Rectangle(thumbsX, 0, linecenter.Width, linecenter.Height))
+            linecenter.Dispose()
         End If
+        bg.Dispose()
+        icon.Dispose()
     End Sub
 End Class
