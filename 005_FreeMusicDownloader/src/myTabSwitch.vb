@@ -70,7 +70,7 @@ Public Class myTabSwitch
 
             .DrawImage(imgBackgroundLeft, New Rectangle(0, 0, imgBackgroundLeft.Width, imgBackgroundLeft.Height))
             .DrawImage(imgBackgroundRight, New Rectangle(Width - imgBackgroundRight.Width, 0, imgBackgroundRight.Width, imgBackgroundRight.Height))
-            .DrawImage(imgBackgroundMid, New Rectangle(imgBackgroundLeft.Width, 0, Width - (imgBackgroundLeft.Width + imgBackgroundLeft.Width), imgBackgroundMid.Height))
+            .DrawImage(imgBackgroundMid, New Rectangle(imgBackgroundLeft.Width, 0, Width - (imgBackgroundLeft.Width + imgBackgroundRight.Width), imgBackgroundMid.Height))
 
             Dim cSeparator As Color = Color.FromArgb(94, 176, 233)
             Dim pSeparator As New Pen(cSeparator, 1)
@@ -81,6 +81,7 @@ Public Class myTabSwitch
                 X = btt.Right
                 .DrawLine(pSeparator, New Point(X, btt.Top), New Point(X, Height))
             Next
+            pSeparator.Dispose()
         End With
     End Sub
 End Class
