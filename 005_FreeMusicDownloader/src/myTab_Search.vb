@@ -21,7 +21,7 @@ Public Class myTab_Search
             lblLoading.Text = Lang.commSearching
             lblLoading.Left = (pLoading.Width - lblLoading.Width) / 2
         Catch ex As Exception
-
+            Log(ex.ToString)
         End Try
     End Sub
 #End Region
@@ -71,7 +71,12 @@ Public Class myTab_Search
                             .SuspendLayout()
                             ' Old results are removed first, so the count shown on
                             ' search_completed covers only this search.
+                            Dim oldItems(.Controls.Count - 1) As Control
+                            .Controls.CopyTo(oldItems, 0)
                             .Controls.Clear()
+                            For Each oldItem As Control In oldItems
+                                oldItem.Dispose()
+                            Next
                             Dim forList As Integer = 0
                             Dim msearchItem As mySearchItem() = Nothing
                             ' Items are built from the last result to the first, and forList
@@ -255,20 +260,20 @@ Public Class myTab_Search
                 Exit Sub
             End If
 
-            ' The worker thread reads SearchKey when it runs. search_completed resets SearchKey to
-            ' "" afterwards.
+            ' The worker thread is handed SearchKey as it is now, since search_completed resets
+            ' SearchKey to "" afterwards.
             Dim newThread As Thread = New Thread(AddressOf Me.threadSearch)
-            newThread.Start()
+            newThread.Start(SearchKey)
             Me.pLoading.Visible = True
         Catch ex As Exception
             Log(ex.ToString)
         End Try
     End Sub
 
-    Private Sub threadSearch()
+    Private Sub threadSearch(ByVal key As Object)
         Try
             Dim SearchMp3 = New SearchMp3
-            Dim mp3Array As Mp3Info() = SearchMp3.Search(SearchKey)
+            Dim mp3Array As Mp3Info() = SearchMp3.Search(key)
             ' Invoke waits for the UI thread to finish, so the items are already in pSearch when
             ' search_completed counts them. Keep these two calls in this order.
             Invoke(DoSomething, "add_search_results_into_panel", mp3Array)
