@@ -88,7 +88,7 @@ Public Class myTrackBar
             End If
             Dim temp = Width - .Width
             Dim Normal As Double = temp / TrackBarMax
-            Dim position As Double = e.X - .Width / 2
+            Dim position As Double = .Left
             ' Value is set straight here, so no event fires until the mouse is released.
             TrackBarValue = Convert.ToInt64(position / Normal)
             IsScrolling = True
