@@ -38,6 +38,9 @@ Public Class EasyHttp
             Using response As WebResponse = request.GetResponse(), reader As New StreamReader(response.GetResponseStream(), True)
                 Return reader.ReadToEnd()
             End Using
+        Catch ex As WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
+            Return "Exception:" & ex.Message
         Catch ex As Exception
             Return "Exception:" & ex.Message
         End Try
@@ -47,6 +50,9 @@ Public Class EasyHttp
     Public Shared Function GetWebResponse(ByVal url As String) As HttpWebResponse
         Try
             Return CType(Create(url).GetResponse(), HttpWebResponse)
+        Catch ex As WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
+            Return Nothing
         Catch ex As Exception
             Return Nothing
         End Try
@@ -63,6 +69,9 @@ Public Class EasyHttp
                 If type.Contains("video") OrElse type.Contains("audio") OrElse (contentType <> "" AndAlso type.Contains(contentType.ToLower)) Then Return True
                 err = "content type: " & type
             End Using
+        Catch ex As WebException
+            If ex.Response IsNot Nothing Then ex.Response.Close()
+            err = ex.Message
         Catch ex As Exception
             err = ex.Message
         End Try
