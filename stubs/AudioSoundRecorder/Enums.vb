@@ -1,5 +1,5 @@
 ' Stand-in for the commercial recording component's enumerations: the members CoreAudio and
-' JalraRix use, and the error codes that the stand-in answers with.
+' DeviceInfoAndTools.vb use, and the error codes that the stand-in answers with.
 
 Public Enum enumErrorCodes
     erOk = 0
