@@ -82,12 +82,12 @@ Partial Class Lang
         ''' <summary>
         ''' Puts each control just right of the one before it.
         ''' </summary>
-        Public Shared Sub b(ByVal c1 As Control, ByVal c2 As Control, ByVal c3 As Control, ByVal c4 As Control, ByVal c5 As Control, ByVal c6 As Control, ByVal c7 As Control)
+        Public Shared Sub Align2Previous(ByVal c1 As Control, ByVal c2 As Control, ByVal c3 As Control, ByVal c4 As Control, ByVal c5 As Control, ByVal c6 As Control, ByVal c7 As Control)
             Chain(Present({c1, c2, c3, c4, c5, c6, c7}), False)
         End Sub
 
         ''' <summary>
-        ''' Like b, and centres each control on the height of the label before it.
+        ''' Like Align2Previous, and centres each control on the height of the label before it.
         ''' </summary>
         Public Shared Sub Align2Label4Textbox(ByVal label As Control, ByVal c1 As Control, ByVal c2 As Control, ByVal c3 As Control, ByVal c4 As Control, ByVal c5 As Control, ByVal c6 As Control)
             Chain(Present({label, c1, c2, c3, c4, c5, c6}), True)

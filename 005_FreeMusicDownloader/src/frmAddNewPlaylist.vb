@@ -57,7 +57,7 @@ Public Class frmAddNewPlaylist
         'AppOnTop
         Me.TopMost = Config.AppOnTop
 
-        Lang.Layout.b(lblName, txtName, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2Previous(lblName, txtName, Nothing, Nothing, Nothing, Nothing, Nothing)
         Lang.Layout.Align2RightWindow(Me, btnCancel, btnOK, Nothing, Nothing, Nothing)
     End Sub
 

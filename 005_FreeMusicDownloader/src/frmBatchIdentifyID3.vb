@@ -46,7 +46,7 @@ Public Class frmBatchIdentifyID3
                 btnStart.Text = Lang.btnIdentifyID3
             End If
 
-            Lang.Layout.b(cbCheckAll, btnAddMusics, btnAddFolder, btnRemove, btnClear, Nothing, Nothing)
+            Lang.Layout.Align2Previous(cbCheckAll, btnAddMusics, btnAddFolder, btnRemove, btnClear, Nothing, Nothing)
             ' Rerun whenever the button text changes, because the button width follows its text.
             Lang.Layout.Align2RightWindow(Me, btnClose, btnStart, Nothing, Nothing, Nothing)
 

@@ -49,7 +49,7 @@ Public Class frmConverter
         btnOpenFolder.Text = Lang.btnOpenFolder
         btnStart.Text = If(Converting(), Lang.btnStop, Lang.btnConvert)
         btnClose.Text = Lang.btnClose
-        Lang.Layout.b(btnAdd, btnRemove, btnClear, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2Previous(btnAdd, btnRemove, btnClear, Nothing, Nothing, Nothing, Nothing)
         Lang.Layout.Align2Label4Textbox(lblFormat, cbFormat, cbBitrate, Nothing, Nothing, Nothing, Nothing)
         Lang.Layout.Align2Label4Textbox(lblOutput, txtOutput, btnBrowse, btnOpenFolder, Nothing, Nothing, Nothing)
         Lang.Layout.Align2RightWindow(Me, btnStart, Nothing, Nothing, Nothing, Nothing)

@@ -19,7 +19,7 @@ Public Class frmInstallDriver
     Private Sub frmInstallDriver_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = My.Resources.logo
         Me.TopMost = Config.AppOnTop
-        Lang.Layout.b(Me.PictureBox1, Me.lblPercent, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2Previous(Me.PictureBox1, Me.lblPercent, Nothing, Nothing, Nothing, Nothing, Nothing)
     End Sub
 #End Region
 

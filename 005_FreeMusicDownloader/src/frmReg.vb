@@ -32,7 +32,7 @@ Public Class frmReg
             btnReg.Text = Lang.btnRegister
             llChangecode.Text = Lang.registerChangeLicense
 
-            Lang.Layout.b(lblTechnicalSupport, llsupportEmail, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Lang.Layout.Align2Previous(lblTechnicalSupport, llsupportEmail, Nothing, Nothing, Nothing, Nothing, Nothing)
 
             ' Called after the texts are set because the buttons auto-size to their translated
             ' text.

@@ -18,7 +18,7 @@ Public Class frmVideoToMP3
 
         Me.lblFormat.Text = Lang.commFormat & ":"
 
-        Lang.Layout.b(Me.lblFormat, cmOutputFormat, cmbMP3Birtate, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2Previous(Me.lblFormat, cmOutputFormat, cmbMP3Birtate, Nothing, Nothing, Nothing, Nothing)
 
         Me.llConvertLocalVideo.Text = Lang.video2mp3ConvertLocalFile
 

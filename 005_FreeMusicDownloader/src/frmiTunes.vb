@@ -40,7 +40,7 @@ Public Class frmiTunes
             Me.picLoading.Left = (Me.pLoading.Width - Me.picLoading.Width) / 2
 
             Lang.Layout.Align2RightWindow(Me, Me.btnClose, Me.btnStart, Nothing, Nothing, Nothing)
-            Lang.Layout.b(Me.btnAdd, Me.btnRemove, Nothing, Nothing, Nothing, Nothing, Nothing)
+            Lang.Layout.Align2Previous(Me.btnAdd, Me.btnRemove, Nothing, Nothing, Nothing, Nothing, Nothing)
         Catch ex As Exception
             Log(ex.ToString)
         End Try

@@ -64,9 +64,9 @@ Public Class myTab_Record
         lblStatus.Text = Lang.TabRecord_Status & ": " & state
         Dim seconds As Long = If(current IsNot Nothing, CLng(current.Duration.TotalSeconds), 0)
         lblDuration.Text = Lang.TabRecord_RecordedSoundDuration & ": " & Tools.GetDuration(seconds)
-        Lang.Layout.b(btnRecord, btnPause, cbSource, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2Previous(btnRecord, btnPause, cbSource, Nothing, Nothing, Nothing, Nothing)
         cbSource.Top = btnRecord.Top + (btnRecord.Height - cbSource.Height) \ 2
-        Lang.Layout.b(lblStatus, lblDuration, Nothing, Nothing, Nothing, Nothing, Nothing)
+        Lang.Layout.Align2Previous(lblStatus, lblDuration, Nothing, Nothing, Nothing, Nothing, Nothing)
         lblDuration.Left += 10
         lblDuration.Top = lblStatus.Top
     End Sub
