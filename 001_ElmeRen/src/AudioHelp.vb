@@ -24,8 +24,8 @@ Public Class AudioHelp
             If mediaInfo.AudioCount > 0 AndAlso mediaInfo.VideoCount = 0 Then
                 Dim durationString As String = mediaInfo.General(0).PlayTime
                 If IsNumeric(durationString) Then
-                    Dim microseconds = CDbl(mediaInfo.General(0).PlayTime)
-                    Dim parsedDuration As Integer = CInt((microseconds / 1000))
+                    Dim milliseconds = CDbl(mediaInfo.General(0).PlayTime)
+                    Dim parsedDuration As Integer = CInt((milliseconds / 1000))
                     Return parsedDuration
                 End If
                 Return 0

@@ -188,8 +188,8 @@ Public Class AudioIdentify
                 Dim aryIdxs() As Integer
                 Dim aryIdxCount As Integer = 0
                 If duration > 30 Then
-                    Dim segCount As Integer = duration / 5
-                    For seekIdx As Integer = 0 To duration - 1 Step segCount
+                    Dim seekStep As Integer = duration / 5
+                    For seekIdx As Integer = 0 To duration - 1 Step seekStep
                         ReDim Preserve aryIdxs(aryIdxCount)
                         aryIdxs(aryIdxCount) = seekIdx
                         aryIdxCount += 1
@@ -438,12 +438,12 @@ Public Class AudioIdentify
                     v2Tag = Nothing
                 End If
 
-                Dim b As Boolean = tagInfo.Save()
-                If b Then
+                Dim saved As Boolean = tagInfo.Save()
+                If saved Then
                     RaiseEvent eventID3TagsChanged(filePath, tag)
                 End If
                 tagInfo = Nothing
-                Return b
+                Return saved
             End If
         Catch ex As Exception
             errorMsg = ex.ToString()
