@@ -808,10 +808,10 @@ Public Class CoreAudio
 		''' </summary>
 		Private Shared Function checkStartSuccessfully() As String
 			Try
-				Dim FoundUnfindWindow As Integer = Tools.API.FindWindow("#32770", "Error")
+				Dim errorDialogHandle As Integer = Tools.API.FindWindow("#32770", "Error")
 
-				If FoundUnfindWindow > 0 Then
-					Dim Hwnd As IntPtr = Tools.API.GetDlgItem(FoundUnfindWindow, &HFFFF)
+				If errorDialogHandle > 0 Then
+					Dim Hwnd As IntPtr = Tools.API.GetDlgItem(errorDialogHandle, &HFFFF)
 
 					If Hwnd.ToInt32 > 0 Then
 						Dim errorMsg As String = Tools.API.GetMessageBoxTextAPI(Hwnd)
@@ -973,18 +973,18 @@ Public Class CoreAudio
                 Tools.Log("[AudioRepeater] [Start] Running => " & Running.ToString)
 
                 If (Running) Then
-                    Dim success As String = checkStartSuccessfully()
-                    If success = "" Then
+                    Dim startError As String = checkStartSuccessfully()
+                    If startError = "" Then
                         Tools.Log("[AudioRepeater] [Start] Success => True")
                     Else
-                        Tools.Log("[AudioRepeater] [Start] Success => " & success.ToString)
+                        Tools.Log("[AudioRepeater] [Start] Success => " & startError)
                     End If
 
-                    If (success = "") Then
+                    If (startError = "") Then
                         LastError = ""
                         Return True
                     Else
-                        LastError = success
+                        LastError = startError
                         Return False
                     End If
                 Else
@@ -1179,7 +1179,7 @@ Public Class CoreAudio
                 End With
                 ' The list is shared, so it is recreated before each run. Both stdout and stderr
                 ' lines land in it.
-                arrayOutputDataHandler = New ArrayList()
+                outputLines = New ArrayList()
                 AddHandler proc.OutputDataReceived, AddressOf OutputDataHandler
                 AddHandler proc.ErrorDataReceived, AddressOf OutputDataHandler
                 proc.Start()
@@ -1189,9 +1189,9 @@ Public Class CoreAudio
                 ' read, so the list is complete when it is scanned.
                 proc.WaitForExit()
                 proc.Dispose()
-                If Not arrayOutputDataHandler Is Nothing AndAlso arrayOutputDataHandler.Count > 0 Then
+                If Not outputLines Is Nothing AndAlso outputLines.Count > 0 Then
 
-                    For Each info As String In arrayOutputDataHandler
+                    For Each info As String In outputLines
 						If info.StartsWith("Audio Device") Then
                             ' Takes the third field after splitting on ':'. For example, "Audio
                             ' Device 0: x: Speakers" yields "Speakers". A name that itself
@@ -1214,7 +1214,7 @@ Public Class CoreAudio
 			Return ""
 		End Function
 
-		Private Shared arrayOutputDataHandler As ArrayList = Nothing
+		Private Shared outputLines As ArrayList = Nothing
 		''' <summary>
 		''' Blank lines are dropped, and any exception is swallowed so the helper's output reading
 		''' is never interrupted.
@@ -1222,11 +1222,11 @@ Public Class CoreAudio
 		Private Shared Sub OutputDataHandler(ByVal sendingProcess As Object, ByVal outLine As DataReceivedEventArgs)
 			Try
 				If Not String.IsNullOrEmpty(outLine.Data) Then
-					Dim newline As String = outLine.Data.ToString.Trim
-					SyncLock arrayOutputDataHandler
-						arrayOutputDataHandler.Add(newline)
+					Dim line As String = outLine.Data.Trim
+					SyncLock outputLines
+						outputLines.Add(line)
 					End SyncLock
-					Tools.Log("[getWin7DefaultDeviceUseEndPointController]->[OutputDataHandler] => " & newline)
+					Tools.Log("[getWin7DefaultDeviceUseEndPointController]->[OutputDataHandler] => " & line)
 				End If
 			Catch ex As Exception
 			End Try
