@@ -45,16 +45,16 @@ Public Class EasyHttp
 
         If Method = HTTPMethod.HTTP_POST AndAlso PostData <> "" Then
             Dim reqStream As Stream = Nothing
-            Dim postData_Renamed As Byte() = System.Text.Encoding.UTF8.GetBytes(PostData)
+            Dim postBytes As Byte() = System.Text.Encoding.UTF8.GetBytes(PostData)
 
             With httpReq
                 .ContentType = "application/x-www-form-urlencoded"
-                .ContentLength = postData_Renamed.Length
+                .ContentLength = postBytes.Length
             End With
 
             Try
                 reqStream = httpReq.GetRequestStream()
-                reqStream.Write(postData_Renamed, 0, postData_Renamed.Length)
+                reqStream.Write(postBytes, 0, postBytes.Length)
                 reqStream.Close()
             Catch e As Exception
 
