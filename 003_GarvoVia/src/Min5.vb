@@ -51,8 +51,8 @@ Module Min5
                 Try
                     ' The _2 address is used only on status 202 Accepted. Any other status, or a
                     ' failed request, falls back to _1.
-                    Using request As System.Net.HttpWebResponse = EasyHttp.GetWebResponse(VideoUrl_2)
-                        If request.StatusCode = System.Net.HttpStatusCode.Accepted Then
+                    Using response As System.Net.HttpWebResponse = EasyHttp.GetWebResponse(VideoUrl_2)
+                        If response.StatusCode = System.Net.HttpStatusCode.Accepted Then
                             info.urlVideo = VideoUrl_2
                             Return info
                         End If

@@ -95,13 +95,13 @@ Class YouKu
           For Each seg In k.segs
             ' no is held as text and converted to Integer here.
             Dim no As Integer = seg.no
-            Dim k2 As String = seg.k
+            Dim segKey As String = seg.k
             ' Characters 8 and 9 of the file id are replaced by the segment number as two
             ' uppercase hex digits; segment 10 gives "0A". The id must be at least 10 characters
             ' long.
             Dim newFileId = String.Format("{0}{1:X02}{2}", fileid.Substring(0, 8), no, fileid.Substring(10))
             ' st is "mp4" only for the mp4 stream type, otherwise "flv".
-            Dim segUrl = String.Format("http://f.youku.com/player/getFlvPath/sid/{0}_{1:X02}/st/{4}/fileid/{2}?k={3}", sid, no, newFileId, k2, format)
+            Dim segUrl = String.Format("http://f.youku.com/player/getFlvPath/sid/{0}_{1:X02}/st/{4}/fileid/{2}?k={3}", sid, no, newFileId, segKey, format)
             segsUrls.Add(segUrl)
           Next
           FileFormatInfos(FileFormatNum).videoUrls = segsUrls

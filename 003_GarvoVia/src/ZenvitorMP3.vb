@@ -65,21 +65,21 @@ Public Class ZenvitorMP3
         Private Function searchFromGoear(key As String) As Mp3Info()
             Dim lastId As Integer = 5
             Dim resultArr As Mp3Info() = Nothing
-            Dim goon As Boolean = False
+            Dim stopPaging As Boolean = False
             Dim k As Integer = 0
             Dim reg_Mp3List As String = "(<li\s+>|<li\s+class=" & Chr(34) & "even" & Chr(34) & ">)[\s\S]+?</li>"
             ' Reads at most five result pages. It stops early when a page has no items, no
             ' pagination block, or no numeric page links, or when the current page matches the
             ' last listed page.
             For i As Integer = 1 To lastId Step 1
-                If goon Then
+                If stopPaging Then
                     Exit For
                 End If
                 Dim url As String = "http://www.goear.com/search/" & key & "/" & i.ToString()
                 Dim tmpContents As String = EasyHttp.Send(url, "", EasyHttp.HTTPMethod.GET, "", Nothing, "")
                 Dim tmpList As ArrayList = Tools.regGetAll(tmpContents, reg_Mp3List)
                 If tmpList.Count > 0 Then
-                    goon = False
+                    stopPaging = False
                     For Each s As String In tmpList
                         Dim duration As String = Tools.regGet(s, "\d+:[\d\:]+")
                         Dim title As String = Tools.regGet(Tools.regGet(s, "title=" & Chr(34) & ".*?" & Chr(34)), Chr(34) & ".*?" & Chr(34)).Replace(Chr(34), "").Replace("Escuchar", "").Trim()
@@ -119,16 +119,16 @@ Public Class ZenvitorMP3
                         If pageDic.Count > 0 Then
                             Dim num As Integer = CInt(pageDic.GetByIndex(pageDic.Keys.Count - 1))
                             If i = num Then
-                                goon = True
+                                stopPaging = True
                             End If
                         Else
-                            goon = True
+                            stopPaging = True
                         End If
                     Else
-                        goon = True
+                        stopPaging = True
                     End If
                 Else
-                    goon = True
+                    stopPaging = True
                 End If
             Next
             Return resultArr

@@ -7,11 +7,10 @@ Public Class sueddeutsche_de
             Dim htmlDownload As String = Send(url) 'html to get image and title
             Dim title1 As String = Tools.getTitle(htmlDownload)
             Dim Image1 As String = Tools.copyBetween(htmlDownload, "rel=""image_src"" href=""", """")
-            Dim mediaid As String
-            ' mediaid holds a full video address, as in the example above, not an id. It is
-            ' URL-decoded before use.
+            Dim videoUrl As String
+            ' The full video address, as in the example above. It is URL-decoded before use.
             Dim tmpurl As String = Tools.regGet(htmlDownload, """video"".*http:.*") '"video":{"mime":"video/mp4","duration":21,"id":"/multimedia/archiv/22180/1342088/HD720.mp4","url":"http://media.sueddeutsche.de/multimedia/archiv/22180/1342008/HD720.mp4","media":"//media.sueddeutsche.de/multimedia/archiv/22180/1342008"},
-            mediaid = Tools.getUrl(tmpurl) 'http://media.sueddeutsche.de/multimedia/archiv/22180/1342008/HD720.mp4
+            videoUrl = Tools.getUrl(tmpurl) 'http://media.sueddeutsche.de/multimedia/archiv/22180/1342008/HD720.mp4
 
             ' Unlike most helpers, title and image are filled here whatever Func.from is.
             If ShowImage Then
@@ -25,8 +24,8 @@ Public Class sueddeutsche_de
                 vi.Title = title1
             End If
 
-            If Not mediaid = "" Then
-                vi.urlVideo = Tools.UrlDecode(mediaid)
+            If Not videoUrl = "" Then
+                vi.urlVideo = Tools.UrlDecode(videoUrl)
             Else
                 vi.errInfo = Func.ErrorMsg
             End If

@@ -160,9 +160,9 @@ Public Class vevo
                                 ' Each rendition URL is probed before use and the outcome is
                                 ' logged, which costs one request per rendition until HD and
                                 ' SD are both found.
-                                Dim strIsValideUrl As Boolean = EasyHttp.isValideVideoUrl(src, "", err)
-                                result.addLogs(String.Format("check url: {0} => {1} {2}", src, strIsValideUrl, err).Trim)
-                                If strIsValideUrl Then
+                                Dim isValidUrl As Boolean = EasyHttp.isValideVideoUrl(src, "", err)
+                                result.addLogs(String.Format("check url: {0} => {1} {2}", src, isValidUrl, err).Trim)
+                                If isValidUrl Then
                                     ' -1 marks an unrecognised rendition, which is kept out of
                                     ' urls.
                                     Dim videoFromat As VevoVideoFromat = -1
