@@ -413,16 +413,16 @@ Public Class VideoSearch
             Dim entrys() As SearchInfo.VideoEntry = Nothing
             Dim i As Integer = 0
             Dim title As String
-            Dim priceURL As String
+            Dim videoURL As String
             Dim videoID As String = ""
             Dim imageURL As String
             Dim duration As String
             Dim pubdate As String
             For Each str As String In tdList
                 title = regGet(regGet(str, "alt="".*?"""), """.*?""").Replace("""", "").Trim()
-                priceURL = getUrl(regGet(str, "http://www.sextube.com/media.*?"""))
+                videoURL = getUrl(regGet(str, "http://www.sextube.com/media.*?"""))
                 ' videoID is the first digit run in the media link.
-                videoID = regGet(priceURL, "\d+")
+                videoID = regGet(videoURL, "\d+")
                 imageURL = getUrl(regGet(str, "src=""http.*?jpg"""))
                 duration = regGet(str, "\d+:[\d\:]+").Trim()
                 ' Pubdate carries the views text. When the block has exactly four cells, the
@@ -441,7 +441,7 @@ Public Class VideoSearch
                 If title = "" Then
                     'if title is empty,use title in url to instead
                     'extract video title
-                    Dim vtArr() As String = priceURL.Split("/")
+                    Dim vtArr() As String = videoURL.Split("/")
                     For j As Integer = vtArr.Length - 1 To 0 Step -1
                         If Not vtArr(j).Trim = "" Then
                             title = vtArr(j)
@@ -454,13 +454,13 @@ Public Class VideoSearch
                 entrys(i) = New SearchInfo.VideoEntry()
                 With entrys(i)
                     .Website = SearchInfo.SearchFrom.SexTube
-                    .Link = priceURL
+                    .Link = videoURL
                     .VideoID = videoID
                     .ImageURL = imageURL
                     .Title = title
                     .Duration = duration
                     .Pubdate = pubdate
-                    .RelatedURL = priceURL
+                    .RelatedURL = videoURL
                 End With
                 i = i + 1
             Next
@@ -511,13 +511,13 @@ Public Class VideoSearch
                 ' Tags are stripped before decoding, so entities such as &amp; end up as plain
                 ' characters in the title.
                 Dim title As String = HtmlDecode(RemoveHtmlTags(regGet(str, "<a\s+class=""videoTitle"".*?</a>")))
-                Dim priceURL As String = regGet(regGet(regGet(str, "<a\s+class=""videoTitle"".*?</a>"), "href="".*?"""), """.*?""").Replace("""", "")
+                Dim videoURL As String = regGet(regGet(regGet(str, "<a\s+class=""videoTitle"".*?</a>"), "href="".*?"""), """.*?""").Replace("""", "")
                 ' Links on this page are relative. The host is prefixed only when a link was
                 ' found, so a missing link stays empty.
-                If Not priceURL = "" Then
-                    priceURL = "http://www.youporn.com" & priceURL
+                If Not videoURL = "" Then
+                    videoURL = "http://www.youporn.com" & videoURL
                 End If
-                Dim videoID As String = regGet(priceURL, "\d+")
+                Dim videoID As String = regGet(videoURL, "\d+")
                 Dim imageURL As String = getUrl(regGet(str, "src=""http.*?jpg"""))
                 Dim duration As String = regGet(str, "\d+:[\d\:]+").Trim()
                 ' Pubdate holds the views text, with "rating:" and the rating appended when one is
@@ -533,7 +533,7 @@ Public Class VideoSearch
                 entrys(i) = New SearchInfo.VideoEntry()
                 With entrys(i)
                     .Website = SearchInfo.SearchFrom.YouPorn
-                    .Link = priceURL
+                    .Link = videoURL
                     .VideoID = videoID
                     .ImageURL = imageURL
                     .Title = title
@@ -598,9 +598,9 @@ Public Class VideoSearch
             For Each str As String In liList
                 Dim aBlock As String = regGet(str, "<a href=""http.*title=.*class=""img"">[\s\S]+?</a>")
                 Dim title As String = regGet(regGet(aBlock, "title="".*?"""), """.*?""").Replace("""", "").Trim()
-                Dim priceURL As String = regGet(regGet(aBlock, "href="".*?"""), """.*?""").Replace("""", "").Trim()
+                Dim videoURL As String = regGet(regGet(aBlock, "href="".*?"""), """.*?""").Replace("""", "").Trim()
                 ' VideoID is the viewkey query value, so "viewkey=abc123" gives "abc123".
-                Dim videoID As String = regGet(priceURL, "viewkey=\w+").Replace("viewkey=", "").Trim()
+                Dim videoID As String = regGet(videoURL, "viewkey=\w+").Replace("viewkey=", "").Trim()
                 Dim imageURL As String = getUrl(regGet(aBlock, """http.*?jpg.*?"""))
                 Dim duration As String = regGet(str, "\d+:[\d\:]+").Trim()
                 Dim pubdate As String = RemoveHtmlTags(regGet(str, "<span\s+class=""views.*?</span>")).Trim()
@@ -613,7 +613,7 @@ Public Class VideoSearch
 
                 'extract relate url from id=''
                 Dim id As String = regGet(regGet(str, "id="".*?"""), "\d+")
-                Dim relatedURL As String = priceURL
+                Dim relatedURL As String = videoURL
                 If Not id = "" Then
                     relatedURL = String.Format("http://www.pornhub.com/video_related.php?id={0}", id)
                 End If
@@ -621,7 +621,7 @@ Public Class VideoSearch
                 entrys(i) = New SearchInfo.VideoEntry()
                 With entrys(i)
                     .Website = SearchInfo.SearchFrom.PornHub
-                    .Link = priceURL
+                    .Link = videoURL
                     .VideoID = videoID
                     .ImageURL = imageURL
                     .Title = title
@@ -681,7 +681,7 @@ Public Class VideoSearch
             Dim entrys() As SearchInfo.VideoEntry = Nothing
             Dim i As Integer = 0
             For Each str As String In vidList
-                Dim priceURL As String = "http://www.drtuber.com" & regGet(regGet(str, "href=""/video.*?"""), """.*?""").Replace("""", "")
+                Dim videoURL As String = "http://www.drtuber.com" & regGet(regGet(str, "href=""/video.*?"""), """.*?""").Replace("""", "")
                 Dim title As String = regGet(regGet(str, "title="".*?"""), """.*?""").Replace("""", "")
                 ' VideoID is the first run of 4 to 6 digits anywhere in the block, and it also
                 ' builds the related URL.
@@ -698,7 +698,7 @@ Public Class VideoSearch
                 entrys(i) = New SearchInfo.VideoEntry()
                 With entrys(i)
                     .Website = SearchInfo.SearchFrom.DrTuber
-                    .Link = priceURL
+                    .Link = videoURL
                     .VideoID = videoID
                     .ImageURL = imageURL
                     .Title = title
@@ -760,13 +760,13 @@ Public Class VideoSearch
                 ' The ID is the digit run in the gid attribute.
                 Dim videoID As String = regGet(regGet(str, "gid="".*?"""), "\d+")
                 Dim title As String = regGet(str, "alt="".*?""").Replace("alt=", "").Replace("""", "").Trim()
-                Dim priceURL As String = "http://www.pornerbros.com" & regGet(str, "href="".*?""").Replace("""", "").Replace("href=", "")
+                Dim videoURL As String = "http://www.pornerbros.com" & regGet(str, "href="".*?""").Replace("""", "").Replace("href=", "")
                 ' The thumbnail is the first http...jpg text anywhere in the block.
                 Dim imageURL As String = regGet(str, "http.*?jpg")
                 Dim duration As String = regGet(str, "\d+:[\d\:]+").Trim()
                 Dim views As String = RemoveHtmlTags(regGet(str, "<span.*contents_gallery_views[\s\S]+?</span>")).Trim()
                 Dim addedtime As String = RemoveHtmlTags(regGet(str, "<span.*contents_gallery_added[\s\S]+?</span>")).Trim()
-                Dim relatedURL As String = priceURL
+                Dim relatedURL As String = videoURL
                 Dim pubdate As String = addedtime
 
                 ReDim Preserve entrys(i)
@@ -774,7 +774,7 @@ Public Class VideoSearch
                 With entrys(i)
 
                     .Website = SearchInfo.SearchFrom.Pornerbros
-                    .Link = priceURL
+                    .Link = videoURL
                     .VideoID = videoID
                     .ImageURL = imageURL
                     .Title = title
@@ -835,7 +835,7 @@ Public Class VideoSearch
             For Each str As String In tables
                 ' The ID comes from an id attribute such as "T12345", which gives "12345".
                 Dim videoID As String = regGet(regGet(str, "id=""T\d+"""), "\d+")
-                Dim priceURL As String = getUrl(regGet(str, "href=""http://www.gaytube.com/media.*?"""))
+                Dim videoURL As String = getUrl(regGet(str, "href=""http://www.gaytube.com/media.*?"""))
                 Dim title As String = RemoveHtmlTags(regGet(str, "<h2.*?</h2>"))
                 Dim imageURL As String = getUrl(regGet(str, "src='http.*?jpg'"))
                 Dim duration As String = regGet(str, "\d+:[\d\:]+").Trim()
@@ -852,7 +852,7 @@ Public Class VideoSearch
                 'extract related link from url
                 Dim keys As String = ""
                 ' The related search term is the last non-empty path segment of the link.
-                Dim urlParts() As String = priceURL.Split("/")
+                Dim urlParts() As String = videoURL.Split("/")
                 For j As Integer = urlParts.Length - 1 To 0 Step -1
                     If Not urlParts(j).Trim() = "" Then
                         keys = urlParts(j)
@@ -869,7 +869,7 @@ Public Class VideoSearch
                 entrys(i) = New SearchInfo.VideoEntry()
                 With entrys(i)
                     .Website = SearchInfo.SearchFrom.GayTube
-                    .Link = priceURL
+                    .Link = videoURL
                     .VideoID = videoID
                     .ImageURL = imageURL
                     .Title = title
@@ -933,7 +933,7 @@ Public Class VideoSearch
                 Dim h2 As String = regGet(str, "<h2[\s\S]+?</h2>")
                 Dim title As String = regGet(regGet(str, "title="".*?"""), """.*""").Replace("""", "").Trim()
                 ' The link is the first URL inside the h2 block.
-                Dim priceURL As String = getUrl(h2)
+                Dim videoURL As String = getUrl(h2)
                 Dim imageURL As String = getUrl(regGet(str, "src=""http.*?"""))
                 Dim duration As String = regGet(str, "\d+:[\d\:]+").Trim()
                 Dim pubdate As String = RemoveHtmlTags(regGet(str, "<div\s+class="".*views-block"">.*?</div>")).Trim()
@@ -943,13 +943,13 @@ Public Class VideoSearch
                 entrys(i) = New SearchInfo.VideoEntry()
                 With entrys(i)
                     .Website = SearchInfo.SearchFrom.ExtremeTube
-                    .Link = priceURL
+                    .Link = videoURL
                     .VideoID = videoID
                     .ImageURL = imageURL
                     .Title = title
                     .Duration = duration
                     .Pubdate = pubdate
-                    .RelatedURL = priceURL
+                    .RelatedURL = videoURL
                 End With
 
                 i = i + 1
@@ -1004,13 +1004,13 @@ Public Class VideoSearch
             For Each str As String In contents
                 Dim h3 As String = regGet(str, "<h3[\s\S]+?</h3>")
                 Dim title As String = HtmlDecode(RemoveHtmlTags(h3))
-                Dim priceURL As String = regGet(regGet(h3, "href="".*?"""), """.*?""").Replace("""", "").Trim()
-                If Not priceURL = "" Then
-                    priceURL = "http://www.spankwire.com" & priceURL
+                Dim videoURL As String = regGet(regGet(h3, "href="".*?"""), """.*?""").Replace("""", "").Trim()
+                If Not videoURL = "" Then
+                    videoURL = "http://www.spankwire.com" & videoURL
                 End If
 
                 ' The ID is the digit run that follows "video" in the link.
-                Dim videoID As String = regGet(regGet(priceURL, "video\d+"), "\d+")
+                Dim videoID As String = regGet(regGet(videoURL, "video\d+"), "\d+")
                 Dim imageURL As String = regGet(str, "http.*?jpg")
                 Dim duration As String = regGet(str, "\d+:[\d\:]+").Trim()
                 Dim pubdate As String = RemoveHtmlTags(regGet(str, "<span\s+class=""views\s+float-left"".*?</span>")).Trim()
@@ -1028,7 +1028,7 @@ Public Class VideoSearch
                 With entrys(i)
 
                     .Website = SearchInfo.SearchFrom.SpankWire
-                    .Link = priceURL
+                    .Link = videoURL
                     .VideoID = videoID
                     .ImageURL = imageURL
                     .Title = title
