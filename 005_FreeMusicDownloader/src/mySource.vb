@@ -51,21 +51,21 @@ Public Class mySource
 
                 Dim lbl As New LinkLabel
                 With lbl
-                    Dim bol As Boolean = False
+                    Dim isAdult As Boolean = False
                     Dim content As String = Func.AV.AllSupportedWebsites(i)
                     For Each it As String In Func.AV.AllAdultWebsites
                         If it = content Then
-                            bol = True
+                            isAdult = True
                             Exit For
                         End If
                     Next
-                    If bol Then
+                    If isAdult Then
                         'It is an adult website
                         Continue For
                     End If
                     ' LinkLabelMouseEnter compares Tag with True, so every label in the panel
                     ' needs a Boolean Tag.
-                    .Tag = bol
+                    .Tag = isAdult
                     .AutoSize = False
                     .AutoEllipsis = True
 
@@ -191,7 +191,7 @@ Partial Public Class myPanel
     ''' <summary>
     ''' Checks if items intersect with selection. If true item will be selected.
     ''' </summary>
-    Private Sub GetSelectedTextBoxes()
+    Private Sub SelectItemsInRectangle()
         ' Cycle through controls.
         Me.SuspendLayout()
         ' Each child is cast to the item type for ItemsType, so all children must match it. Items
@@ -248,7 +248,7 @@ Partial Public Class myPanel
         SetSelectionRect()
 
         Me.Invalidate()
-        GetSelectedTextBoxes()
+        SelectItemsInRectangle()
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)

@@ -147,8 +147,8 @@ Public Class myTabButton
 
         If linecenter IsNot Nothing Then
             ' Centres the line: a 120-wide button and a 20-wide line give 50.
-            Dim thumbsX As Integer = (Me.Width - linecenter.Width) / 2
-            g.DrawImage(linecenter, New Rectangle(thumbsX, 0, linecenter.Width, linecenter.Height))
+            Dim lineX As Integer = (Me.Width - linecenter.Width) / 2
+            g.DrawImage(linecenter, New Rectangle(lineX, 0, linecenter.Width, linecenter.Height))
             linecenter.Dispose()
         End If
         bg.Dispose()
