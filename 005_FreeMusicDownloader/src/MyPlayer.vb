@@ -214,7 +214,7 @@ Public Class MyPlayer
 
                                 ' The whole file is read into memory and handed to zPlayer as a
                                 ' stream, so memory use grows with file size.
-                                b = fileread.ReadBytes(Fix(FileLen))
+                                b = fileread.ReadBytes(FileLen)
                                 ' On failure the reader and stream are closed before the message,
                                 ' and the status stays Stopped from the Stop call above.
                                 If Not zPlayer.OpenStream(True, False, b, CType(FileLen, UInteger), StreamFormat) Then

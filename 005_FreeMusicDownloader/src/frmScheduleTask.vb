@@ -202,7 +202,7 @@ Public Class frmScheduleTask
         Try
             With lvTaskList
                 Dim record As clsListviewitemTasklist
-                For Each record In CType(.SelectedItems(), ListView.SelectedListViewItemCollection)
+                For Each record In .SelectedItems()
                     .Items.Remove(record)
                 Next
 
