@@ -21,7 +21,6 @@ Module Toppeo
                 vi.errInfo = Func.ErrorMsg
                 Return vi
             End If
-            Dim jpg As String = flv.Substring(flv.LastIndexOf("/") + 1)
             ' The site prefix is added only when a jpg path is found, so Image stays empty otherwise.
             Dim Image As String = Tools.regGet(html, "/files/.*jpg").Replace(" ", "%20")
             If Not Image = "" Then Image = "http://www.toppeo.com" & Image

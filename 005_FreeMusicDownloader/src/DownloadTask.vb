@@ -144,7 +144,6 @@ Public Class DownloadTask
                         .StopDownload()
                         .CloseDownloadingFileStream()
 
-                        Dim extrapath As String = ""
 
                         sb.AppendLine(String.Format("<item bytes=""{0}"" range=""{1}"">", .TotalSize, .Range))
                         sb.AppendLine(String.Format("<title><![CDATA[{0}]]></title>", .Title))
