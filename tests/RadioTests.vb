@@ -142,22 +142,24 @@ Public Class RadioTests
         OnUI(Sub() ClickLink(View.llFavorites))
     End Sub
 
+    ''' <summary>Selects the row and clicks the favourite menu: adds the station, or in the favourites removes it.</summary>
+    Private Sub ClickFavorite(ByVal row As Integer)
+        OnUI(Sub()
+                 View.lvStations.Items(row).Selected = True
+                 View.menuFavorite.PerformClick()
+             End Sub)
+    End Sub
+
     <Fact>
     Public Sub AFavouriteAddedSurvivesARestartAndOneRemovedDoesNot()
         ShowGenre("Pop", 20)
-        OnUI(Sub()
-                 View.lvStations.Items(2).Selected = True
-                 View.menuFavorite.PerformClick()
-             End Sub)
+        ClickFavorite(2)
         Assert.Equal(Lang.commAddToFavorite, OnUI(Function() View.lblStatus.Text))
         Restart()
         ShowFavorites()
         Assert.Equal({"Cork Pop FM"}, Rows())
 
-        OnUI(Sub()
-                 View.lvStations.Items(0).Selected = True
-                 View.menuFavorite.PerformClick()
-             End Sub)
+        ClickFavorite(0)
         Assert.Empty(Rows())
         Restart()
         ShowFavorites()
@@ -179,17 +181,11 @@ Public Class RadioTests
             Assert.Equal({"Home Radio"}, Rows())
             Assert.Empty(Pages())
             ' Its id is its address, "&" and all; as a favourite it survives a restart.
-            OnUI(Sub()
-                     View.lvStations.Items(0).Selected = True
-                     View.menuFavorite.PerformClick()
-                 End Sub)
+            ClickFavorite(0)
             Restart()
             ShowFavorites()
             Assert.Equal({"Home Radio"}, Rows())
-            OnUI(Sub()
-                     View.lvStations.Items(0).Selected = True
-                     View.menuFavorite.PerformClick()
-                 End Sub)
+            ClickFavorite(0)
         Finally
             IO.File.Delete(file)
             Radio.customRadio.radios = Nothing
