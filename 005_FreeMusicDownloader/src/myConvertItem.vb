@@ -30,27 +30,42 @@ Public Class myConvertItem
         End Get
         Set(ByVal value As VideoToMP3.ConvertStatus)
             _status = value
-            Select Case value
-                Case VideoToMP3.ConvertStatus.converting
-                    ImageKey = "convert_converting.png"
-                    SubItems(4).Text = Lang.commConverting
-                Case VideoToMP3.ConvertStatus.Complete
-                    ImageKey = "convert_complete.png"
-                    SubItems(4).Text = Lang.commCompleted
-                Case VideoToMP3.ConvertStatus.error
-                    ImageKey = "convert_error.png"
-                    SubItems(4).Text = Lang.commFileIncorrect.Replace("[#FileName#]", IO.Path.GetFileName(FullName))
-                Case Else
-                    ImageKey = "convert_wait.png"
-                    SubItems(4).Text = ""
-            End Select
+            If ListView IsNot Nothing AndAlso ListView.InvokeRequired Then
+                ListView.BeginInvoke(New MethodInvoker(AddressOf ShowStatus))
+            Else
+                ShowStatus()
+            End If
         End Set
     End Property
+
+    ''' <summary>
+    ''' The status's picture and text, on the list's thread (the converter reports from its own).
+    ''' </summary>
+    Private Sub ShowStatus()
+        Select Case _status
+            Case VideoToMP3.ConvertStatus.converting
+                ImageKey = "convert_converting.png"
+                SubItems(4).Text = Lang.commConverting
+            Case VideoToMP3.ConvertStatus.Complete
+                ImageKey = "convert_complete.png"
+                SubItems(4).Text = Lang.commCompleted
+            Case VideoToMP3.ConvertStatus.error
+                ImageKey = "convert_error.png"
+                SubItems(4).Text = Lang.commFileIncorrect.Replace("[#FileName#]", IO.Path.GetFileName(FullName))
+            Case Else
+                ImageKey = "convert_wait.png"
+                SubItems(4).Text = ""
+        End Select
+    End Sub
 
     ''' <summary>
     ''' Shows how far the conversion has come, in percent of the file's length.
     ''' </summary>
     Friend Sub ShowProgress()
-        If seconds > 0 Then SubItems(4).Text = String.Format("{0} {1}%", Lang.commConverting, Math.Min(100, CInt(VideoToMP3Info.CurrentSeconds * 100 / seconds)))
+        If ListView IsNot Nothing AndAlso ListView.InvokeRequired Then
+            ListView.BeginInvoke(New MethodInvoker(AddressOf ShowProgress))
+        ElseIf seconds > 0 Then
+            SubItems(4).Text = String.Format("{0} {1}%", Lang.commConverting, Math.Min(100, CInt(VideoToMP3Info.CurrentSeconds * 100 / seconds)))
+        End If
     End Sub
 End Class
