@@ -108,9 +108,9 @@ Public Class frmiTunes
 
             ChangeLanguageText()
 
-            ' The worker threads started here and in StartConvert set control properties directly.
-            ' This line turns off the cross-thread check for every form in the process, not just
-            ' this one.
+            ' The worker threads started here and in StartConvert hand their changes of the
+            ' controls to the window's thread. This line turns off the cross-thread check for every
+            ' form in the process, not just this one.
             Control.CheckForIllegalCrossThreadCalls = False
 
             'Load itunes
@@ -280,7 +280,9 @@ Public Class frmiTunes
 
 #Region "convert functions"
     Private Sub ChangeButtonStatus()
-        If isConverting Then
+        If InvokeRequired Then
+            BeginInvoke(New MethodInvoker(AddressOf ChangeButtonStatus))
+        ElseIf isConverting Then
             Me.btnAdd.Enabled = False
             Me.btnRemove.Enabled = False
             Me.btnStart.Text = Lang.btnStop
@@ -401,7 +403,9 @@ Public Class frmiTunes
 
     Private Sub RefreshiTunesInfo()
         Try
-            If Not iTunes.TransferiTunes.iTunesApp Is Nothing Then
+            If InvokeRequired Then
+                BeginInvoke(New MethodInvoker(AddressOf RefreshiTunesInfo))
+            ElseIf Not iTunes.TransferiTunes.iTunesApp Is Nothing Then
                 With iTunes.TransferiTunes.iTunesApp
                     Me.lblVersion.Text = String.Format("{0}:  {1}", Lang.iTunesVersion, .Version)
                     Me.lblTrackCounts.Text = String.Format("{0}:  {1}", Lang.iTunesTracksCount, .LibraryPlaylist.Tracks.Count)
