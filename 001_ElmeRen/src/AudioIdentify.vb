@@ -227,12 +227,8 @@ Public Class AudioIdentify
                     End If
                 Next
                 rlt.m_coverArtImgPath = tempCoverArtImgPath
-                If wav_path <> filePath Then
-                    Try
-                        File.Delete(wav_path)
-                    Catch ex As Exception
-                    End Try
-                End If
+                ' The cover file is the caller's now; only the converted WAV goes.
+                deleteTempFiles(filePath, wav_path, "")
                 Return rlt
             Else
                 errorMessage = "wav path is null"
