@@ -88,7 +88,7 @@ Public Class ZenvitorReport
             End If
             Dim postDataStr As String
             Dim postBuffer As Byte()
-            Dim url As String = "http://reports.example/ProductInstall_V2.php"
+            Dim url As String = "https://reports.example/ProductInstall_V2.php"
             If userEmail Is Nothing Then userEmail = ""
             Me.email = tools.Base64.Encoder(userEmail)
             Me.end_time = Now()

@@ -2,8 +2,9 @@
 ' A small HTTP/1.1 server on 127.0.0.1 that answers as a proxy does (absolute addresses in the
 ' request line) and as a plain server (the Host header), so the program reaches it through
 ' http_proxy, GarvoVia.Proxy or hosts-file entries. Each host's answer comes from a Site class.
-' An https address reaches it as a proxy's tunnel (CONNECT), which it answers itself over TLS with
-' its own certificate (Tls.vb).
+' An https address reaches it as a proxy's tunnel (CONNECT), or straight through a hosts-file entry
+' (a TLS handshake as the first bytes, at port 443), which it answers itself over TLS with its own
+' certificate (Tls.vb).
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
@@ -134,15 +135,17 @@ Public Class Server
         Try
             Using client
                 Dim stream As Stream = client.GetStream()
-                Dim request As Request = ReadRequest(stream, "http")
+                Dim first(0) As Byte
+                ' 22: a TLS handshake, an https host reached straight: the stand-in is that host.
+                Dim direct As Boolean = client.Client.Receive(first, 1, SocketFlags.Peek) = 1 AndAlso first(0) = 22
+                If direct Then stream = Secure(stream)
+                Dim request As Request = ReadRequest(stream, If(direct, "https", "http"))
                 If request Is Nothing Then Return
                 If request.Method = "CONNECT" Then
                     ' A tunnel to an https host: the stand-in is that host, behind TLS.
                     Dim established As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 Connection established" & vbCrLf & vbCrLf)
                     stream.Write(established, 0, established.Length)
-                    Dim secure As New SslStream(stream)
-                    secure.AuthenticateAsServer(Tls.Certificate, False, SslProtocols.Tls12 Or SslProtocols.Tls11 Or SslProtocols.Tls, False)
-                    stream = secure
+                    stream = Secure(stream)
                     request = ReadRequest(stream, "https")
                     If request Is Nothing Then Return
                 End If
@@ -153,6 +156,12 @@ Public Class Server
         Catch ex As AuthenticationException
         End Try
     End Sub
+
+    Private Shared Function Secure(ByVal stream As Stream) As Stream
+        Dim secured As New SslStream(stream)
+        secured.AuthenticateAsServer(Tls.Certificate, False, SslProtocols.Tls12 Or SslProtocols.Tls11 Or SslProtocols.Tls, False)
+        Return secured
+    End Function
 
     Public Shared Function Answer(ByVal request As Request) As Response
         ' Several sites may share a host: the first that answers (not Nothing) wins.

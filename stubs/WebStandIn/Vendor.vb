@@ -17,7 +17,8 @@ End Class
 
 ''' <summary>
 ''' The usage report server: the form field "content" is Base64 of Base64 of fifteen Base64 fields
-''' joined by "&amp;" (the last, the affiliate, may be empty). A well-formed report is answered "ok".
+''' joined by "&amp;" (the last, the affiliate, may be empty). A well-formed report is answered "ok";
+''' it holds personal data, so one sent over plain http is refused.
 ''' </summary>
 Public Class ReportServer
     Inherits Site
@@ -31,7 +32,7 @@ Public Class ReportServer
     Public Overrides Function Answer(ByVal request As Request) As Response
         ' The field is sent as it is, not form-encoded, so it is read raw ("+" stays "+").
         Dim body As String = request.BodyText
-        If request.Method <> "POST" OrElse Not body.StartsWith("content=") Then Return Response.Text("error", "text/plain")
+        If request.Url.Scheme <> "https" OrElse request.Method <> "POST" OrElse Not body.StartsWith("content=") Then Return Response.Text("error", "text/plain")
         Try
             Dim fields As String() = Decode(Decode(body.Substring(8))).Split("&"c)
             If fields.Length <> 15 OrElse Decode(fields(0)) = "" Then Return Response.Text("error", "text/plain")

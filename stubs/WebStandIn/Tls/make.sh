@@ -4,7 +4,7 @@
 # chain, in a PKCS#12 form Mono 6.8 reads). Run again when an https host joins the names below.
 set -euo pipefail
 cd "$(dirname "$0")"
-names="DNS:*.youtube.com,DNS:youtube.com,DNS:*.google.com,DNS:*.facebook.com,DNS:*.dailymotion.com,DNS:*.udemy.com,DNS:*.safaribooksonline.com,DNS:*.keek.com"
+names="DNS:*.youtube.com,DNS:youtube.com,DNS:*.google.com,DNS:*.facebook.com,DNS:*.dailymotion.com,DNS:*.udemy.com,DNS:*.safaribooksonline.com,DNS:*.keek.com,DNS:reports.example"
 cfg=$(mktemp)
 trap 'rm -f "$cfg" leaf.key leaf.csr leaf.crt standin-ca.srl' EXIT
 printf '[req]\ndistinguished_name=dn\n[dn]\n[ca]\nbasicConstraints=critical,CA:true\nkeyUsage=critical,keyCertSign,cRLSign\nsubjectKeyIdentifier=hash\n[leaf]\nbasicConstraints=CA:false\nkeyUsage=critical,digitalSignature,keyEncipherment\nextendedKeyUsage=serverAuth\nsubjectAltName=%s\n' "$names" > "$cfg"
