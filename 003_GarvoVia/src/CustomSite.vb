@@ -280,7 +280,7 @@ Public Class voila_fr
             If Not title = "" Then
                 vInfo.Title = title
             End If
-            If Not requestURL = "" Then
+            If Not sig = "" Then
                 vInfo.urlVideo = UrlDecode(requestURL)
                 Return vInfo
             End If
