@@ -13,9 +13,10 @@ Module FunnyEarth
             End If
 
             If from = FromType.Download Then
-                ' The title is the last path segment cut at its last dot, e.g.
-                ' ".../clip-name.html" gives "clip-name".
-                Dim u As String = url.Substring(url.LastIndexOf("/") + 1)
+                ' The title is the clip's folder, the segment before the fixed page name, cut at
+                ' its last dot, e.g. ".../clip-name/default.asp?vsrc=1" gives "clip-name".
+                Dim u As String = url.Substring(0, url.LastIndexOf("/"))
+                u = u.Substring(u.LastIndexOf("/") + 1)
                 If u <> "" Then
                     If u.Contains(".") Then
                         u = u.Substring(0, u.LastIndexOf("."))
