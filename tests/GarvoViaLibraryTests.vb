@@ -156,6 +156,7 @@ Public Class GarvoViaLibraryTests
         Assert.True(GarvoVia.GarvoVia.CheckCanRecordContentType("http://cdn.example/a/clip.flv", "application/octet-stream", "204800", 100))
         Assert.True(GarvoVia.GarvoVia.CheckCanRecordContentType("http://cdn.example/a/list.m3u8", "application/vnd.apple.mpegurl", "300", 100))
         Assert.False(GarvoVia.GarvoVia.CheckCanRecordContentType("http://cdn.example/a/page.html", "application/octet-stream", "204800", 100))
+        Assert.False(GarvoVia.GarvoVia.CheckCanRecordContentType("http://cdn.example/a/clip.flv", "application/octet-stream", "204800", 100, True, "f4v, flv"))
         ' Dailymotion's signed links are refused, YouTube's get_video_info is taken as it stands.
         Assert.False(GarvoVia.GarvoVia.CheckCanRecordContentType("http://proxy-1.dmcdn.net/sec(11qHbFqD4aBKevhC1CLeMg)/100327/video/123.mp4", "video/mp4", "204800", 100))
         Dim info As String = "http://www.youtube.com/get_video_info?video_id=sng00000005&el=embedded"

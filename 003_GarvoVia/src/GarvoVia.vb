@@ -1059,12 +1059,11 @@ Public Class GarvoVia
                 If exclude_enable Then
                     If exclude_type <> "" Then
                         Dim exclude() As String = exclude_type.Split(New Char() {","c})
-                        ' exclude_type entries are compared with ext as it stands here. ext has no
-                        ' leading dot when allow came from the content type, and it has one when
-                        ' allow came from the extension list below.
+                        ' exclude_type entries (such as "f4v") are compared with ext without the
+                        ' leading dot that it has when allow came from the extension list above.
                         If ext <> "" Then
                             For Each s As String In exclude
-                                If ext = s.ToLower.Trim Then
+                                If ext.TrimStart("."c) = s.ToLower.Trim Then
                                     allow = False
                                     Exit For
                                 End If
