@@ -107,6 +107,10 @@ Public Class GarvoViaLibraryTests
         Dim noHeight As SearchInfo = VideoSearch.getSafariBooksOnlinePlaylistVideos(other)
         Assert.Equal("", noHeight.Entrys(0).Resolution)
         Assert.EndsWith("-1-900000.mp4", noHeight.Entrys(0).Link)
+        ' A page that holds no clip list gives the failure, not an exception.
+        Dim noList As String = "http://my.safaribooksonline.com/9780000000000"
+        safaribooksonline.info.addHashTable(noList, "<html><body>Sign in</body></html>")
+        Assert.StartsWith("Exception:", VideoSearch.getSafariBooksOnlinePlaylistVideos(noList).ErrorMessage)
 
         Dim course As String = "http://www.lynda.com/Stand-in-tutorials/2679-2.html"
         Assert.True(GarvoVia.GarvoVia.isVideoChannelUrl(course))

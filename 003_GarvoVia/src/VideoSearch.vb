@@ -1627,7 +1627,8 @@ Public Class VideoSearch
             xmlDoc = New XmlDocument
             xmlDoc.Load(GetStreamFromString(xmlData))
         Catch ex As Exception
-            xmlDoc = Nothing
+            result.ErrorMessage = "Exception:" & ex.Message
+            Return result
         End Try
 
         Dim xmlnodVideo As XmlNode = xmlDoc.SelectSingleNode("/flash/video")
