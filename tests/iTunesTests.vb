@@ -94,6 +94,17 @@ Public Class iTunesTests
             OnUI(AddressOf form.btnStart.PerformClick)
             WaitUntil(Function() Statuses(form)(0) = VideoToMP3.ConvertStatus.error AndAlso OnUI(Function() form.btnStart.Text) = Lang.btnStart)
             Assert.Equal(before, Library().Length)
+            ' Stopped while it converts, the part-written output is not sent.
+            IO.File.WriteAllBytes(wav, WebStandIn.Media.Tone(600, 440, "wav"))
+            Dim output As String = Path.Combine(Config.Convert_OutputFolder, Path.GetFileNameWithoutExtension(wav) & ".mp3")
+            OnUI(AddressOf form.btnStart.PerformClick)
+            WaitUntil(Function() Statuses(form)(0) = VideoToMP3.ConvertStatus.converting AndAlso IO.File.Exists(output) AndAlso New IO.FileInfo(output).Length > 0)
+            Main.BeginInvoke(New MethodInvoker(AddressOf form.btnStart.PerformClick))
+            Dim confirm As FreeMusicDownloader.Tools.Msgbox = OpenForm(Of FreeMusicDownloader.Tools.Msgbox)()
+            OnUI(Sub() confirm.DialogResult = DialogResult.Yes)
+            WaitUntil(Function() Statuses(form)(0) = VideoToMP3.ConvertStatus.error)
+            Threading.Thread.Sleep(500)
+            Assert.Equal(before, Library().Length)
         Finally
             OnUI(AddressOf form.Close)
         End Try

@@ -358,11 +358,11 @@ Public Class frmiTunes
                             ' It is cleared afterwards so a later stop skips the finished
                             ' converter.
                             vc = New VideoToMP3.Converter(item)
-                            vc.StartConvert()
+                            Dim converted As Boolean = vc.StartConvert()
                             vc = Nothing
 
-                            'Transfer 2 itunes after convert 2 audio
-                            Transfer2iTunes(item.VideoToMP3Info.OutputAudioFullName)
+                            'Transfer 2 itunes after convert 2 audio, not a halted or failed one's output
+                            If converted Then Transfer2iTunes(item.VideoToMP3Info.OutputAudioFullName)
 
                         End If
                     Else
