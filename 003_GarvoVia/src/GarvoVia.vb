@@ -340,6 +340,8 @@ Public Class GarvoVia
                     res = Tools.Base64.Decoder(res)
                     If res <> "" Then
                         Dim out() As String = res.Split(New Char() {"#"c})
+                        ' A reply without all three fields has no video to look up.
+                        If out.Length < 3 Then Return Nothing
                         url = out(0)
                         episode_name = out(1)
                         filter_value = out(2)
