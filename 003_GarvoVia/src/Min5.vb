@@ -13,9 +13,9 @@ Module Min5
 
             'http://www.5min.com/Video/257662830
             'getXmlInfoUrl: "http://syn.5min.com/handlers/SenseHandler.ashx?func=GetResults&playlist=257662830&url=http://www.5min.com/Video/257662830",
-            Dim videoId As String = Tools.regGet(Tools.regGet(url, "-\d{5,20}"), "\d+")
+            Dim videoId As String = Tools.regGet(Tools.regGet(url, "[-/]\d{5,20}"), "\d+")
             ' The handler gets the numeric id as the playlist and the page address, URL-encoded,
-            ' as url. The id is the digits of the first "-" followed by 5 to 20 digits.
+            ' as url. The id is the digits of the first "-" or "/" followed by 5 to 20 digits.
             url = String.Format("http://syn.5min.com/handlers/SenseHandler.ashx?func=GetResults&playlist={0}&url={1}", videoId, Tools.UrlEncode(url))
 
             sPage = EasyHttp.[Send](url)
